@@ -7,16 +7,8 @@ Imports System.Math
 ''' from intFormWidthStandard and the shared row cursor columnY. Each input is tied to its data
 ''' through Components and PropertyName.
 ''' </summary>
-Module CreateControls
+Partial Module CreateControls
 
-    ''' <summary>
-    ''' One row cursor is shared by all three builders. Each resets it to 80 at the start, so they
-    ''' can run in any order, but never interleaved.
-    ''' </summary>
-    Dim columnY As Int16
-    Dim columnSpacingX, columnSpacingY As Int16
-
-    Dim defaultHeight, defaultWidth As Int16
 
 #Region "Create Spur Profile Modification Controls"
     ''' <summary>

@@ -2,31 +2,8 @@
 ''' Shared state for the main form: the selected tab, the edition flag, the loading flag and the
 ''' single instance of each gear object that UpdateTABs reads.
 ''' </summary>
-Module DefaultGTX
+Partial Module DefaultGTX
 
-    ''' <summary>
-    ''' Chooses the branch in UpdateTABs. The values match the Case labels there, for example 0 for
-    ''' spur, 1 for bevel, 2 for sprocket, 5 for worm, 6 for spline and 7 for cycloidal.
-    ''' </summary>
-    Public tabGearTraxSelectedIndex As Short
-    Public PROMode As Boolean
-    ''' <summary>
-    ''' While True, UpdateTABs returns at once without locking fields, changing the title or
-    ''' redrawing.
-    ''' </summary>
-    Public blnOpeningFile As Boolean
-
-    ''' <summary>
-    ''' UpdateTABs reads these objects directly. If the one for the selected tab is Nothing, the
-    ''' resulting exception is swallowed and the title is left unchanged.
-    ''' </summary>
-    Public objSpurGear1 As Spur
-    Public objBevel01 As Bevel
-    Public objSprocket01 As Sprocket
-    Public objWorm01 As WormGearSet
-    Public objSplineEXT As SplineExternal
-    Public objSplineINT As SplineInternal
-    Public objCycloidalSet As CycloidalSet
 
     ''' <summary>
     ''' Syncs the editable state of the active tab's dimension fields with the chosen standard,

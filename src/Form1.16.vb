@@ -74,7 +74,7 @@ Partial Public Class Form1
         btnCADelliptical.Left = CShort(Me.Width - shtOffset)
         Call Tether(Default1.objOptions.Tether_Graphics_Form)
     End Sub ' form_Resize
-    Private Sub mnuCreateTextFile_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuCreateTextFile_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuCreateTextFile.Click
         ' use this code to create text file 
         Select Case tabGearTraxSelectedIndex
             Case 0 ' spurs
@@ -105,7 +105,7 @@ Partial Public Class Form1
 
 
     End Sub
-    Private Sub mnuCreateCSVFile_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuCreateCSVFile_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuCreateCSVFile.Click
         ' use this code to create comma delimited file
         Select Case tabGearTraxSelectedIndex
             Case 0 ' spurs
@@ -146,14 +146,14 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub mnuToolsOpenInstallFolder_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuToolsOpenInstallFolder_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuToolsOpenInstallFolder.Click
         Process.Start("explorer.exe", Application.StartupPath)
     End Sub
 
-    Private Sub AboutGearTraxToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub AboutGearTraxToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AboutGearTraxToolStripMenuItem.Click
         frmAbout.ShowDialog()
     End Sub
-    Private Sub mnuHelpHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuHelpHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuHelpHelp.Click
         Dim strFileName As String : strFileName = Application.StartupPath & "\Documents\GearTraxHelp.chm"
         If File.Exists(strFileName) Then
             Try
@@ -166,7 +166,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub mnuHelpGearTraxManual_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuHelpGearTraxManual_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuHelpGearTraxManual.Click
         Dim strFileName As String : strFileName = Application.StartupPath & "\Documents\GearTraxManual.pdf"
         If File.Exists(strFileName) Then
             Try
@@ -253,29 +253,29 @@ Partial Public Class Form1
             End With
         End If
     End Sub
-    Private Sub mnuToolsCreateXYExcel_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuToolsCreateXYExcel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuToolsCreateXYExcel.Click
         If PROMode Then    ' only available in pro mode
             frmGearTrax.CreateInvoluteXYFile(FileType.Excel)
         End If
     End Sub
 
-    Private Sub mnuToolsCreateXYText_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuToolsCreateXYText_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuToolsCreateXYText.Click
         If PROMode Then    ' only available in pro mode
             frmGearTrax.CreateInvoluteXYFile(FileType.Text)
         End If
     End Sub
 
-    Private Sub mnuToolsCreateXYCSV_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuToolsCreateXYCSV_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuToolsCreateXYCSV.Click
         If PROMode Then    ' only available in pro mode
             frmGearTrax.CreateInvoluteXYFile(FileType.CSV)
         End If
     End Sub
 
 
-    Private Sub mnuToolsCreateXYZSurfaceFileText_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuToolsCreateXYZSurfaceFileText_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuToolsCreateXYZSurfaceFileText.Click
         CreateXYZSurfaceFile(FileType.Text)
     End Sub
-    Private Sub mnuCreateExcelFile_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuCreateExcelFile_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuCreateExcelFile.Click
         ' use this code to create Excel file
         Select Case tabGearTraxSelectedIndex
             Case 0 ' spurs
@@ -431,9 +431,9 @@ Partial Public Class Form1
         End Try
     End Sub
 
-    Private Sub mnuToolsCreateDataSheet_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuToolsCreateDataSheet_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuToolsCreateDataSheet.Click
     End Sub
-    Private Sub mnuToolsCADToolsDrawSpline_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuToolsCADToolsDrawSpline_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuToolsCADToolsDrawSpline.Click
         frmCADSketchSpline.ShowDialog()
     End Sub
 
@@ -462,7 +462,7 @@ Partial Public Class Form1
             End Select
         End With
     End Function
-    Private Sub mnuFileSaveAsAssembly_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuFileSaveAsAssembly_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuFileSaveAsAssembly.Click
         With frmGearTrax
             Dim saveFormat As New SoapFormatter(Nothing, New StreamingContext(StreamingContextStates.File))
 

@@ -155,7 +155,7 @@ Partial Public Class Form1
         End With
     End Sub
 
-    Private Sub RegistrationToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub RegistrationToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RegistrationToolStripMenuItem.Click
         frmGearTrax.blnLoadingRegistrationFromMenu = True
         frmRegistration.ShowDialog()
     End Sub
@@ -302,11 +302,11 @@ Partial Public Class Form1
 
     Private Sub List1_KeyUp(ByVal sender As Object, ByVal e As KeyEventArgs) Handles List1.KeyUp
     End Sub
-    Private Sub mnuHelpCheckForUpdate_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub mnuHelpCheckForUpdate_Click(sender As System.Object, e As System.EventArgs) Handles mnuHelpCheckForUpdate.Click
         CheckForUpdateUser()
     End Sub
 
-    Private Sub CreateAnInvoluteXYFileToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub CreateAnInvoluteXYFileToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles CreateAnInvoluteXYFileToolStripMenuItem.Click
 
     End Sub
 
@@ -325,7 +325,7 @@ Partial Public Class Form1
         frmGearTrax.subCreateDXF()
     End Sub
 
-    Private Sub mnuToolsGeneralOptions_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub mnuToolsGeneralOptions_Click(sender As System.Object, e As System.EventArgs) Handles mnuToolsGeneralOptions.Click
         Retract()
         If tabGearTraxSelectedIndex <> 9 Then
             tabGearTraxLastSelectedIndex = tabGearTraxSelectedIndex
@@ -338,7 +338,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub mnuHelpLicense_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub mnuHelpLicense_Click(sender As System.Object, e As System.EventArgs) Handles mnuHelpLicense.Click
         Dim myFileName As String = Application.StartupPath & "\LicenseGTX.txt"
         If File.Exists(myFileName) Then
             Try
@@ -351,7 +351,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub mnuHelpMediaPage_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub mnuHelpMediaPage_Click(sender As System.Object, e As System.EventArgs) Handles mnuHelpMediaPage.Click
         System.Diagnostics.Process.Start("http://www.gearvendor.example/media.htm")
     End Sub
 

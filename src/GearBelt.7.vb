@@ -20,7 +20,7 @@ Partial Public Class GearBelt : Inherits HubBore
     ''' their place and runs to the neighbouring tooth, so copies rotated by one pitch join into a
     ''' rim. A pitch that matches no branch returns an empty collection.
     ''' </summary>
-    Public ReadOnly Property colToothEntitiesByLinesArcs(ByVal blnForDXF As Boolean) As Collection
+    Public Property colToothEntitiesByLinesArcs(ByVal blnForDXF As Boolean) As Collection
         Get
             Dim objLine As New LineCI
             Dim objArc As New ArcByCSECI
@@ -823,6 +823,9 @@ Partial Public Class GearBelt : Inherits HubBore
             End If
             Return colToothEntities
         End Get
+        Set(value As Collection)
+            m_colToothEntities = value
+        End Set
 
     End Property
 

@@ -16,14 +16,6 @@ Partial Public Class GearBelt
     End Enum  'Holds options for flange creation
 
 #Region "Define Sketch1 Members and Properties"
-    ''' <summary>
-    ''' Only stores the collection. The blnForDXF argument is not used by the setter.
-    ''' </summary>
-    Public WriteOnly Property colToothEntitiesByLinesArcs(blnForDXF As Boolean) As Collection
-        Set(value As Collection)
-            m_colToothEntities = value
-        End Set
-    End Property
 
     ''' <summary>
     ''' Get always builds a new collection from the current belt values and does not read

@@ -1,4 +1,4 @@
-Partial Public Class SplineExternal
+<Serializable()> Partial Public Class SplineExternal
     Inherits SplineInherit
 
 #Region "Private Variables"

@@ -1,7 +1,7 @@
 Imports System.Math
 Imports System.ComponentModel
 
-Partial Public Class Sprocket
+<Serializable()> Partial Public Class Sprocket
     Inherits HubBore
 
 

@@ -8,7 +8,7 @@ Imports System.Math
 
 #End Region
 
-Partial Public Class Spur
+<Serializable()> Partial Public Class Spur
     Inherits Materials
 
 #Region " Class Variables "

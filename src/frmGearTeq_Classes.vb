@@ -8,8 +8,6 @@ Imports System.Windows.Forms.Design
 
 #Region " AssyPosition Class"
 
-<System.Serializable(),
-TypeConverter(GetType(OrderedPropertyGrid.PropertySorter))>
 Partial Public Class AssyPosition
 
     Public Enum Balance
