@@ -31,7 +31,7 @@ Partial Public Class AssyPosition
             Dim objParent = Me.objParentAssyPosition?.objComponent
             If objParent IsNot Nothing Then
                 If TypeOf objParent Is Spur Then
-                    If Me.intMateType = AssyPosition.MateType.Gear Then
+                    If Me.intMateType = MateType.Gear Then
                         If objParent.External_Internal_Rack = Spur.ExternalInternalRack.Rack And objThis.External_Internal_Rack = Spur.ExternalInternalRack.Rack Then
                             'This instance is not an internal
                             Return 0
@@ -62,7 +62,7 @@ Partial Public Class AssyPosition
                         End If
                     Else
                         Select Me.intMateType
-                            Case AssyPosition.MateType.Bore
+                            Case MateType.Bore
                                 'This is above
                                 Return objParentAssyPosition.dblY
                             Case Else
@@ -70,48 +70,48 @@ Partial Public Class AssyPosition
                         Return objParentAssyPosition.dblY
                     End If
                 ElseIf TypeOf objParent Is Bevel Then
-                    If Me.intMateType = AssyPosition.MateType.Shaft Then
+                    If Me.intMateType = MateType.Shaft Then
                         Return objParentAssyPosition.dblY
-                    ElseIf Me.intMateType = AssyPosition.MateType.Gear Then
+                    ElseIf Me.intMateType = MateType.Gear Then
                         'This is above
                         Return objParentAssyPosition.dblY
                     Else
                         Return Me.m_dblY
                     End If
                 ElseIf TypeOf objParent Is Sprocket Then
-                    If Me.intMateType = AssyPosition.MateType.Belt_or_Chain Then
+                    If Me.intMateType = MateType.Belt_or_Chain Then
                         Return Me.dblCenterDistanceChain * Math.Sin((Me.sngMateAngle) * (Math.PI / 180)) + objParentAssyPosition.dblY
-                    ElseIf Me.intMateType = AssyPosition.MateType.Shaft Then
+                    ElseIf Me.intMateType = MateType.Shaft Then
                         Return objParentAssyPosition.dblY
                     Else
                         Return Me.m_dblY
                     End If
 
                 ElseIf TypeOf objParent Is GearBelt Then
-                    If Me.intMateType = AssyPosition.MateType.Belt_or_Chain Then
+                    If Me.intMateType = MateType.Belt_or_Chain Then
                         Return Me.dblCenterDistanceGearBelt * Math.Sin((Me.sngMateAngle) * (Math.PI / 180)) + objParentAssyPosition.dblY
                     Else
                         Return Me.m_dblY
                     End If
 
                 ElseIf TypeOf objParent Is BeltPulley Then
-                    If Me.intMateType = AssyPosition.MateType.Belt_or_Chain Then
+                    If Me.intMateType = MateType.Belt_or_Chain Then
                         Return Me.dblCenterDistanceVeeBelt * Math.Sin((Me.sngMateAngle) * (Math.PI / 180)) + objParentAssyPosition.dblY
-                    ElseIf Me.intMateType = AssyPosition.MateType.Shaft Then
+                    ElseIf Me.intMateType = MateType.Shaft Then
                         Return objParentAssyPosition.dblY
                     Else
                         Return Me.m_dblY
                     End If
 
                 ElseIf TypeOf Me.objComponent Is SplineInternal Then
-                    If Me.intMateType = AssyPosition.MateType.Shaft Then
+                    If Me.intMateType = MateType.Shaft Then
                         Return objParentAssyPosition.dblY
                     Else
                         Return Me.m_dblY
                     End If
 
                 ElseIf TypeOf Me.objComponent Is SplineExternal Then
-                    If Me.intMateType = AssyPosition.MateType.Shaft Then
+                    If Me.intMateType = MateType.Shaft Then
                         Return objParentAssyPosition.dblY
                     Else
                         Return Me.m_dblY
@@ -357,12 +357,12 @@ Partial Public Class AssyPosition
                 Dim objThis = Formulas.GetComponetFromAP(Me)
                 Dim objParentAssyPosition As AssyPosition = Me.objParentAssyPosition
                 Dim objParentComponent = Me.objComponentParent
-                If Me.intMateType = AssyPosition.MateType.Gear Then
+                If Me.intMateType = MateType.Gear Then
                     ' Part pairs not listed below fall through, and the getter then returns 0.
                     If TypeOf objParentComponent Is Spur And TypeOf objThis Is Spur Then
                         Dim objParentSpur = CType(objParentComponent, Spur)
                         Dim objThisSpur = CType(objThis, Spur)
-                        If Me.intMateType = AssyPosition.MateType.Gear Then
+                        If Me.intMateType = MateType.Gear Then
                             Dim sngThisMateAngle As Single
                             If objThisSpur.External_Internal_Rack = Spur.ExternalInternalRack.Rack Then
                                 ' Half the parent's tooth arc in radians. Example: 20 teeth gives

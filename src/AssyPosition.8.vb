@@ -137,8 +137,8 @@ Partial Public Class AssyPosition
     <Browsable(False)> Public ReadOnly Property dblMinActualToothClearance() As Double
         Get
             Dim dblActualClearanceMinimum As Double
-            Dim objMyComponent As Spline = Nothing
-            Dim objMateComponent As Spline = Nothing
+            Dim objMyComponent As SplineInherit = Nothing
+            Dim objMateComponent As SplineInherit = Nothing
             ' 999999 means there is no mate, or the mate is not the opposite spline kind. 0 means
             ' this component is neither spline type. Callers can tell these cases apart only by
             ' value.

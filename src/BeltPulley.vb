@@ -5,7 +5,7 @@ Imports System.ComponentModel
 ''' every read, with inch table values scaled by Inch. Setters that check blnLocked leave the value
 ''' unchanged while the part is locked.
 ''' </summary>
-<Serializable()> Public Class BeltPulley
+<Serializable()> Partial Public Class BeltPulley
     Inherits HubBore
 #Region "Variables"
     Private m_blnFlipBeltSide, m_blnDriving As Boolean

@@ -416,7 +416,7 @@ Partial Module CadRoutines
             ' spline.
             Dim gageTypeExt = objSplineExternal.Spline_Gages_EXT
             Select Case gageTypeExt
-                Case SplineExternal.CADCreatingGoNoGo.None
+                Case SplineExternal.CADCreatingGoNoGo.NotCreatingGoNoGo
                     SetCustomInfo(objCadPart, PreString & "ProductType", "str", "SplineExternal", 0, Action)
                 Case Else
                     SetCustomInfo(objCadPart, PreString & "ProductType", "str", objSplineExternal.Spline_Gages_EXT.ToString, 0, Action)
@@ -496,7 +496,7 @@ Partial Module CadRoutines
             ' no gage; otherwise the plug-gage kind's enum name is used.
             Dim gageTypeInt = objSplineInternal.Spline_Gages_INT
             Select Case gageTypeInt
-                Case SplineInternal.CADCreatingGoNoGo.None
+                Case SplineInternal.CADCreatingGoNoGo.NotCreatingGoNoGo
                     SetCustomInfo(objCadPart, PreString & "ProductType", "str", "SplineInternal", 0, Action)
                 Case Else
                     SetCustomInfo(objCadPart, PreString & "ProductType", "str", objSplineInternal.Spline_Gages_INT.ToString, 0, Action)

@@ -340,7 +340,7 @@ Partial Module CreateControls
 
             .Components.Add(objPlanetarySetup)
             .PropertyName = "btnCancel"
-            .UniqueName = "btnSpurPlanetCamcel"
+            .UniqueName = "btnSpurPlanetCancel"
 
         End With
 

@@ -622,7 +622,7 @@ Partial Module CreateControls
         Dim objButtonImageKC As ButtonImgKC
 
         'create in cad
-        objButtonImageKC = New ButtonImgKC()
+        objButtonImageKC = btnGearBeltCreateInCAD
         colGearBeltExpCAD.Add(objButtonImageKC)
         ' ImageList1 must hold at least seven images, or Item(6) throws
         ' ArgumentOutOfRangeException.

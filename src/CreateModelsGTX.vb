@@ -1459,7 +1459,7 @@ Module CreateModelsGTX
                                             Dim flipDirection As Boolean
                                             flipDirection = False
                                             ' Right-hand worm sets flip the mate direction.
-                                            If objWormGearSet.Direction_Gear = WormGearSet.GearDirection.Right Then
+                                            If objWormGearSet.Direction_Gear = WormGearSet.Direction.Right_Hand Then
                                                 flipDirection = True
                                             End If
                                             CadRoutines.AddCadHelicalToWormMates(objCadAssy, objSpur.intNumberOfTeeth, _

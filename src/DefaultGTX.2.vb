@@ -362,7 +362,7 @@ Partial Module DefaultGTX
                         ' The speed reducer label comes from the language options, but the other
                         ' set type uses a fixed English caption that does not change with the
                         ' language.
-                        If objCycloidalSet.Type_of_Set = Cycloid.CycloidalType.Standard_Cycloidal_Speed_Reducer Then
+                        If objCycloidalSet.Type_of_Set = CycloidalSet.TypeOfSet.Cycloidal_Parallel Then
                             lblPitchDiameterofPins.Text = objOptions.Language.Pitch_Diameter_of_Pins
                         Else
                             lblPitchDiameterofPins.Text = "Pitch Diameter of Driver:"

@@ -1096,7 +1096,7 @@ Partial Public Class Form1
 
                                 Exit Sub
 
-                            Case "Series"
+                            Case "Chain_Series"
 
 
                                 Dim Value As Sprocket.Series

@@ -285,7 +285,7 @@ Partial Public Class frmGearTrax
 
 #Region "Public Class Functions"
 
-    Private Sub frmGearTrax_Move(sender As Object, e As EventArgs)
+    Private Sub frmGearTrax_Move(sender As Object, e As EventArgs) Handles Me.Move
 
         If objOptions.Tether_Graphics_Form Then
 
@@ -317,7 +317,7 @@ Partial Public Class frmGearTrax
 
 #Region "Form Location"
 
-    Private Sub frmGearTrax_Click(sender As Object, e As EventArgs)
+    Private Sub frmGearTrax_Click(sender As Object, e As EventArgs) Handles Me.Click
 
         If objOptions.Tether_Graphics_Form Then
 
@@ -326,7 +326,7 @@ Partial Public Class frmGearTrax
         End If
 
     End Sub
-    Private Sub frmGearTrax_MinimumSizeChanged(sender As Object, e As EventArgs)
+    Private Sub frmGearTrax_MinimumSizeChanged(sender As Object, e As EventArgs) Handles Me.MinimumSizeChanged
 
         If objOptions.Tether_Graphics_Form Then
             Exit Sub

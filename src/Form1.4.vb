@@ -257,10 +257,10 @@ Partial Public Class Form1
                         Dim strPartFileName2 As String
                         Dim strAssemblyCADFileName As String
                         ' Part file names depend on the set type. With a Name_Component of "Cyc1",
-                        ' CycloidalToInternalSpur checks for "Cyc1Pins" and "Cyc1Lobes", and
+                        ' Cycloidal_Parallel checks for "Cyc1Pins" and "Cyc1Lobes", and
                         ' Dual_Cycloidal checks for "Cyc1EXT" and "Cyc1INT". Any other set type
                         ' matches neither branch, so Models_and_Assembly then creates nothing.
-                        If objCycloidalSet.Type_of_Set = CycloidalSet.TypeOfSet.CycloidalToInternalSpur Then
+                        If objCycloidalSet.Type_of_Set = CycloidalSet.TypeOfSet.Cycloidal_Parallel Then
                             If objAssemblyGearTeq.Path_Assembly = "" Then
                                 strPartFileName1 = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments) & "\" & objCycloidalSet.Name_Component & "Pins" & strPartExtension
                                 strPartFileName2 = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments) & "\" & objCycloidalSet.Name_Component & "Lobes" & strPartExtension

@@ -721,7 +721,7 @@ Partial Public Class GearBelt
             myArray(myArray.Length - 1) = CY - Cos(dx * DEG2RAD) * HK
         Next
 
-        If GB.Units = ciUnits.English Then
+        If GB.Units = ciUnits.Inches Then
             If GB.Inch = 1.0! Then
                 For dx = 0 To myArray.Length - 1 Step 2
                     ' The divisor is -25.4, so the tangential sign flips during conversion.

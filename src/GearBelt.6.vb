@@ -14,7 +14,7 @@ Partial Public Class GearBelt
     ''' </summary>
     <System.ComponentModel.Browsable(False)> Property colRevolveGearBelt() As Collection
         Get
-            Dim dblBounds() As Double = Inch
+            Dim dblBounds As Double = Inch
             Dim dblRevolveCL(,) As Double
             Dim objLine As New LineCI
             Dim objArc As New ArcByCSECI
@@ -246,7 +246,7 @@ Partial Public Class GearBelt
                 objLine.Restraint(1) = EntitiesCI.Restraints.Fixed
 
 
-            ElseIf Flange_Creation = FlangeCreation.No_Flanges Then
+            ElseIf Flange_Creation = FlangeCreation.No_Flange Then
                 ' The profile is a plain rectangle. Only points 1 and 2 feed entities, and rows 0
                 ' and 3 stay at zero.
                 ReDim dblRevolveCL(3, 1)

@@ -44,9 +44,9 @@ Partial Public Class GearBelt
             If Belt_Pitch = BeltPitch.Gates_PolyChain_GT_8mm Or Belt_Pitch = BeltPitch.Gates_PolyChain_GT_14mm Then
                 colZZZ.Add(New SplineCI)
                 objInvoluteSpline = colZZZ.Item(colZZZ.Count)
-                ' The spline takes all of its points from DoubleXY, so the tooth shape comes
+                ' The spline takes all of its points from myDB, so the tooth shape comes
                 ' entirely from that data rather than from arcs built here.
-                objInvoluteSpline.DB = Me.DoubleXY(False, False)
+                objInvoluteSpline.DB = Me.myDB(False, False)
                 objInvoluteSpline.Construction = False
                 objInvoluteSpline.Is2d = True
                 ' With the option on, the spline is marked Fixed. Otherwise it carries no
@@ -59,10 +59,10 @@ Partial Public Class GearBelt
 
                 colZZZ.Add(New ArcByCSECI)
                 objArc = colZZZ.Item(colZZZ.Count)
-                ' DoubleXY(False, False) is the same call that fed the spline. The arc ends reuse
+                ' myDB(False, False) is the same call that fed the spline. The arc ends reuse
                 ' its first value pair, with Y negated for the start, so the arc meets the
                 ' spline's data.
-                dblPointO = Me.DoubleXY(False, False)
+                dblPointO = Me.myDB(False, False)
 
                 objArc.Xs = dblPointO(0)
                 objArc.Ys = -dblPointO(1)
@@ -226,7 +226,7 @@ Partial Public Class GearBelt
                 ' for every pitch value below 10.
                 colZZZ.Add(New SplineCI)
                 objInvoluteSpline = colZZZ.Item(colZZZ.Count)
-                objInvoluteSpline.DB = Me.DoubleXY(False, False)
+                objInvoluteSpline.DB = Me.myDB(False, False)
                 objInvoluteSpline.Construction = False
                 objInvoluteSpline.Is2d = True
                 If Default1.objOptions.Constrain_Involute_Sketch = True Then
@@ -237,7 +237,7 @@ Partial Public Class GearBelt
 
                 colZZZ.Add(New ArcByCSECI)
                 objArc = colZZZ.Item(colZZZ.Count)
-                dblPointO = Me.DoubleXY(False, False)
+                dblPointO = Me.myDB(False, False)
 
                 objArc.Xs = dblPointO(0)
                 objArc.Ys = -dblPointO(1)

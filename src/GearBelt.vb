@@ -363,7 +363,7 @@ Partial Public Class GearBelt
                 Else
                     intCount = CShort(intNumberOfTeeth)
                 End If
-            ElseIf Teeth_To_Pattern = TeethToPattern.All_Teeth Then
+            ElseIf Teeth_To_Pattern = TeethToPattern.Maximum Then
                 intCount = CShort(intNumberOfTeeth)
             Else
                 intCount = 0

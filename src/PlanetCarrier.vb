@@ -3,7 +3,7 @@
 ''' sketch outlines and preview are built from the assembly's planet count, planet angles and centre
 ''' distance.
 ''' </summary>
-<Serializable()> Public Class PlanetCarrier
+<Serializable()> Partial Public Class PlanetCarrier
     Inherits Mating
     Private m_intNumberOfPlanets As Integer = 3
     Private m_dblOrbitRadius As Double = 0

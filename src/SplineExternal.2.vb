@@ -29,7 +29,7 @@ Partial Public Class SplineExternal
             ' overwritten on the next read.
             Select Case Standard
 
-                Case InternationalStandard.ANSI_B92_1_1970_R1993
+                Case InternationalStandard.ANSI_Diametral_B92_1_1996
                     If Tolerance_Class <> enumTolerance_Class.No_Class Then
                         Dim Allowance As Double
 
@@ -164,7 +164,7 @@ Partial Public Class SplineExternal
             If blnUseAutoPin = True Or m_dblPinDiameter = 0 Then
 
                 Select Case Standard
-                    Case InternationalStandard.ANSI_B92_1_1970_R1993
+                    Case InternationalStandard.ANSI_Diametral_B92_1_1996
                         ' Pin diameter 1.92 / P, scaled by Inch. For example P = 24 gives 0.08.
                         Return (1.92 / dblDiametralPitch) * Inch 'Calculates the pin diameter
                     Case InternationalStandard.ANSI_Module_B92_2M_1980_R1989

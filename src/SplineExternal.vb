@@ -248,7 +248,7 @@
             Else
                 ' With no tolerance class, the user entered addendum is kept for SAE, ANSI and
                 ' JIS.
-                If Tolerance_Class = enumTolerance_Class.None Then
+                If Tolerance_Class = enumTolerance_Class.No_Class Then
                     Return m_dblAddendum
                 End If
 
@@ -842,11 +842,11 @@
                     ' actual thickness.
                     m_dblMinEffectiveToothThickness = dblMinActualToothThickness + Me.Item(Me.intClassToleranceJIS)
                 Else
-                    If Tolerance_Class = enumTolerance_Class.None Then
+                    If Tolerance_Class = enumTolerance_Class.No_Class Then
                         'the user defined value is used when no class has been asked for
                         Return m_dblMinEffectiveToothThickness
                     End If
-                    If Standard = InternationalStandard.SAE Then
+                    If Standard = InternationalStandard.SAE OrElse Standard = InternationalStandard.ANSI_Diametral_B92_1_1996 Then
                         m_dblMinEffectiveToothThickness = dblMaxEffectiveToothThickness - dblMachineToleranceANSI(intClassANSI)
                     ElseIf Standard = InternationalStandard.ANSI_Module_B92_2M_1980_R1989 Then
                         Dim dblToothThicknessReduction As Double
@@ -894,12 +894,12 @@
                     ' reduction.
                     m_dblMaxEffectiveToothThickness = Math.PI / 2 * dblModule * (Inch / 25.4)
                 Else
-                    If Tolerance_Class = enumTolerance_Class.None Then
+                    If Tolerance_Class = enumTolerance_Class.No_Class Then
                         'the user defined value is used when no class has been asked for
                         Return m_dblMaxEffectiveToothThickness
                     End If
                     'This class is in inch units always
-                    If Standard = InternationalStandard.SAE Then
+                    If Standard = InternationalStandard.SAE OrElse Standard = InternationalStandard.ANSI_Diametral_B92_1_1996 Then
                         Select Case dblPressureAngle
                             Case Is <= 30.01
                                 'AGMA D6-03, equation 18
@@ -942,8 +942,8 @@
             'module 1 mm. For all other modules the value from the table must be
             'multiplied with the module used.
 
-            If Standard = InternationalStandard.SAE Then
-                If Tolerance_Class <> enumTolerance_Class.None Then
+            If Standard = InternationalStandard.SAE OrElse Standard = InternationalStandard.ANSI_Diametral_B92_1_1996 Then
+                If Tolerance_Class <> enumTolerance_Class.No_Class Then
                     Dim dblMaxToothThickness As Double
                     'find max tooth thickness
 
@@ -969,7 +969,7 @@
                 End If
 
             ElseIf Standard = InternationalStandard.ANSI_Module_B92_2M_1980_R1989 Then
-                If Tolerance_Class <> enumTolerance_Class.None Then
+                If Tolerance_Class <> enumTolerance_Class.No_Class Then
                     'Apply the tooth thickness reduction value
                     'Convert to English units
                     Dim dblTotalTolerance As Double = (dblTotalToleranceModule(intClassANSI) * 0.001) - (GetToothThicknessReductionModule(dblPitchDiameter * 25.4 / Inch, intClassFitANSI))
@@ -993,7 +993,7 @@
                     m_dblMinActualToothThickness = (dblMaxEffectiveToothThickness - ((dblTotalToleranceModule(intClassToleranceJIS) * 0.001) + dblToothThicknessReduction) * (Inch / 25.4))
                 End If
             ElseIf Standard = InternationalStandard.SAE Then
-                If Tolerance_Class <> enumTolerance_Class.None Then
+                If Tolerance_Class <> enumTolerance_Class.No_Class Then
                     If intNumberOfTeeth = 16 Then
                         m_dblMinActualToothThickness = m_dblMaxActualToothThickness - 0.003
                     ElseIf dblDiameterNominalSAE >= 2 Then
@@ -1018,7 +1018,7 @@
             ElseIf Standard = InternationalStandard.SAE Then
                 Return m_dblMinActualToothThickness
             Else
-                If Tolerance_Class = enumTolerance_Class.None Then
+                If Tolerance_Class = enumTolerance_Class.No_Class Then
                     Return m_dblMinActualToothThickness
                 End If
                 If Standard = InternationalStandard.SAE OrElse Standard = InternationalStandard.ANSI_Module_B92_2M_1980_R1989 Then

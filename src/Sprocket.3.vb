@@ -567,7 +567,7 @@ Partial Public Class Sprocket
     Public ReadOnly Property intTeethToPattern As Int16
         Get
 
-            ' First_10 caps the count at 10, or at the tooth count if that is smaller. All gives
+            ' First_10 caps the count at 10, or at the tooth count if that is smaller. Maximum gives
             ' every tooth. Any other setting gives 0.
             If Me.Teeth_To_Pattern = TeethToPattern.First_10 Then
                 If Me.intNumberofTeeth > 10 Then
@@ -575,7 +575,7 @@ Partial Public Class Sprocket
                 Else
                     intTeethToPattern = Me.intNumberofTeeth
                 End If
-            ElseIf Me.Teeth_To_Pattern = TeethToPattern.All Then
+            ElseIf Me.Teeth_To_Pattern = TeethToPattern.Maximum Then
                 intTeethToPattern = Me.intNumberofTeeth
             Else
                 intTeethToPattern = 0

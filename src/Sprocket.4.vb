@@ -404,8 +404,8 @@ Partial Public Class Sprocket
             ' Each strand is offset by one series pitch along X. StartPlus keeps the last strand's
             ' offset after the loop, and the centre line depends on it.
             For i = 0 To intNumberOfStrands - 1
-                SerWidth = Pitch(intSeries)
-                StartPlus = Pitch(intSeries) * i
+                SerWidth = K(intSeries)
+                StartPlus = K(intSeries) * i
                 'Draw line for flange width
                 If i = 0 Then
                     ' Only the first strand's outer side reaches the axis; the inner strands start
@@ -544,7 +544,7 @@ Partial Public Class Sprocket
                     myLine = CType(colRevolveEntities.Item(colRevolveEntities.Count), LineCI)
                     myLine.Xs = -SiWidth + dblSprocketWidth + StartPlus
                     myLine.Ys = MHD / 2
-                    myLine.Xe = -SiWidth + Pitch(intSeries) + StartPlus
+                    myLine.Xe = -SiWidth + K(intSeries) + StartPlus
                     myLine.Ye = MHD / 2
                     myLine.Restraint(0) = EntitiesCI.Restraints.Horizontal
 

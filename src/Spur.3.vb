@@ -99,7 +99,7 @@ Partial Public Class Spur
                         RackHelix.IsCut = True
                         ' Both hands keep Reversed = True; a left-hand rack also flips the plane
                         ' and turns counterclockwise.
-                        If Helix_Direction = HelixDirection.Right Then
+                        If Helix_Direction = HelixDirection.Right_Hand Then
                             RackHelix.Reversed = True
                             RackHelix.FlipPlaneDirection = False
                             RackHelix.Clockwise = True
@@ -161,7 +161,7 @@ Partial Public Class Spur
                                 .CutName = "ToothCut" & strName
                                 ' For helical gears only Clockwise changes with the hand; the
                                 ' plane is never flipped.
-                                If Helix_Direction = HelixDirection.Right Then
+                                If Helix_Direction = HelixDirection.Right_Hand Then
                                     .Reversed = True
                                     .FlipPlaneDirection = False
                                     .Clockwise = True

@@ -19,7 +19,7 @@ Partial Public Class frmCadEditModelsGTX
         myBevelEdit02.Recalculate = True
 
     End Sub
-    Private Sub btnSpurLink_Click(sender As Object, e As EventArgs)
+    Private Sub btnSpurLink_Click(sender As Object, e As EventArgs) Handles btnSpurLink.Click
         LinkToCAD()
 
     End Sub

@@ -171,13 +171,13 @@ Public Class frmCreateModels
                 sName = objW.strName & "_worm"
                 ' A worm set stands for up to two files, name_worm and name_wheel, chosen by
                 ' Create_Worm_and_or_Wheel. Each chosen half is checked and listed on its own.
-                If objW.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Both Or _
+                If objW.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Both_models_only Or _
                 objW.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Worm_Only Then
                     blnExists = DetermineIfFileExists(strFilePath & sName & strPartExtension)
                     strMessageE = "The following component will be created but not saved to a CAD file:" & vbCrLf & _
                     strFilePath & sName & strPartExtension
                 End If
-                If objW.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Both Or _
+                If objW.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Both_models_only Or _
                 objW.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Wheel_Only Then
                     sName = objW.strName & "_wheel"
                     blnExists = DetermineIfFileExists(strFilePath & sName & strPartExtension)
@@ -207,7 +207,7 @@ Public Class frmCreateModels
                 If TypeOf (objC) Is WormGearSet Then
                     objW = objC
                     strBackupFile = objW.strName & "_worm"
-                    If objW.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Both Or _
+                    If objW.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Both_models_only Or _
                     objW.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Worm_Only Then
                         blnExists = DetermineIfFileExists(strFilePath & strBackupFile & strPartExtension)
                         If blnExists = True Then
@@ -226,7 +226,7 @@ Public Class frmCreateModels
                             End If
                         End If
                     End If
-                    If objW.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Both Or _
+                    If objW.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Both_models_only Or _
                     objW.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Wheel_Only Then
                         strBackupFile = objW.strName & "_wheel"
                         blnExists = DetermineIfFileExists(strFilePath & strBackupFile & strPartExtension)
@@ -287,7 +287,7 @@ Public Class frmCreateModels
                         If TypeOf (objC) Is WormGearSet Then
                             objW = objC
                             strSketchName = objW.strName & "_worm"
-                            If objW.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Both Or _
+                            If objW.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Both_models_only Or _
                             objW.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Worm_Only Then
                                 blnExists = DetermineIfFileExists(strFilePath & strSketchName & strPartExtension)
                                 If blnExists Then
@@ -306,7 +306,7 @@ Public Class frmCreateModels
                                     End If
                                 End If
                             End If
-                            If objW.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Both Or _
+                            If objW.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Both_models_only Or _
                             objW.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Wheel_Only Then
                                 strSketchName = objW.strName & "_wheel"
                                 blnExists = DetermineIfFileExists(strFilePath & strSketchName & strPartExtension)
@@ -359,8 +359,8 @@ Public Class frmCreateModels
                         If TypeOf (objC) Is WormGearSet Then
                             objW = objC
                             strBackupFile = objW.strName & "_worm"
-                            If objW.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Both Or objW.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Worm_Only Then
-                                If objW.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Both Or objW.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Worm_Only Then
+                            If objW.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Both_models_only Or objW.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Worm_Only Then
+                                If objW.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Both_models_only Or objW.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Worm_Only Then
                                     blnExists = DetermineIfFileExists(strFilePath & strBackupFile & strPartExtension)
                                     If blnExists = True Then
                                         If strMessageE = "" Then
@@ -378,7 +378,7 @@ Public Class frmCreateModels
                                         End If
                                     End If
                                 End If
-                                If objW.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Both Or objW.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Wheel_Only Then
+                                If objW.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Both_models_only Or objW.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Wheel_Only Then
                                     strBackupFile = objW.strName & "_wheel"
                                     blnExists = DetermineIfFileExists(strFilePath & strBackupFile & strPartExtension)
                                     If blnExists = True Then
@@ -733,12 +733,12 @@ Public Class frmCreateModels
                                 If TypeOf (objComp) Is WormGearSet Then
                                     objCT = objComp
                                     strPartFile = objCT.strName
-                                    If objCT.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Both Or _
+                                    If objCT.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Both_models_only Or _
                                     objCT.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Wheel_Only Then
                                         strPartFile = strPartFile & "_wheel"
                                         blnReturnWt = DetermineIfFileExists(strOtherFile & strPartFile & strPartExtension)
                                     End If
-                                    If objCT.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Both Or _
+                                    If objCT.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Both_models_only Or _
                                     objCT.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Worm_Only Then
                                         strPartFile = objCT.strName
                                         strPartFile = strPartFile & "_worm"
@@ -782,7 +782,7 @@ Public Class frmCreateModels
                                         objWT = objComp
                                         strFiles = strOtherFile & objComp.strName & "_wheel" & strPartExtension
                                         If S = 1 Then
-                                            If objWT.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Both Or _
+                                            If objWT.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Both_models_only Or _
                                             objWT.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Wheel_Only Then
                                                 ' A failed build stops the whole run with the dialog
                                                 ' open. Part files already written stay on disk.
@@ -793,7 +793,7 @@ Public Class frmCreateModels
                                                 End If
                                             End If
                                         ElseIf S = 2 Then
-                                            If objWT.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Both Or _
+                                            If objWT.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Both_models_only Or _
                                             objWT.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Worm_Only Then
                                                 strFiles = strOtherFile & objComp.strName & "_worm" & strPartExtension
                                                 If CadRoutines.CreatePartInCad(objComp, objAP, strFiles, 2) = False Then
@@ -841,7 +841,7 @@ Public Class frmCreateModels
                                 objGearTeq.blnCreatingModel = True
                                 If TypeOf (objComp) Is WormGearSet Then
                                     objWT = objComp
-                                    If objWT.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Both Or _
+                                    If objWT.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Both_models_only Or _
                                     objWT.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Wheel_Only Then
                                         strFiles = strOtherFile & objComp.strName & "_wheel" & strPartExtension
                                         If objWT.Wheel_Cut_Method = WormGearSet.CutMethod.Cavity Then
@@ -854,7 +854,7 @@ Public Class frmCreateModels
                                             End If
                                         End If
                                     End If
-                                    If objWT.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Both Or _
+                                    If objWT.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Both_models_only Or _
                                     objWT.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Worm_Only Then
                                         strFiles = strOtherFile & objComp.strName & "_worm" & strPartExtension
                                         If CadRoutines.CreatePartInCad(objComp, objAP, strFiles, 2) = False Then
@@ -1078,7 +1078,7 @@ Public Class frmCreateModels
                             txtMessage.Text = "Adding " & strFiles & " to assembly. "
                             StatusStrip1.Refresh()
                             objWT = objComp
-                            If objWT.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Both _
+                            If objWT.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Both_models_only _
                             Or objWT.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Wheel_Only Then
                                 ' The wheel is inserted at the position's compensation angle and
                                 ' the worm at angle 0.
@@ -1092,7 +1092,7 @@ Public Class frmCreateModels
                             strFiles = strOtherFile & objComp.strName & "_worm" & strPartExtension
                             txtMessage.Text = "Adding " & strFiles & " to assembly. "
                             StatusStrip1.Refresh()
-                            If objWT.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Both _
+                            If objWT.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Both_models_only _
                             Or objWT.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Worm_Only Then
                                 vData1 = CadRoutines.AddComponentToAssembly(objCad, objCadAssy, strFiles, "Default", objAssyPos.dblX * sngCADScale, -objAssyPos.dblY * sngCADScale, -objAssyPos.dblZ * sngCADScale, 0, "Z"c)
                                 If vData1 Is Nothing Then
@@ -1615,7 +1615,7 @@ Public Class frmCreateModels
                                             Case 10
                                                 sngWormStartAngle = 0 * Math.PI / 180
                                         End Select
-                                        If objWT.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Both Then
+                                        If objWT.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Both_models_only Then
                                             CadRoutines.AddCadWormsMates(objCadAssy, objWT.intNumberOfTeeth, objWT.intThreads, objWT.Direction_Gear, objWT.dblCenterDistance * sngCADScale, sngWormStartAngle, objComp.strName & "_wheel-1@" & strAssyFile, objComp.strName & "_worm-1@" & strAssyFile)
                                         End If
                                     ElseIf TypeOf (objComp) Is ACMEScrewThreadSet Then
@@ -1723,7 +1723,7 @@ Public Class frmCreateModels
         If TypeOf (objC) Is WormGearSet Then
             Dim objW As WormGearSet
             objW = objC
-            If objW.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Both _
+            If objW.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Both_models_only _
             Or objW.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Wheel_Only Then
                 If objW.Wheel_Cut_Method = WormGearSet.CutMethod.Cavity Then
                     strSketchName = System.Windows.Forms.Application.StartupPath & "\~$WormWheel" & strPartExtension
@@ -1742,7 +1742,7 @@ Public Class frmCreateModels
                     End If
                 End If
             End If
-            If objW.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Both _
+            If objW.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Both_models_only _
              Or objW.Create_Worm_and_or_Wheel = WormGearSet.CreateWormWheel.Worm_Only Then
                 If CadRoutines.CreatePartInCad(objC, myAP, "", 2) = False Then
                     MessageBox.Show(objC.strName & " was not created or saved in CAD.", "GearTrax", MessageBoxButtons.OK)

@@ -511,7 +511,7 @@ Partial Public Class frmGearTrax
             DrawSketchDXF(WormSetTeq.PartCADGear(objtempAP).SketchRevolveBase.SketchCI)
         ElseIf TypeOf objActiveComponent Is BeltPulley Then
             Dim Result3 As BeltPulley = objGear
-            Dim Result4 As PartCAD = Result3.PartCAD(objtempAP, False)
+            Dim Result4 As PartFeaturesALL = Result3.PartCAD(objtempAP, False)
             DrawSketchDXF(Result3.PartCAD(objtempAP, False).SketchRevolveBase.SketchCI)
         ElseIf TypeOf objActiveComponent Is Elliptical Then
             CreateInvoluteXYFile(FileType.DXF)

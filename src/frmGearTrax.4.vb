@@ -270,7 +270,7 @@ Partial Public Class frmGearTrax
                ' from centre to end point, for example centre (0,0) and end (3,4) give R = 5.
                ' Other entity types are skipped.
                If blRack = True Then
-                  Dim colX As Collection = CType(myType, Spur).PartCAD(myAP).SketchExtrudeTooth.SketchCI.Entities
+                  Dim colX As Collection = CType(myType, Spur).PartCAD(myAP, True).SketchExtrudeTooth.SketchCI.Entities
                   Dim e As Object
                   For Each e In colX
                      If TypeOf e Is LineCI Then

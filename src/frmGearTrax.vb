@@ -9,7 +9,7 @@ Partial Public Class frmGearTrax
     ''' position by component type, under the current tab's origin, view angles and cI. All geometry
     ''' is drawn in inches on the page.
     ''' </summary>
-    Private Sub picScreen_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub picScreen_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles picScreen.Paint
         Dim x3 As Single, y3 As Single, intZ As Single, r As Single, XR As Single, YR As Single
         Dim FirstX As Single, FirstY As Single, EndX As Single, EndY As Single, PointX As Single, PointY As Single
         Dim LastX As Single, LastY As Single, lastx3 As Single, lasty3 As Single
@@ -768,10 +768,10 @@ Partial Public Class frmGearTrax
                     End If
                     If TypeOf colGT Is Sprocket Then
                         With CType(colGT, Sprocket)
-                            ' Chain number ranges: ANSI_MN or 1 to 28 use the ANSI profile,
+                            ' Chain number ranges: special geometry or 1 to 28 use the ANSI profile,
                             ' anything else below 45 uses ASME, 45 to 66 use DIN, and 67 to 83 use
                             ' the B92 routine. Above 83 only the hub is drawn.
-                            If .Chain_Number = Sprocket.eChainNumber.ANSI_MN Then
+                            If .Chain_Number = Sprocket.ChainNumber.Special_geometry_ASA Then
                                 Sprocket.RevolveSprocketANSI(colGT, objAssyPosition, 999, g, myPen6, sngEW(Indx), sngNS(Indx), objAssyPosition.sngMateCompensateAngle, cI(Indx))
                             ElseIf .Chain_Number > 0 And .Chain_Number <= 28 Then
                                 Sprocket.RevolveSprocketANSI(colGT, objAssyPosition, 999, g, myPen6, sngEW(Indx), sngNS(Indx), objAssyPosition.sngMateCompensateAngle, cI(Indx))

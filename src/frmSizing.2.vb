@@ -268,7 +268,7 @@ Partial Public Class frmSizing
         End Get
     End Property
 
-    Private Sub txtRPMp_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txtRPMp_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtRPMp.KeyPress
         ' Enter is handled as if the box had lost focus. Setting Handled keeps the keystroke from
         ' reaching the text box.
         If e.KeyChar = ChrW(Keys.Enter) Then

@@ -1,18 +1,18 @@
 Partial Public Class frmSizing
     Inherits System.Windows.Forms.Form
 
-    Private Sub txtRPMp_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txtRPMp_LostFocus(sender As Object, e As System.EventArgs) Handles txtRPMp.LostFocus
         ' sender is typed Object, so Text is late bound and the string is converted on assignment
         ' to RPM.
         objAPSpurGear1.RPM = sender.Text
         UpdateTextBoxes()
     End Sub
 
-    Private Sub txtRPMp_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtRPMp_TextChanged(sender As Object, e As EventArgs) Handles txtRPMp.TextChanged
 
     End Sub
 
-    Private Sub btnRefresh_Click(sender As Object, e As EventArgs)
+    Private Sub btnRefresh_Click(sender As Object, e As EventArgs) Handles btnRefresh.Click
         ' Both sizings are recalculated before the drawing and the boxes are refreshed, so each
         ' shows current results.
         objSpurSizingp.Recalculate()
@@ -21,7 +21,7 @@ Partial Public Class frmSizing
         UpdateTextBoxes()
     End Sub
 
-    Private Sub txtSafePSIp_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtSafePSIp_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtSafePSIp.KeyPress
         ' Enter commits the entry at once by running the LostFocus handler. Setting Handled stops
         ' the text box from processing the key itself.
         If e.KeyChar = ChrW(Keys.Enter) Then
@@ -30,25 +30,25 @@ Partial Public Class frmSizing
         End If
     End Sub
 
-    Private Sub txtSafePSIp_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txtSafePSIp_LostFocus(sender As Object, e As System.EventArgs) Handles txtSafePSIp.LostFocus
         ' The pinion's safe bending strength is assigned straight from the box text, with no range
         ' check here.
         objSpurSizingp.myS.Safe_Bending_Strength_PSI = sender.Text
         UpdateTextBoxes()
     End Sub
 
-    Private Sub txtSafePSIp_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtSafePSIp_TextChanged(sender As Object, e As EventArgs) Handles txtSafePSIp.TextChanged
 
     End Sub
 
-    Private Sub txtSafePSIg_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtSafePSIg_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtSafePSIg.KeyPress
         If e.KeyChar = ChrW(Keys.Enter) Then
             Me.txtSafePSIg_LostFocus(sender, e)
             e.Handled = True
         End If
     End Sub
 
-    Private Sub txtSafePSIg_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txtSafePSIg_LostFocus(sender As Object, e As System.EventArgs) Handles txtSafePSIg.LostFocus
         ' The gear's safe bending strength is assigned straight from the box text, with no range
         ' check here.
         objSpurSizingg.myS.Safe_Bending_Strength_PSI = sender.Text
@@ -56,18 +56,18 @@ Partial Public Class frmSizing
 
     End Sub
 
-    Private Sub txtSafePSIg_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtSafePSIg_TextChanged(sender As Object, e As EventArgs) Handles txtSafePSIg.TextChanged
 
     End Sub
 
-    Private Sub txtW_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtW_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtW.KeyPress
         If e.KeyChar = ChrW(Keys.Enter) Then
             Me.txtW_LostFocus(sender, e)
             e.Handled = True
         End If
     End Sub
 
-    Private Sub txtW_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txtW_LostFocus(sender As Object, e As System.EventArgs) Handles txtW.LostFocus
         ' One tooth load drives both pinion and gear sizing.
         objSpurSizingp.ToothLoad = sender.Text
         objSpurSizingg.ToothLoad = sender.Text
@@ -75,27 +75,27 @@ Partial Public Class frmSizing
 
     End Sub
 
-    Private Sub txtW_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtW_TextChanged(sender As Object, e As EventArgs) Handles txtW.TextChanged
 
     End Sub
 
-    Private Sub txtTorquep_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtTorquep_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtTorquep.KeyPress
         If e.KeyChar = ChrW(Keys.Enter) Then
             Me.txtTorquep_LostFocus(sender, e)
             e.Handled = True
         End If
     End Sub
 
-    Private Sub txtTorquep_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txtTorquep_LostFocus(sender As Object, e As System.EventArgs) Handles txtTorquep.LostFocus
         UpdateTextBoxes()
 
     End Sub
 
-    Private Sub txtTorquep_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtTorquep_TextChanged(sender As Object, e As EventArgs) Handles txtTorquep.TextChanged
 
     End Sub
 
-    Private Sub txtHPp_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtHPp_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtHPp.KeyPress
         If e.KeyChar = ChrW(Keys.Enter) Then
             Me.txtHPp_LostFocus(sender, e)
             e.Handled = True
@@ -103,23 +103,23 @@ Partial Public Class frmSizing
         End If
     End Sub
 
-    Private Sub txtHPp_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txtHPp_LostFocus(sender As Object, e As System.EventArgs) Handles txtHPp.LostFocus
         ' Horsepower is set on the pinion sizing only.
         objSpurSizingp.HorsePower = sender.Text
         UpdateTextBoxes()
 
     End Sub
 
-    Private Sub txtHPp_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtHPp_TextChanged(sender As Object, e As EventArgs) Handles txtHPp.TextChanged
 
     End Sub
 
-    Private Sub cboLoadingType_MouseWheel(sender As Object, e As MouseEventArgs)
+    Private Sub cboLoadingType_MouseWheel(sender As Object, e As MouseEventArgs) Handles cboLoadingType.MouseWheel
         ' Wheel input over the combo is also passed to the form's own OnMouseWheel.
         Me.OnMouseWheel(e)
     End Sub
 
-    Private Sub cboLoadingType_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cboLoadingType_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboLoadingType.SelectedIndexChanged
 
         With Me
             ' The combo text must match a LoadingType member name exactly, or Enum.Parse throws.
@@ -139,7 +139,7 @@ Partial Public Class frmSizing
     End Sub
 
 
-    Private Sub btnClipboard_Click(sender As Object, e As EventArgs)
+    Private Sub btnClipboard_Click(sender As Object, e As EventArgs) Handles btnClipboard.Click
 
         Me.CaptureForm1()
         System.Windows.Forms.Clipboard.SetDataObject(m_Image)
@@ -181,11 +181,11 @@ Partial Public Class frmSizing
 
     End Sub
 
-    Private Sub btnClose_Click(sender As Object, e As EventArgs)
+    Private Sub btnClose_Click(sender As Object, e As EventArgs) Handles btnClose.Click
         Me.Close()
     End Sub
 
-    Private Sub txtKo_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtKo_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtKo.KeyPress
         If e.KeyChar = ChrW(Keys.Enter) Then
             Me.txtKo_LostFocus(sender, e)
             e.Handled = True
@@ -193,7 +193,7 @@ Partial Public Class frmSizing
         End If
     End Sub
 
-    Private Sub txtKo_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txtKo_LostFocus(sender As Object, e As System.EventArgs) Handles txtKo.LostFocus
 
         Dim dblValue As Double
         Dim strTemp As String
@@ -220,18 +220,18 @@ Partial Public Class frmSizing
 
     End Sub
 
-    Private Sub txtKo_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtKo_TextChanged(sender As Object, e As EventArgs) Handles txtKo.TextChanged
 
     End Sub
 
-    Private Sub txtKv_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtKv_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtKv.KeyPress
         If e.KeyChar = ChrW(Keys.Enter) Then
             Me.txtKv_LostFocus(sender, e)
             e.Handled = True
         End If
     End Sub
 
-    Private Sub txtKv_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txtKv_LostFocus(sender As Object, e As System.EventArgs) Handles txtKv.LostFocus
 
         Dim dblValue As Double
         Dim strTemp As String
@@ -253,18 +253,18 @@ Partial Public Class frmSizing
 
     End Sub
 
-    Private Sub txtKv_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtKv_TextChanged(sender As Object, e As EventArgs) Handles txtKv.TextChanged
 
     End Sub
 
-    Private Sub txtKs_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtKs_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtKs.KeyPress
         If e.KeyChar = ChrW(Keys.Enter) Then
             Me.txtKs_LostFocus(sender, e)
             e.Handled = True
         End If
     End Sub
 
-    Private Sub txtKs_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txtKs_LostFocus(sender As Object, e As System.EventArgs) Handles txtKs.LostFocus
 
         Dim dblValue As Double
         Dim strTemp As String
@@ -285,18 +285,18 @@ Partial Public Class frmSizing
         UpdateTextBoxes()
     End Sub
 
-    Private Sub txtKs_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtKs_TextChanged(sender As Object, e As EventArgs) Handles txtKs.TextChanged
 
     End Sub
 
-    Private Sub txtZN_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtZN_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtZN.KeyPress
         If e.KeyChar = ChrW(Keys.Enter) Then
             Me.txtZN_LostFocus(sender, e)
             e.Handled = True
         End If
     End Sub
 
-    Private Sub txtZN_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txtZN_LostFocus(sender As Object, e As System.EventArgs) Handles txtZN.LostFocus
 
         Dim dblValue As Double
         Dim strTemp As String
@@ -317,18 +317,18 @@ Partial Public Class frmSizing
         UpdateTextBoxes()
     End Sub
 
-    Private Sub txtZN_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtZN_TextChanged(sender As Object, e As EventArgs) Handles txtZN.TextChanged
 
     End Sub
 
-    Private Sub txtCH_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtCH_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtCH.KeyPress
         If e.KeyChar = ChrW(Keys.Enter) Then
             Me.txtCH_LostFocus(sender, e)
             e.Handled = True
         End If
     End Sub
 
-    Private Sub txtCH_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txtCH_LostFocus(sender As Object, e As System.EventArgs) Handles txtCH.LostFocus
 
         Dim dblValue As Double
         Dim strTemp As String
@@ -349,18 +349,18 @@ Partial Public Class frmSizing
         UpdateTextBoxes()
     End Sub
 
-    Private Sub txtCH_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtCH_TextChanged(sender As Object, e As EventArgs) Handles txtCH.TextChanged
 
     End Sub
 
-    Private Sub txtSH_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtSH_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtSH.KeyPress
         If e.KeyChar = ChrW(Keys.Enter) Then
             Me.txtSH_LostFocus(sender, e)
             e.Handled = True
         End If
     End Sub
 
-    Private Sub txtSH_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txtSH_LostFocus(sender As Object, e As System.EventArgs) Handles txtSH.LostFocus
 
         Dim dblValue As Double
         Dim strTemp As String
@@ -381,18 +381,18 @@ Partial Public Class frmSizing
         UpdateTextBoxes()
     End Sub
 
-    Private Sub txtSH_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtSH_TextChanged(sender As Object, e As EventArgs) Handles txtSH.TextChanged
 
     End Sub
 
-    Private Sub txtKT_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtKT_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtKT.KeyPress
         If e.KeyChar = ChrW(Keys.Enter) Then
             Me.txtKT_LostFocus(sender, e)
             e.Handled = True
         End If
     End Sub
 
-    Private Sub txtKT_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txtKT_LostFocus(sender As Object, e As System.EventArgs) Handles txtKT.LostFocus
 
         Dim dblValue As Double
         Dim strTemp As String
@@ -413,18 +413,18 @@ Partial Public Class frmSizing
         UpdateTextBoxes()
     End Sub
 
-    Private Sub txtKT_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtKT_TextChanged(sender As Object, e As EventArgs) Handles txtKT.TextChanged
 
     End Sub
 
-    Private Sub txtKR_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtKR_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtKR.KeyPress
         If e.KeyChar = ChrW(Keys.Enter) Then
             Me.txtKR_LostFocus(sender, e)
             e.Handled = True
         End If
     End Sub
 
-    Private Sub txtKR_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txtKR_LostFocus(sender As Object, e As System.EventArgs) Handles txtKR.LostFocus
 
         Dim dblValue As Double
         Dim strTemp As String
@@ -445,7 +445,7 @@ Partial Public Class frmSizing
         UpdateTextBoxes()
     End Sub
 
-    Private Sub txtKR_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtKR_TextChanged(sender As Object, e As EventArgs) Handles txtKR.TextChanged
 
     End Sub
 
@@ -488,14 +488,14 @@ Partial Public Class frmSizing
 
     End Sub
 
-    Private Sub txtug_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtug_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtug.KeyPress
         If e.KeyChar = ChrW(Keys.Enter) Then
             Me.txtug_LostFocus(sender, e)
             e.Handled = True
         End If
     End Sub
 
-    Private Sub txtug_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txtug_LostFocus(sender As Object, e As System.EventArgs) Handles txtug.LostFocus
 
         Dim sngValue As Single
         Dim strTemp As String
@@ -518,18 +518,18 @@ Partial Public Class frmSizing
 
     End Sub
 
-    Private Sub txtug_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtug_TextChanged(sender As Object, e As EventArgs) Handles txtug.TextChanged
 
     End Sub
 
-    Private Sub txtEp_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtEp_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtEp.KeyPress
         If e.KeyChar = ChrW(Keys.Enter) Then
             Me.txtEp_LostFocus(sender, e)
             e.Handled = True
         End If
     End Sub
 
-    Private Sub txtEp_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txtEp_LostFocus(sender As Object, e As System.EventArgs) Handles txtEp.LostFocus
 
         Dim sngValue As Single
         Dim strTemp As String
@@ -553,18 +553,18 @@ Partial Public Class frmSizing
 
     End Sub
 
-    Private Sub txtEp_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtEp_TextChanged(sender As Object, e As EventArgs) Handles txtEp.TextChanged
 
     End Sub
 
-    Private Sub txtEg_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtEg_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtEg.KeyPress
         If e.KeyChar = ChrW(Keys.Enter) Then
             Me.txtEg_LostFocus(sender, e)
             e.Handled = True
         End If
     End Sub
 
-    Private Sub txtEg_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txtEg_LostFocus(sender As Object, e As System.EventArgs) Handles txtEg.LostFocus
 
         Dim sngValue As Single
         Dim strTemp As String
@@ -587,24 +587,24 @@ Partial Public Class frmSizing
 
     End Sub
 
-    Private Sub txtEg_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtEg_TextChanged(sender As Object, e As EventArgs) Handles txtEg.TextChanged
 
     End Sub
 
 
 
-    Private Sub txtI_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtI_TextChanged(sender As Object, e As EventArgs) Handles txtI.TextChanged
 
     End Sub
 
-    Private Sub txtPSIAllowable_sac_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtPSIAllowable_sac_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtPSIAllowable_sac.KeyPress
         If e.KeyChar = ChrW(Keys.Enter) Then
             Me.txtPSIAllowable_sac_LostFocus(sender, e)
             e.Handled = True
         End If
     End Sub
 
-    Private Sub txtPSIAllowable_sac_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txtPSIAllowable_sac_LostFocus(sender As Object, e As System.EventArgs) Handles txtPSIAllowable_sac.LostFocus
 
         Dim sngValue As Single
         Dim strTemp As String
@@ -730,7 +730,7 @@ Partial Public Class frmSizing
         End If
     End Sub
 
-    Private Sub txtLoadPAp_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtLoadPAp_TextChanged(sender As Object, e As EventArgs) Handles txtLoadPAp.TextChanged
 
     End Sub
 

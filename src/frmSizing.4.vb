@@ -703,11 +703,9 @@ Partial Public Class frmSizing
             Dim r As Double
             sFileOutput = ""
             If DefaultGTX.objSpurAssy.strAssyPath = "File Not Saved" Then
-                sFileOutput = Application.StartupPath & "\" & strFileName & ".txt"
+                sFileOutput = Application.StartupPath & "\" & strFileName & ".csv"
             Else
-                ' This uses the same .txt name as the Text export, so either export replaces the
-                ' other's file.
-                sFileOutput = DefaultGTX.objSpurAssy.strAssyPath & strFileName & ".txt"
+                sFileOutput = DefaultGTX.objSpurAssy.strAssyPath & strFileName & ".csv"
             End If
 
             FileOpen(1, sFileOutput, OpenMode.Output)

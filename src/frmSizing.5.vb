@@ -29,13 +29,13 @@ Partial Public Class frmSizing
         CreateDataFile(DataFileType.CSV)
     End Sub
 
-    Private Sub cboMaterials_MouseWheel(sender As Object, e As MouseEventArgs)
+    Private Sub cboMaterials_MouseWheel(sender As Object, e As MouseEventArgs) Handles cboMaterials.MouseWheel
         ' Routes the combo box's wheel event through the form override, so scrolling cannot change
         ' the selected material.
         OnMouseWheel(e)
     End Sub
 
-    Private Sub cboMaterials_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cboMaterials_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboMaterials.SelectedIndexChanged
 
     End Sub
 
@@ -63,36 +63,36 @@ Partial Public Class frmSizing
         End If
     End Sub
 
-    Private Sub txtTorqueg_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtTorqueg_TextChanged(sender As Object, e As EventArgs) Handles txtTorqueg.TextChanged
     End Sub
 
-    Private Sub txtToothThicknessAreap_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtToothThicknessAreap_TextChanged(sender As Object, e As EventArgs) Handles txtToothThicknessAreap.TextChanged
     End Sub
 
-    Private Sub txthFp_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txthFp_TextChanged(sender As Object, e As EventArgs) Handles txthFp.TextChanged
     End Sub
 
-    Private Sub txtCp_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtCp_TextChanged(sender As Object, e As EventArgs) Handles txtCp.TextChanged
     End Sub
 
-    Private Sub txtWt_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtWt_TextChanged(sender As Object, e As EventArgs) Handles txtWt.TextChanged
     End Sub
 
-    Private Sub txtK_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtK_TextChanged(sender As Object, e As EventArgs) Handles txtK.TextChanged
     End Sub
 
-    Private Sub txtF_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtF_TextChanged(sender As Object, e As EventArgs) Handles txtF.TextChanged
     End Sub
 
-    Private Sub txtKac_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtKac_TextChanged(sender As Object, e As EventArgs) Handles txtKac.TextChanged
     End Sub
 
-    Private Sub txtPSIAllowable_sac_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtPSIAllowable_sac_TextChanged(sender As Object, e As EventArgs) Handles txtPSIAllowable_sac.TextChanged
     End Sub
 
-    Private Sub txtPSIActual_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtPSIActual_TextChanged(sender As Object, e As EventArgs) Handles txtPSIActual.TextChanged
     End Sub
 
-    Private Sub txtRPMg_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtRPMg_TextChanged(sender As Object, e As EventArgs) Handles txtRPMg.TextChanged
     End Sub
 End Class
