@@ -13,7 +13,7 @@ Partial Public Class AssyPosition
         End Get
         Set(value As String)
             Dim d As Double, b As Boolean
-            Default1.ExtractSimpleValue(Replace(value, "°", ""), d, 5, b)
+            Default1.ExtractDegreeValue(value, d, 5, b)
             If b Then dblSumofPitchAngles = d
         End Set
     End Property

@@ -543,11 +543,11 @@ Partial Public Class AssyPosition
     <Browsable(False)>
     Public ReadOnly Property LengthUnits As String
         Get
-            ' With no component resolved, units fall back to "in".
+            ' With no component resolved, units fall back to " in".
             If Me.objComponent IsNot Nothing Then
                 Return Me.objComponent.LengthUnits
             Else
-                Return "in"
+                Return " in"
             End If
         End Get
     End Property

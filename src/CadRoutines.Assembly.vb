@@ -292,8 +292,9 @@ Partial Module CadRoutines
 
 #Region "Linking a CAD part to its component"
     ''' <summary>
-    ''' Finds the component the active CAD part was made from, by the InternalID property the part
-    ''' carries. Returns the ID ("" when no component of the assembly has it).
+    ''' File > Open by CAD part: opens the .gtx file the active CAD part was saved from (its
+    ''' "GearTrax File" property, written by SaveCadPart) unless it is the one open, and returns
+    ''' the InternalID of the component the part was made from ("" when none of the assembly has it).
     ''' </summary>
     Public Function LinkGTX() As String
         Dim objCad = GetCAD()
@@ -302,18 +303,25 @@ Partial Module CadRoutines
             MessageBox.Show("Open the CAD part made by GearTrax first.", "GearTrax", MessageBoxButtons.OK)
             Return ""
         End If
+        Dim strFile As String = RetStrCustomInfo(False, "GearTrax File", objDoc)
+        If strFile = "" Then
+            MessageBox.Show("The active CAD part names no GearTrax file.", "GearTrax", MessageBoxButtons.OK)
+            Return ""
+        End If
+        If Not String.Equals(strFile, objAssemblyGearTeq.strFullAssyName, StringComparison.OrdinalIgnoreCase) Then Form1.OpenAssembly(strFile)
         Dim strID As String = objDoc.ConfigurationManager.ActiveConfiguration.CustomPropertyManager.Get("InternalID")
-        If strID = "" Then strID = objDoc.CustomInfo("InternalID")
-        For Each objComp In colGears
+        For Each objComp In objAssemblyGearTeq.colAssyComponents
             If CStr(objComp.strInternalID) = strID AndAlso strID <> "" Then Return strID
         Next
-        MessageBox.Show("The active CAD part was not made from a component of this assembly.", "GearTrax", MessageBoxButtons.OK)
+        MessageBox.Show("The active CAD part was not made from a component of " & strFile & ".", "GearTrax", MessageBoxButtons.OK)
         Return ""
     End Function
 
     ''' <summary>
-    ''' A part made by an older version carries its gear data as file properties. blnWrite False reads
-    ''' them into the first spur gear; True writes that gear's data back to the part.
+    ''' File > Open legacy by CAD part: a part made by an older version carries its gear data as file
+    ''' properties under the legacy names. blnWrite False writes them out as a legacy GearTrax file
+    ''' (named after the part, in the temp folder) and opens that, converting it into the spur pair;
+    ''' True writes the first spur gear's data back to the part.
     ''' </summary>
     Public Sub LinkLegacyGTX(ByVal blnWrite As Boolean)
         Dim objCad = GetCAD()
@@ -323,23 +331,26 @@ Partial Module CadRoutines
             Return
         End If
         Dim objSpur As Object = DefaultGTX.objSpurGear1
-        Dim strTeeth As String = If(RetStrCustomInfo(False, "Type", objDoc) = "Gear", "Gear Number of Teeth", "Pinion Number of Teeth")
         If blnWrite Then
-            objDoc.CustomInfo(strTeeth) = CStr(objSpur.intNumberOfTeeth)
+            objDoc.CustomInfo(If(RetStrCustomInfo(False, "Type", objDoc) = "Gear", "Gear Number of Teeth", "Pinion Number of Teeth")) = CStr(objSpur.intNumberOfTeeth)
             objDoc.CustomInfo("Diametral Pitch") = CStr(objSpur.dblDiametralPitch)
             objDoc.CustomInfo("Pressure Angle") = CStr(objSpur.dblPressureAngle)
             objDoc.CustomInfo("Helical Angle - Ref") = CStr(objSpur.dblHelicalAngle)
             Return
         End If
-        If RetIntCustomInfo(False, strTeeth, objDoc) = 0 Then
+        Dim colNames As Object = objDoc.GetCustomInfoNames2("")
+        If colNames Is Nothing OrElse Not CType(colNames, String()).Any(Function(n) n.EndsWith("Number of Teeth")) Then
             MessageBox.Show("The active CAD part carries no legacy gear data.", "GearTrax", MessageBoxButtons.OK)
             Return
         End If
-        objSpur.intNumberOfTeeth = RetIntCustomInfo(False, strTeeth, objDoc)
-        objSpur.dblDiametralPitch = Val(RetStrCustomInfo(False, "Diametral Pitch", objDoc))
-        objSpur.dblPressureAngle = Val(RetStrCustomInfo(False, "Pressure Angle", objDoc))
-        objSpur.dblHelicalAngle = Val(RetStrCustomInfo(False, "Helical Angle - Ref", objDoc))
-        RecalculateALL()
+        ' A legacy file names its product on the third line.
+        Dim lstLines As New List(Of String) From {"GearTrax", CStr(objDoc.GetTitle()), "ProductType = Spur/Helical"}
+        For Each strName As String In colNames
+            lstLines.Add(strName & " = " & CStr(objDoc.CustomInfo(strName)))
+        Next
+        Dim strFile As String = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetFileNameWithoutExtension(CStr(objDoc.GetTitle())) & ".txt")
+        IO.File.WriteAllLines(strFile, lstLines)
+        OpenGearTraxFile(strFile)
     End Sub
 #End Region
 

@@ -69,8 +69,12 @@ Partial Module CadRoutines
         Return objDoc.SaveAs3(strFile, 0, CInt(swSaveAsOptions_e.swSaveAsOptions_Silent)) = 0
     End Function
 
-    ''' <summary>Saves the part under strFile (the part extension is added when it has none). True when saved.</summary>
+    ''' <summary>
+    ''' Saves the part under strFile (the part extension is added when it has none). True when saved.
+    ''' A part of a saved assembly keeps its .gtx path as the file property "GearTrax File" (read by LinkGTX).
+    ''' </summary>
     Public Function SaveCadPart(ByVal objPart As Object, ByVal strFile As String) As Boolean
+        If objPart IsNot Nothing AndAlso objAssemblyGearTeq.strAssyPath <> "" Then objPart.CustomInfo("GearTrax File") = objAssemblyGearTeq.strFullAssyName
         Return SaveDocument(objPart, strFile, strPartExtension)
     End Function
 

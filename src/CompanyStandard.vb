@@ -61,6 +61,41 @@
         End Set
     End Property
 
+    ''' <summary>Addendum coefficient as a number, for Spur.</summary>
+    Public ReadOnly Property dblAddendumCoefficient() As Double
+        Get
+            Return m_dblCoefficientAddendum
+        End Get
+    End Property
+
+    ''' <summary>Clearance coefficient as a number, for Spur.</summary>
+    Public ReadOnly Property dblClearanceCoefficient() As Double
+        Get
+            Return m_dblCoefficientClearance
+        End Get
+    End Property
+
+    ''' <summary>Additional clearance in inches, for Spur.</summary>
+    Public ReadOnly Property dblClearanceAdditional() As Double
+        Get
+            Return m_dblCoefficientClearanceAdditional
+        End Get
+    End Property
+
+    ''' <summary>Fillet radius coefficient as a number, for Spur.</summary>
+    Public ReadOnly Property dblFilletCoefficient() As Double
+        Get
+            Return m_dblCoefficientFillet
+        End Get
+    End Property
+
+    ''' <summary>Normal pressure angle in degrees, for Spur.</summary>
+    Public ReadOnly Property dblPressureAngleNormal() As Double
+        Get
+            Return m_dblPressureAngleNormal
+        End Get
+    End Property
+
     ''' <summary>
     ''' Typed coefficient; text that is not a number, or is negative, leaves the value unchanged.
     ''' </summary>

@@ -22,7 +22,7 @@ Public Module ConvertGearTraxFile
             If strKey.StartsWith("Pinion ") Or strKey.EndsWith("- Pinion") Then blnGear = False
             If strKey.StartsWith("Gear ") Or strKey.EndsWith("- Gear") Then blnPinion = False
             strKey = strKey.Replace("- Pinion", "").Replace("- Gear", "").Replace("- Ref", "").Trim
-            If Not blnGear Then strKey = strKey.Substring(7)
+            If Not blnGear AndAlso strKey.StartsWith("Pinion ") Then strKey = strKey.Substring(7)
             If Not blnPinion AndAlso strKey.StartsWith("Gear ") Then strKey = strKey.Substring(5)
             If blnPinion Then SetLegacyValue(objPinion, strKey, strValue)
             If blnGear Then SetLegacyValue(objGear, strKey, strValue)
@@ -50,6 +50,7 @@ Public Module ConvertGearTraxFile
             Case "hand of helix" : s.Helix_Direction = If(strValue.ToLower.StartsWith("left"), HelixDirection.Left_Hand, HelixDirection.Right_Hand)
             Case "gearfacewidth", "face width" : s.dblFaceWidth = dbl
             Case "back lash", "backlash" : s.dblBacklash = dbl
+            Case "topping adjustment" : s.dblToppingAdjustment = dbl
         End Select
     End Sub
 

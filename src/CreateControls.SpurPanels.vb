@@ -213,7 +213,7 @@ Partial Module CreateControls
         SpurPanelMeshRow(colSpurExpCenterDist, "Pressure_Angle_Working", "Pressure_Angle_Working", True)
         columnY += 5
         Dim chkLocked As New CheckBoxKC
-        colSpurExpCenterDist.Add(chkLocked)
+        colSpurExpCenterDist.Add(chkLocked, , 2) ' second, where AssyPosition reads the lock
         With chkLocked
             .Left = SpurPanelPinionX() - 150
             .Top = columnY

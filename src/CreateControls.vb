@@ -13,16 +13,17 @@ Partial Module CreateControls
     Dim defaultHeight As Short = 21
     Dim defaultWidth As Short = 80
     ''' <summary>
-    ''' This is read once, when the module is first used. Later changes to Form1's size do not
-    ''' update it.
+    ''' This is read once, when av builds the controls (the module is first used while Form1 is
+    ''' still being made). Later changes to Form1's size do not update it.
     ''' </summary>
-    Dim intNormalFormWidth As Short = Form1.Width
+    Dim intNormalFormWidth As Short
 
     ''' <summary>
     ''' The options page reads objOptions and objOptions.Language for every label. Both must be set
     ''' before this runs, or the build fails with a NullReferenceException.
     ''' </summary>
     Public Sub av()
+        intNormalFormWidth = Form1.Width
 
         CreateControlsFormFrame()
         CreateControlsGraphicsScreenNonTethered()

@@ -239,7 +239,7 @@ Module CreateModelsGTX
                     myRetCode = CreateToothEntitiesOnly(objAP, 0, "", False, True)
                 End If
             Else
-                If objSpur.Crowning_Type = Spur.ProfileCrown.None Then
+                If objSpur.Crowning_Type = Spur.Crowning.None Then
                     myRetCode = CreateToothEntitiesOnly(objAP, 0, "", False, True)
                 Else
                     ' Crowned spurs get one sketch for each index from 1 to intNumOfSketches. Only
@@ -1442,7 +1442,7 @@ Module CreateModelsGTX
                                             Dim objWormGearSet As WormGearSet
                                             objWormGearSet = CType(objComponentParent, WormGearSet)
                                             Dim helical As Double
-                                            If objSpur.Crowning_Type = Spur.ProfileCrown.None Then
+                                            If objSpur.Crowning_Type = Spur.Crowning.None Then
                                                 ' This turns the twist over half the face width into
                                                 ' a rotation. tan(helix) × face / 2 is the arc
                                                 ' offset at the pitch circle, and atan(offset /

@@ -9,13 +9,15 @@ Imports System.Text.RegularExpressions
 Partial Module Default1
 
     ''' <summary>
-    ''' The settings; made by LoadOptionsGTX_1ST at start (read from the options file or new).
+    ''' The settings; LoadOptionsGTX_1ST replaces them at start with those of the options file.
+    ''' Made new here, as the windows' Move and Resize handlers read them while being made.
     ''' </summary>
-    Public objOptions As Options
+    Public objOptions As New Options
     ''' <summary>
-    ''' The assembly of the family on screen; CreateAssemblies starts it as the spur assembly.
+    ''' The assembly of the family on screen; CreateAssemblies starts it as the spur assembly. Made
+    ''' empty at start, as the positions DefaultGTX makes look for free names in it.
     ''' </summary>
-    Public objAssemblyGearTeq As AssemblyGTX
+    Public objAssemblyGearTeq As New AssemblyGTX
     Public objActiveComponent As Object
     Public objActivePosition As AssyPosition
     ''' <summary>

@@ -40,6 +40,8 @@ Partial Public Class Form1
     End Sub
 
     Private Sub Form1_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+        ' InitializeComponent's resize comes before the form exists, and Tether and frmGearTrax read Form1.
+        If Not Me.IsHandleCreated Then Exit Sub
         If Not Me.WindowState = FormWindowState.Minimized Then
             frmGearTrax.Visible = True
         End If

@@ -19,6 +19,7 @@ Partial Public Class Form1
 	Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
 		LoadOptionsGTX_1ST()
+		CreateAssemblies()
 		WAIT(500)
 		av()
 		WAIT(500)

@@ -94,6 +94,7 @@ Partial Public Class Form1
         '
         'Text1
         '
+        Me.Text1.BorderStyle = System.Windows.Forms.BorderStyle.None
         Me.Text1.Name = "Text1"
         Me.Text1.Visible = False
         '

@@ -332,7 +332,7 @@ NullResult:
                     ' A dT of exactly 400 takes this first band. Below 5 or above 10000 the result
                     ' is 0.
                     ATptT = 0.3 * dblNormalModule + 0.003 * dbldT + 5.2
-                    If LengthUnits = "mm" Then
+                    If LengthUnits = " mm" Then
                         TptT = Formulas.RoundingAGMA2015(ATptT * Math.Pow(Math.Sqrt(2), (intAGMA_Class - 105)), "um")
                     Else
                         ' Micrometres divided by 25.4 are thousandths of an inch, apart from the
@@ -342,7 +342,7 @@ NullResult:
                     End If
                 ElseIf (400 <= dbldT) And (dbldT <= 10000) Then
                     ATptT = 0.3 * dblNormalModule + 0.12 * dbldT + 4
-                    If LengthUnits = "mm" Then
+                    If LengthUnits = " mm" Then
                         TptT = Formulas.RoundingAGMA2015(ATptT * Math.Pow(Math.Sqrt(2), (intAGMA_Class - 105)), "um")
                     Else
                         TptT = Formulas.RoundingAGMA2015(ATptT * Math.Pow(Math.Sqrt(2), (intAGMA_Class - 105)) * Inch / 25.4, "in") / 1000
@@ -387,7 +387,7 @@ NullResult:
             If intAGMA_Class > 100 Then
                 If (5 <= dbldT) And (dbldT <= 400) Then
                     AFptT = 0.3 * dblNormalModule + 0.03 * dbldT + 20
-                    If LengthUnits = "mm" Then
+                    If LengthUnits = " mm" Then
                         FptT = Formulas.RoundingAGMA2015(AFptT * Math.Pow(Math.Sqrt(2), (intAGMA_Class - 105)), "um")
                     Else
                         FptT = Formulas.RoundingAGMA2015(AFptT * Math.Pow(Math.Sqrt(2), (intAGMA_Class - 105)) * Inch / 25.4, "in") / 1000
@@ -396,7 +396,7 @@ NullResult:
                     ' At dT = 400 both bands give 0.3 x module + 32 (0.03 x 400 + 20 and 1.25 x 20
                     ' + 7), so the change of formula is continuous.
                     AFptT = 0.3 * dblNormalModule + 1.25 * Math.Sqrt(dbldT) + 7
-                    If LengthUnits = "mm" Then
+                    If LengthUnits = " mm" Then
                         FptT = Formulas.RoundingAGMA2015(AFptT * Math.Pow(Math.Sqrt(2), (intAGMA_Class - 105)), "um")
                     Else
                         FptT = Formulas.RoundingAGMA2015(AFptT * Math.Pow(Math.Sqrt(2), (intAGMA_Class - 105)) * Inch / 25.4, "in") / 1000
@@ -441,7 +441,7 @@ NullResult:
             If intAGMA_Class > 100 Then
                 ' Unlike the pitch tolerances, this one has no dT range check, so any dT is used.
                 Ai = 0.03 * dblNormalModule + 0.003 * dbldT + 2
-                If LengthUnits = "mm" Then
+                If LengthUnits = " mm" Then
                     FitcT = Formulas.RoundingAGMA2015(Ai * Math.Pow(Math.Sqrt(2), (intAGMA_Class - 105)), "um")
                 Else
                     FitcT = Formulas.RoundingAGMA2015(Ai * Math.Pow(Math.Sqrt(2), (intAGMA_Class - 105)) * Inch / 25.4, "in") / 1000
@@ -481,7 +481,7 @@ NullResult:
             Dim AFisT As Double
             If intAGMA_Class > 100 Then
                 AFisT = 3.2 * Math.Sqrt(dblNormalModule) + 0.22 * Math.Sqrt(dbldT) + 0.7
-                If LengthUnits = "mm" Then
+                If LengthUnits = " mm" Then
                     FisT = Formulas.RoundingAGMA2015(AFisT * Math.Pow(Math.Sqrt(2), (intAGMA_Class - 105)), "um")
                 Else
                     FisT = Formulas.RoundingAGMA2015(AFisT * Math.Pow(Math.Sqrt(2), (intAGMA_Class - 105)) * Inch / 25.4, "in") / 1000
@@ -523,7 +523,7 @@ NullResult:
 
             If intAGMA_Class > 100 Then
                 AFaT = 3.2 * Math.Sqrt(dblNormalModule) + 0.22 * Math.Sqrt(dbldT) + 0.7
-                If LengthUnits = "mm" Then
+                If LengthUnits = " mm" Then
                     FaT = Formulas.RoundingAGMA2015(AFaT * Math.Pow(Math.Sqrt(2), (intAGMA_Class - 105)), "um")
                 Else
                     FaT = Formulas.RoundingAGMA2015(AFaT * Math.Pow(Math.Sqrt(2), (intAGMA_Class - 105)) * Inch / 25.4, "in") / 1000
@@ -563,7 +563,7 @@ NullResult:
             Dim AfHaT As Double
             If intAGMA_Class > 100 Then
                 AfHaT = 2 * Math.Sqrt(dblNormalModule) + 0.14 * Math.Sqrt(dbldT) + 0.5
-                If LengthUnits = "mm" Then
+                If LengthUnits = " mm" Then
                     fHaT = Formulas.RoundingAGMA2015(AfHaT * Math.Pow(Math.Sqrt(2), (intAGMA_Class - 105)), "um")
                 Else
                     fHaT = Formulas.RoundingAGMA2015(AfHaT * Math.Pow(Math.Sqrt(2), (intAGMA_Class - 105)) * Inch / 25.4, "in") / 1000
@@ -604,7 +604,7 @@ NullResult:
 
             If intAGMA_Class > 100 Then
                 AffaT = 2.5 * Math.Sqrt(dblNormalModule) + 0.17 * Math.Sqrt(dbldT) + 0.5
-                If LengthUnits = "mm" Then
+                If LengthUnits = " mm" Then
                     ffaT = Formulas.RoundingAGMA2015(AffaT * Math.Pow(Math.Sqrt(2), (intAGMA_Class - 105)), "um")
                 Else
                     ffaT = Formulas.RoundingAGMA2015(AffaT * Math.Pow(Math.Sqrt(2), (intAGMA_Class - 105)) * Inch / 25.4, "in") / 1000
@@ -665,7 +665,7 @@ NullResult:
                             ' checks.
                             If (4 <= dblFaceWidth / Inch * 25.4) And (dblFaceWidth / Inch * 25.4 <= 1000) Then
                                 AFbetaT = 0.1 * Math.Sqrt(dbldT) + 0.63 * Math.Sqrt(dblFaceWidth / Inch * 25.4) + 4.2
-                                If LengthUnits = "mm" Then
+                                If LengthUnits = " mm" Then
                                     FbetaT = Formulas.RoundingAGMA2015(AFbetaT * Math.Pow(Math.Sqrt(2), (intAGMA_Class - 105)), "um")
                                 Else
                                     FbetaT = Formulas.RoundingAGMA2015(AFbetaT * Math.Pow(Math.Sqrt(2), (intAGMA_Class - 105)) * Inch / 25.4, "in") / 1000
@@ -729,7 +729,7 @@ NullResult:
                         If (5 <= dbldT) And (dbldT <= 4000) Then
                             If (4 <= dblFaceWidth / Inch * 25.4) And (dblFaceWidth / Inch * 25.4 <= 1000) Then
                                 AfHBetaT = 0.07 * Math.Sqrt(dbldT) + 0.45 * Math.Sqrt(dblFaceWidth / Inch * 25.4) + 3
-                                If LengthUnits = "mm" Then
+                                If LengthUnits = " mm" Then
                                     fHBetaT = Formulas.RoundingAGMA2015(AfHBetaT * Math.Pow(Math.Sqrt(2), (intAGMA_Class - 105)), "um")
                                 Else
                                     fHBetaT = Formulas.RoundingAGMA2015(AfHBetaT * Math.Pow(Math.Sqrt(2), (intAGMA_Class - 105)) * Inch / 25.4, "in") / 1000
@@ -792,7 +792,7 @@ NullResult:
                         If (5 <= dbldT) And (dbldT <= 4000) Then
                             If (4 <= dblFaceWidth / Inch * 25.4) And (dblFaceWidth / Inch * 25.4 <= 1000) Then
                                 AffBetaT = 0.07 * Math.Sqrt(dbldT) + 0.45 * Math.Sqrt(dblFaceWidth / Inch * 25.4) + 3
-                                If LengthUnits = "mm" Then
+                                If LengthUnits = " mm" Then
                                     ffBetaT = Formulas.RoundingAGMA2015(AffBetaT * Math.Pow(Math.Sqrt(2), (intAGMA_Class - 105)), "um")
                                 Else
                                     ffBetaT = Formulas.RoundingAGMA2015(AffBetaT * Math.Pow(Math.Sqrt(2), (intAGMA_Class - 105)) * Inch / 25.4, "in") / 1000

@@ -112,7 +112,7 @@ Partial Public Class Spur
                         RackHelix.SketchCI.SketchName = "SketchTooth" & strName
                         RackHelix = Nothing
                     Else
-                        If dblCrowningDrop >= 0.00001 And Crowning_Type <> Crowning.Both_Sides Then
+                        If dblCrowningDrop >= 0.00001 And Crowning_Type <> Crowning.None Then
                             ' The tooth array is rebuilt once, before any crowned loft section is
                             ' produced.
                             Formulas.CreateToothArray(Me, m_dblDB, m_blnPrecise, 0, 0, False, False, False)
@@ -265,7 +265,7 @@ Partial Public Class Spur
                         Next
 
                     Else
-                        If dblCrowningDrop >= 0.00001 And Crowning_Type <> Crowning.Both_Sides Then
+                        If dblCrowningDrop >= 0.00001 And Crowning_Type <> Crowning.None Then
                             Formulas.CreateToothArray(Me, m_dblDB, m_blnPrecise, 0, 0, False, False, False)
                             PartSpur.SketchLoftTooth.Name = "ToothCutCrowned" & strName
                             PartSpur.SketchLoftTooth.IsCut = True

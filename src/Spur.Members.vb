@@ -81,6 +81,10 @@ Partial Public Class Spur
     Private m_enmBPLType As ToothProfileModification
     Private m_dblProfileMod() As Double = New Double(5) {}
     <NonSerialized> Private m_blnDirty As Boolean
+    Private m_enmGearType As GearType = GearType.Driver
+    ' Lengths set directly under Free_Form (0 = worked out from the coefficients); Gear_Standard clears them.
+    Private m_dblFreeAddendum, m_dblFreeDedendum, m_dblFreeMajorDiameter, m_dblFreeFilletRadius As Double
+    <NonSerialized> Private m_colNotices As Dictionary(Of Short, String)
 #End Region
 
     Public Sub New(ByVal Name As String)
@@ -91,6 +95,32 @@ Partial Public Class Spur
     End Sub
 
 #Region "Flags"
+    ''' <summary>
+    ''' Notices by slot number; slot 55 holds the face gear mate's tooth count check, written when
+    ''' AssyPosition.intMateType is read.
+    ''' </summary>
+    <Browsable(False)> Default Public Property strNotice(ByVal intSlot As Short) As String
+        Get
+            Dim strText As String = Nothing
+            If m_colNotices IsNot Nothing Then m_colNotices.TryGetValue(intSlot, strText)
+            Return strText
+        End Get
+        Set(ByVal value As String)
+            If m_colNotices Is Nothing Then m_colNotices = New Dictionary(Of Short, String)
+            m_colNotices(intSlot) = value
+        End Set
+    End Property
+
+    ''' <summary>The gear's part in a planetary set, as the planetary setup gives it.</summary>
+    <Browsable(False)> Public Property Gear_Type As GearType
+        Get
+            Return m_enmGearType
+        End Get
+        Set(value As GearType)
+            m_enmGearType = value
+        End Set
+    End Property
+
     <Browsable(False)> Public Shadows Property IsDirty As Boolean
         Get
             Return m_blnDirty
@@ -254,6 +284,8 @@ Partial Public Class Spur
                     Return 25
                 Case Standards.Coarse_Pitch_Involute_20deg, Standards.Fine_Pitch_Involute_20deg, Standards.Stub_Involute_20deg, Standards.DIN_867, Standards.PGT1_Tooth_Form, Standards.PGT2_Tooth_Form, Standards.PGT3_Tooth_Form, Standards.PGT4_Tooth_Form, Standards.JIS_B_1701_1973, Standards.ISO_1328_1995, Standards.BS_436
                     Return 20
+                Case Standards.Company_Standard_1, Standards.Company_Standard_2, Standards.Company_Standard_3
+                    Return objCompanyStandard.dblPressureAngleNormal
                 Case Else
                     Return m_dblNormalPressureAngle
             End Select
@@ -274,10 +306,13 @@ Partial Public Class Spur
     End Property
 
     ''' <summary>Transverse circular pitch, π / Pt.</summary>
-    <Browsable(False)> Public ReadOnly Property dblCirclePitch As Double
+    <Browsable(False)> Public Property dblCirclePitch As Double
         Get
             Return PI / dblDiametralPitch * Inch
         End Get
+        Set(value As Double)
+            If value > 0 Then dblDiametralPitch = PI / value * Inch
+        End Set
     End Property
 
     <Browsable(False)> Public Property dblFaceWidth As Double
@@ -301,8 +336,26 @@ Partial Public Class Spur
             Return m_enmStandard
         End Get
         Set(value As Standards)
-            If Not blnLocked Then m_enmStandard = value
+            If blnLocked Then Exit Property
+            m_enmStandard = value
+            m_dblFreeAddendum = 0 : m_dblFreeDedendum = 0 : m_dblFreeMajorDiameter = 0 : m_dblFreeFilletRadius = 0
         End Set
+    End Property
+
+    ''' <summary>The options' company standard that Gear_Standard names, else Nothing.</summary>
+    Private ReadOnly Property objCompanyStandard As CompanyStandard
+        Get
+            Select Case Gear_Standard
+                Case Standards.Company_Standard_1
+                    Return objOptions.objCS1
+                Case Standards.Company_Standard_2
+                    Return objOptions.objCS2
+                Case Standards.Company_Standard_3
+                    Return objOptions.objCS3
+                Case Else
+                    Return Nothing
+            End Select
+        End Get
     End Property
 
     <Browsable(False)> Public Property External_Internal_Rack As ExternalInternalRack
@@ -418,8 +471,10 @@ Partial Public Class Spur
                     Return 0.8
                 Case Standards.Fellows_Stub
                     Return m_dblNormalPitch / dblFellowsStubDenominator
-                Case Standards.Custom_Coefficients, Standards.Free_Form, Standards.Company_Standard_1, Standards.Company_Standard_2, Standards.Company_Standard_3
+                Case Standards.Custom_Coefficients, Standards.Free_Form
                     Return m_dblAddendumCoef
+                Case Standards.Company_Standard_1, Standards.Company_Standard_2, Standards.Company_Standard_3
+                    Return objCompanyStandard.dblAddendumCoefficient
                 Case Else
                     Return 1
             End Select
@@ -443,8 +498,10 @@ Partial Public Class Spur
                     Return 0.43
                 Case Standards.British_Standard_Class_A1, Standards.British_Standard_Class_A2_B_and_C, Standards.BS_436
                     Return 0.25
-                Case Standards.Custom_Coefficients, Standards.Free_Form, Standards.Company_Standard_1, Standards.Company_Standard_2, Standards.Company_Standard_3
+                Case Standards.Custom_Coefficients, Standards.Free_Form
                     Return m_dblClearanceCoef
+                Case Standards.Company_Standard_1, Standards.Company_Standard_2, Standards.Company_Standard_3
+                    Return objCompanyStandard.dblClearanceCoefficient
                 Case Else
                     Return 0.25
             End Select
@@ -454,23 +511,37 @@ Partial Public Class Spur
         End Set
     End Property
 
-    ''' <summary>Addendum (ka + x) / Pn; for an internal gear the modification works inward.</summary>
-    <Browsable(False)> Public ReadOnly Property dblAddendum As Double
+    ''' <summary>
+    ''' Addendum (ka + x) / Pn; for an internal gear the modification works inward. A length set
+    ''' here holds under Free_Form.
+    ''' </summary>
+    <Browsable(False)> Public Property dblAddendum As Double
         Get
+            If m_dblFreeAddendum > 0 And Gear_Standard = Standards.Free_Form Then Return m_dblFreeAddendum
             If External_Internal_Rack = ExternalInternalRack.Internal Then
                 Return (dblAddendumCoef - m_dblAddModCoef) / m_dblNormalPitch * Inch
             End If
             Return (dblAddendumCoef + m_dblAddModCoef) / m_dblNormalPitch * Inch
         End Get
+        Set(value As Double)
+            m_dblFreeAddendum = value
+        End Set
     End Property
 
-    ''' <summary>Dedendum (ka + c − x) / Pn plus any additional clearance.</summary>
-    <Browsable(False)> Public ReadOnly Property dblDedendum As Double
+    ''' <summary>
+    ''' Dedendum (ka + c − x) / Pn plus the additional clearance (inches). A length set here holds
+    ''' under Free_Form.
+    ''' </summary>
+    <Browsable(False)> Public Property dblDedendum As Double
         Get
+            If m_dblFreeDedendum > 0 And Gear_Standard = Standards.Free_Form Then Return m_dblFreeDedendum
             Dim dblX As Double = m_dblAddModCoef
             If External_Internal_Rack = ExternalInternalRack.Internal Then dblX = -dblX
-            Return (dblAddendumCoef + dblClearanceCoef + dblClearanceAdditional - dblX) / m_dblNormalPitch * Inch
+            Return (dblAddendumCoef + dblClearanceCoef - dblX) / m_dblNormalPitch * Inch + dblClearanceAdditional * Inch
         End Get
+        Set(value As Double)
+            m_dblFreeDedendum = value
+        End Set
     End Property
 
     <Browsable(False)> Public ReadOnly Property dblWholeDepth As Double
@@ -488,9 +559,10 @@ Partial Public Class Spur
         End Set
     End Property
 
-    ''' <summary>Outside diameter; for an internal gear its root diameter.</summary>
-    <Browsable(False)> Public ReadOnly Property dblMajorDiameter As Double
+    ''' <summary>Outside diameter; for an internal gear its root diameter. A length set here holds under Free_Form.</summary>
+    <Browsable(False)> Public Property dblMajorDiameter As Double
         Get
+            If m_dblFreeMajorDiameter > 0 And Gear_Standard = Standards.Free_Form Then Return m_dblFreeMajorDiameter
             Select Case External_Internal_Rack
                 Case ExternalInternalRack.Internal
                     Return dblPitchDiameter + 2 * dblDedendum
@@ -500,6 +572,9 @@ Partial Public Class Spur
                     Return dblPitchDiameter + 2 * dblAddendum - 2 * m_dblToppingAdjustment
             End Select
         End Get
+        Set(value As Double)
+            m_dblFreeMajorDiameter = value
+        End Set
     End Property
 
     ''' <summary>Root diameter; for an internal gear its inside (tip) diameter.</summary>
@@ -528,10 +603,15 @@ Partial Public Class Spur
         End Get
     End Property
 
-    <Browsable(False)> Public ReadOnly Property dblFilletRadius As Double
+    ''' <summary>Root fillet radius; a length set here holds under Free_Form.</summary>
+    <Browsable(False)> Public Property dblFilletRadius As Double
         Get
+            If m_dblFreeFilletRadius > 0 And Gear_Standard = Standards.Free_Form Then Return m_dblFreeFilletRadius
             Return dblFilletCoef / m_dblNormalPitch * Inch
         End Get
+        Set(value As Double)
+            m_dblFreeFilletRadius = value
+        End Set
     End Property
 
     <Browsable(False)> Public Property dblToothTipRadius As Double
@@ -632,6 +712,8 @@ Partial Public Class Spur
         Get
             If m_dblToothThicknessMinimum < 0 Then
                 If Gear_Standard = Standards.DIN_867 Then Return dblToothThickness - intDINToothThicknessTolerance / 1000 / 25.4 * Inch
+                ' With no AGMA class the tolerance is read from this minimum, so an unset one is the thickness itself.
+                If intAGMA_Class = 0 Then Return dblToothThickness
                 Return dblToothThickness - dblToothThicknessTolerance
             End If
             Return m_dblToothThicknessMinimum
@@ -692,7 +774,7 @@ Partial Public Class Spur
 
     ''' <summary>
     ''' Measurement over (external) or between (internal) two pins for a transverse tooth
-    ''' thickness s: inv φ = s/d + inv φt ± dw/(d cos φn) − π/N, M = d cos φt / cos φ ± dw, with
+    ''' thickness s: inv φ = s/d + inv φt ± dw/(d cos β cos φn) − π/N, M = d cos φt / cos φ ± dw, with
     ''' cos(90°/N) for an odd count.
     ''' </summary>
     Public Function MeasurementOverPins(ByVal dblThickness As Double) As Double
@@ -702,9 +784,9 @@ Partial Public Class Spur
         Dim dblPhiT As Double = dblPressureAngle * PI / 180
         Dim dblInv As Double
         If External_Internal_Rack = ExternalInternalRack.Internal Then
-            dblInv = (dblCirclePitch - dblThickness) / d + Formulas.INV(dblPhiT) - dw / (d * Cos(dblNormalPressureAngle * PI / 180))
+            dblInv = (dblCirclePitch - dblThickness) / d + Formulas.INV(dblPhiT) - dw / (d * dblHelicalFactor * Cos(dblNormalPressureAngle * PI / 180))
         Else
-            dblInv = dblThickness / d + Formulas.INV(dblPhiT) + dw / (d * Cos(dblNormalPressureAngle * PI / 180)) - PI / intNumberOfTeeth
+            dblInv = dblThickness / d + Formulas.INV(dblPhiT) + dw / (d * dblHelicalFactor * Cos(dblNormalPressureAngle * PI / 180)) - PI / intNumberOfTeeth
         End If
         Dim dblPhi As Double = ArcInvolute(dblInv)
         Dim dblM As Double = dblBaseDiameter / Cos(dblPhi)

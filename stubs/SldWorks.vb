@@ -282,6 +282,11 @@ Namespace SldWorks
             End Set
         End Property
 
+        ''' <summary>The names of the properties of a configuration ("" for the file's own).</summary>
+        Public Function GetCustomInfoNames2(ByVal configuration As String) As Object
+            Return ConfigurationManager.PropertiesOf(configuration).GetNames()
+        End Function
+
         Public Function AddCustomInfo3(ByVal configuration As String, ByVal fieldName As String, ByVal fieldType As Integer, ByVal fieldValue As String) As Boolean
             Return ConfigurationManager.PropertiesOf(configuration).Add3(fieldName, fieldType, fieldValue, 0) = 0
         End Function
