@@ -767,7 +767,18 @@ Public Class SideButtonKC
                 Using F1 As Font = FontKC(.FontLabel, FontSize, FontStyle)
                     Using sf As New StringFormat With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center, .FormatFlags = Alignment Or StringFormatFlags.NoWrap}
                         Using myBrush As New SolidBrush(.Color_Font_Column_Label)
-                            GFX.DrawString(Text, F1, myBrush, New RectangleF(Left, Top, Width, Height), sf)
+                            If (Alignment And StringFormatFlags.DirectionVertical) <> 0 Then
+                                ' An upright caption is drawn turned a quarter clockwise; the
+                                ' DirectionVertical layout of some GDI+ builds draws nothing here.
+                                sf.FormatFlags = sf.FormatFlags And Not StringFormatFlags.DirectionVertical
+                                Dim gs As Drawing2D.GraphicsState = GFX.Save()
+                                GFX.TranslateTransform(Left + Width, Top)
+                                GFX.RotateTransform(90)
+                                GFX.DrawString(Text, F1, myBrush, New RectangleF(0, 0, Height, Width), sf)
+                                GFX.Restore(gs)
+                            Else
+                                GFX.DrawString(Text, F1, myBrush, New RectangleF(Left, Top, Width, Height), sf)
+                            End If
                         End Using
                     End Using
                 End Using

@@ -130,6 +130,7 @@ Partial Module CreateControls
             For Each el In System.Enum.GetValues(GetType(AssyPosition.Balance))
                 .Items.Add(el)
             Next
+            .Text = objAPSpurGear2.SpurBalance.ToString
             .Components.Add(objAPSpurGear2)
             .ForPinionGearBoth = PinionGearBoth.Neither
             .PropertyName = "SpurBalance"

@@ -379,6 +379,35 @@ Partial Module CreateControls
             .Left = intCol2
             .Top = columnY
         End With
+        columnY += columnSpacingY + 10
+
+        'Export and Import Language (Form1.ButtonTxtKC_MouseUp: ExportLanguage, ImportLanguage)
+        Dim btnExportLanguage As New ButtonTxtKC
+        colControlsOptions.Add(btnExportLanguage)
+        With btnExportLanguage
+            .Text1 = "Export Language"
+            .Text2 = ""
+            .Width = defaultWidth * 2
+            .Height = 22
+            .Components.Add(objFormControls)
+            .UniqueName = "btnExportLanguage"
+            .Left = intCol2
+            .Top = columnY
+        End With
+        columnY += columnSpacingY + 10
+
+        Dim btnImportLanguage As New ButtonTxtKC
+        colControlsOptions.Add(btnImportLanguage)
+        With btnImportLanguage
+            .Text1 = "Import Language"
+            .Text2 = ""
+            .Width = defaultWidth * 2
+            .Height = 22
+            .Components.Add(objFormControls)
+            .UniqueName = "btnImportLanguage"
+            .Left = intCol2
+            .Top = columnY
+        End With
         ' Starting the next column at 60 aligns its first row with the first column.
         columnY = 60
 

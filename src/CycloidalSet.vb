@@ -454,7 +454,10 @@ Imports GearTrax.OrderedPropertyGrid
     ''' <summary>One pin at its place on the pin circle, patterned round the axis intPins times.</summary>
     Public ReadOnly Property PartCADPins(ByVal myAP As AssyPosition, ByVal blnForDXF As Boolean) As PartFeaturesALL
         Get
-            Dim myPart As PartFeaturesALL = Plate("Pins", CircleEntities(m_dblPinDiameter, m_dblPitchDiameter / 2, 0), 0)
+            ' The one pin is the seed the circular pattern copies, so it is drawn as the (boss)
+            ' tooth extrusion rather than as a base, which CreatePartInCad does not pattern.
+            Dim myPart As PartFeaturesALL = Plate("Pins", Nothing, 0)
+            myPart.SketchExtrudeTooth = Plate("Pins", CircleEntities(m_dblPinDiameter, m_dblPitchDiameter / 2, 0), 0).SketchExtrudeBase
             myPart.Pattern.Name = "Pattern" & strName & "Pins"
             myPart.Pattern.RepeatIncrement = 2 * Math.PI / intPins
             myPart.Pattern.dblPatternRadius = m_dblPitchDiameter / 2

@@ -45,6 +45,9 @@ Partial Module DefaultGTX
           objSpurGear2.Name_Component = "SpurGear"
           objSpurGear2.Part_Color = Color.DarkBlue
         End If
+        ' The converted pair takes the places (and internal names) of the spur assembly's pair.
+        objSpurGear1.strName = objAPSpurGear1.strComponentName : objSpurGear2.strName = objAPSpurGear2.strComponentName
+        objSpurAssy.colAssyComponents = colSpurs : objAssemblyGearTeq = objSpurAssy
         'attach GearTrax gear object to collection object.
         frmGearTrax.colGearsRedo()
         'After setting gear params update user params tab

@@ -500,7 +500,7 @@ Partial Module DefaultGTX
 			objCycloidalSet.Annotation = o11
 		End If
 		' The view is fitted only after every default part has been set up.
-		objGearTeq.subZoomToFit()
+		frmGearTrax.subZoomToFit()
 	End Sub
 
 End Module

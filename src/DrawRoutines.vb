@@ -73,7 +73,7 @@ Public Module DrawRoutines
     Private Sub DrawPoly(ByVal g As Graphics, ByVal myPen As Pen, ByVal pts As List(Of PointF), ByVal blnClosed As Boolean, Optional ByVal sngTension As Single = 0)
         If pts.Count < 2 Then Exit Sub
         If blnClosed Then
-            If sngTension > 0 AndAlso pts.Count > 2 Then g.DrawClosedCurve(myPen, pts.ToArray(), sngTension, FillMode.Alternate) Else g.DrawPolygon(myPen, pts.ToArray())
+            If sngTension > 0 AndAlso pts.Count > 2 Then DrawCurvePath(g, myPen, pts.ToArray(), sngTension, True) Else g.DrawPolygon(myPen, pts.ToArray())
         Else
             g.DrawLines(myPen, pts.ToArray())
         End If
@@ -81,7 +81,18 @@ Public Module DrawRoutines
 
     Public Sub DrawCurveCI(ByVal G As Graphics, ByVal myPen As Pen, ByVal Points() As PointF, ByVal sngTension As Single)
         If Points Is Nothing OrElse Points.Length < 2 Then Exit Sub
-        G.DrawCurve(myPen, Points, sngTension)
+        DrawCurvePath(G, myPen, Points, sngTension, False)
+    End Sub
+
+    ''' <summary>
+    ''' Cardinal curve through the points, open or closed, drawn as a path: Mono's GDI+ draws nothing
+    ''' for DrawCurve or DrawClosedCurve with a tension above 0 once PageUnit is Inch.
+    ''' </summary>
+    Private Sub DrawCurvePath(ByVal g As Graphics, ByVal myPen As Pen, ByVal pts() As PointF, ByVal sngTension As Single, ByVal blnClosed As Boolean)
+        Using gp As New GraphicsPath
+            If blnClosed Then gp.AddClosedCurve(pts, sngTension) Else gp.AddCurve(pts, sngTension)
+            g.DrawPath(myPen, gp)
+        End Using
     End Sub
 #End Region
 
@@ -166,7 +177,7 @@ Public Module DrawRoutines
         Else
             Points = pts.ToArray()
         End If
-        g.DrawCurve(myPen, pts.ToArray(), sngTension)
+        DrawCurvePath(g, myPen, pts.ToArray(), sngTension, False)
     End Sub
 #End Region
 

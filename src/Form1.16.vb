@@ -225,6 +225,7 @@ Partial Public Class Form1
             .OpenFileDialog1.Title = "Open GearTrax File"
             If .OpenFileDialog1.ShowDialog() = DialogResult.OK Then
                 OpenGearTraxFile(.OpenFileDialog1.FileName)
+                ReassignComponentsToControlsKC() : ResetValuesAll() ' the screen shows the new pair, as after Open
             Else
                 ' cancel was pressed
                 .blnRedraw = True
@@ -425,7 +426,7 @@ Partial Public Class Form1
     Private Sub mnuFileCaptureToPaint_Click(sender As Object, e As EventArgs) Handles mnuFileCaptureToPaint.Click
         CaptureForm1()
         Clipboard.SetDataObject(m_Image)
-        Dim strFile As String = Application.UserAppDataPath & "\GearTraxTempSave1.jpg"
+        Dim strFile As String = Path.Combine(Application.UserAppDataPath, "GearTraxTempSave1.jpg")
         m_Image.Save(strFile, ImageFormat.Jpeg)
         Try
             Process.Start(strFile)

@@ -136,7 +136,9 @@ Partial Public Class Form1
                 If .ShowDialog() = Windows.Forms.DialogResult.OK Then
                     Dim strSoureFile, strDestFile As String
                     strSoureFile = myFile.FileName
-                    strDestFile = Application.StartupPath & CType("\Documents\Languages\" & myFile.SafeFileName, String)
+                    ' Languages are read (OpenLanguage) and saved (SaveLanguage) in the options folder; the
+                    ' program folder's copies only seed it on the first start.
+                    strDestFile = Path_Options() & CType("\Languages\" & myFile.SafeFileName, String)
                     If File.Exists(strSoureFile) Then
                         Try
                             If File.Exists(strDestFile) Then

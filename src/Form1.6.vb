@@ -32,6 +32,8 @@ Partial Public Class Form1
 		frmGearTrax.TopMost = False
 		Me.TopMost = False
 		RecalculateALL()
+		' The boxes of every screen show their components' values from the start.
+		ResetValuesAll()
 		CheckForUpdate()
 
 	End Sub

@@ -91,8 +91,8 @@ Partial Public Class Form1
                                 .Visible = True
 
                                 ' The drop-down text is drawn two sizes smaller than the combo's
-                                ' FontSize.
-                                .Font = New Font(Me.List1.Font.FontFamily, CType(objActiveControl, ComboBoxKC).FontSize - 2, List1.Font.Style)
+                                ' FontSize (0 takes the style's text box size, as FontKC does).
+                                .Font = New Font(Me.List1.Font.FontFamily, FontKC(objOptions.Style.FontTextbox, CType(objActiveControl, ComboBoxKC).FontSize, List1.Font.Style).Size - 2, List1.Font.Style, GraphicsUnit.Pixel)
 
                             End With
                             ' Returning here also skips the final PIX.Refresh.

@@ -1121,8 +1121,8 @@ Partial Public Class Form1
 
                 My.Forms.frmGearTrax.btnOptionsCadPartTemplate_Click()
 
-                If Default1.objOptions.Template_File_for_Assembly IsNot Nothing Then
-                    txtPartTemplateFile.Text = Default1.objOptions.Template_File_for_Assembly.ToString
+                If Default1.objOptions.strTemplateFilePart IsNot Nothing Then
+                    txtPartTemplateFile.Text = Default1.objOptions.strTemplateFilePart
                 End If
 
                 DefaultGTX.SaveOptionsGTX()

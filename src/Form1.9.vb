@@ -293,9 +293,9 @@ Partial Public Class Form1
 
 					ResetValue(colSpurExpAGMA)
 				End With
-			Case "btnSaveColorFontStyle" '2257
+			Case "Save_Color_Font_Style", "btnSaveColorFontStyle" '2257
 				SaveColorStyle()
-			Case "btnLoadColorFontStyle" '3029
+			Case "Load_Color_Font_Style", "btnLoadColorFontStyle" '3029
 				LoadColorStyle()
 			Case "Save_Language", "btnSaveLanguage" '2266
 				SaveLanguage()

@@ -185,6 +185,10 @@ Public Module Formulas
         For Each obj As Object In colGears
             If obj IsNot Nothing AndAlso obj.strName = strName Then Return obj
         Next
+        ' colGears holds the set last created or opened; the current assembly has its own.
+        For Each obj As Object In objAssemblyGearTeq.colAssyComponents
+            If obj IsNot Nothing AndAlso obj.strName = strName Then Return obj
+        Next
         Return Nothing
     End Function
 

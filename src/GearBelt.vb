@@ -86,6 +86,8 @@ Partial Public Class GearBelt
             Return m_intUnits
         End Get
         Set(value As ciUnits)
+            ' Setting the units already in force (as the start does) converts nothing.
+            If value = m_intUnits Then Exit Property
             m_intUnits = value
             ' The field is assigned before SwitchUnits runs, so the check inside SwitchUnits
             ' passes when called from here.

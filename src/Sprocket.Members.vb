@@ -18,8 +18,22 @@ Partial Public Class Sprocket
     ''' Pitch, roller diameter, chamfer width and chamfer depth typed in for Special_geometry_ASA.
     ''' </summary>
     Private m_dblSpecial(3) As Double
+    Private m_KeywayPosition As KeywayPos
     Public Annotation As New AnnotationSprocket()
 #End Region
+
+    ''' <summary>
+    ''' Angular position of the keyway, on a tooth centre or a space centre (the hub panel's combo).
+    ''' </summary>
+    <Category("z Hub Data"), Description("Sets the angular position of the keyway relative to the Tooth Center or the Space Center.")>
+    Public Property Keyway_Position As KeywayPos
+        Get
+            Return m_KeywayPosition
+        End Get
+        Set(value As KeywayPos)
+            If Not blnLocked Then m_KeywayPosition = value
+        End Set
+    End Property
 
     ''' <summary>
     ''' Starts as a single strand ANSI 40 sprocket with 20 teeth.

@@ -90,6 +90,9 @@ Partial Public Class frmGearTrax
     ''' </summary>
     Public Sub New()
         InitializeComponent()
+        ' The transparent mouse listener lies over the drawing, which shows through it only when
+        ' the drawing is its parent.
+        picScreen2.Parent = picScreen
         Dim intTabs As Integer = frmGearTrax_TABINDEX.GearToothViewer
         ReDim cI(intTabs)
         ReDim sngZeroX(intTabs)
@@ -216,7 +219,7 @@ Partial Public Class frmGearTrax
     ''' diameter, else one unit.
     ''' </summary>
     Private Function PartRadius(ByVal objC As Object) As Double
-        For Each strProp As String In {"OD", "dblBlankOD", "dblPulleyOD", "dblOutsideDiameter", "dblPitchDiameter"}
+        For Each strProp As String In {"OD", "dblBlankOD", "dblPulleyOD", "dblOutsideDiameter", "dblMajorDiameter", "dblPitchDiameter"}
             Dim prop As Reflection.PropertyInfo = objC.GetType.GetProperty(strProp, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
             If prop IsNot Nothing AndAlso prop.GetIndexParameters.Length = 0 Then
                 Try
@@ -277,12 +280,13 @@ Partial Public Class frmGearTrax
     End Sub
 
     ''' <summary>
-    ''' Rebuilds colGears from the components of the assembly positions and redraws.
+    ''' Rebuilds colGears from the components of the assembly and redraws (the positions find
+    ''' their components through colGears, so it is not rebuilt from them).
     ''' </summary>
     Public Sub colGearsRedo()
         colGears.Clear()
-        For Each objAP As AssyPosition In objAssemblyGearTeq.colAssyPositions
-            If Not objAP.objComponent Is Nothing Then colGears.Add(objAP.objComponent)
+        For Each objC As Object In objAssemblyGearTeq.colAssyComponents
+            If Not objC Is Nothing Then colGears.Add(objC)
         Next
         If Not picScreen Is Nothing Then picScreen.Refresh()
     End Sub

@@ -94,10 +94,6 @@ Partial Public Class frmGearTrax
                 r3 = New Rectangle(5, 26, Me.Width - 10, Me.Height - 34)
             End If
 
-            ' Intersect keeps any clip already on the Graphics. The untethered rectangle starts 26
-            ' pixels down and ends 8 pixels above the bottom, so geometry never paints over those
-            ' strips.
-            g.SetClip(r3, CombineMode.Intersect)
             sngX = g.DpiX
             sngY = g.DpiY
             Start = 0
@@ -113,6 +109,12 @@ Partial Public Class frmGearTrax
             ' origin is converted the same way, with DpiX used for both axes.
             g.PageUnit = GraphicsUnit.Inch
             g.TranslateTransform(sngZeroX(Indx) / g.DpiX, sngZeroY(Indx) / g.DpiX)
+            ' Intersect keeps any clip already on the Graphics. The untethered rectangle starts 26
+            ' pixels down and ends 8 pixels above the bottom, so geometry never paints over those
+            ' strips.
+            ' r3 is in pixels and is set after the transform, in its inches, as Mono's GDI+ keeps a clip in the
+            ' units it was given and would read the pixels as inches once PageUnit changes.
+            g.SetClip(New RectangleF(r3.X / g.DpiX - sngZeroX(Indx) / g.DpiX, r3.Y / g.DpiY - sngZeroY(Indx) / g.DpiX, r3.Width / g.DpiX, r3.Height / g.DpiY), CombineMode.Intersect)
 
             Dim myPenImageLines As New Pen(Color.Black, 2 / g.DpiX)
             Dim myPenProblem As New Pen(Color.Blue, 1 / g.DpiX)
@@ -211,7 +213,7 @@ Partial Public Class frmGearTrax
                                 '==========================================================================
                                 If objOptions.blnShowParabolic And frmSizingIsHandleCreated Then
                                     If .blnIsMePinion Then
-                                        If objSpurGear1.External_Internal_Rack = Spur.ExternalInternalRack.None Then
+                                        If objSpurGear1.External_Internal_Rack = Spur.ExternalInternalRack.External Then
                                             Dim SpLines2() As PointF = Nothing
                                             Dim intSubsectinNumber As Short
                                             Dim critStart As Double, critA2 As Double, critZ As Double, critR As Double, critIr2 As Double, critXR As Double
@@ -244,7 +246,7 @@ Partial Public Class frmGearTrax
                                             End If
                                         End If
                                     Else
-                                        If objSpurGear2.External_Internal_Rack = Spur.ExternalInternalRack.None Then
+                                        If objSpurGear2.External_Internal_Rack = Spur.ExternalInternalRack.External Then
                                             Dim SpLines2() As PointF = Nothing
                                             Dim critStart As Double, critA2 As Double, critZ As Double, critR As Double, critIr2 As Double, critXR As Double
                                             objSpurSizingg.GetToothThicknessAtCriticalPoint(True, critStart, critA2, critZ, critR, critIr2, critXR, objAPSpurGear2.intSpurSizingMethod)
@@ -282,7 +284,7 @@ Partial Public Class frmGearTrax
                                 ' External spur teeth, cylinder and hub come from separate
                                 ' routines. The internal, face and rack forms are drawn inline
                                 ' below.
-                                If .External_Internal_Rack = Spur.ExternalInternalRack.None Then
+                                If .External_Internal_Rack = Spur.ExternalInternalRack.External Then
                                     DrawSpurExternalTeeth(g, colGT, objAssyPosition, myPen6, Points, myDB, x3, y3, intZ, "Z"c, sngEW(Indx), sngNS(Indx), cI(Indx))
                                 ElseIf .External_Internal_Rack = Spur.ExternalInternalRack.Internal Then
                                     If objAssyPosition.dblDiameterActual(True) > 0 Then
@@ -614,7 +616,7 @@ Partial Public Class frmGearTrax
                                 ' Pitch, major, minor and base circles are drawn here only for
                                 ' internal and face gears, and a face gear gets the pitch circle
                                 ' alone.
-                                If Not (.External_Internal_Rack = Spur.ExternalInternalRack.Rack Or .External_Internal_Rack = Spur.ExternalInternalRack.None) Then
+                                If Not (.External_Internal_Rack = Spur.ExternalInternalRack.Rack Or .External_Internal_Rack = Spur.ExternalInternalRack.External) Then
                                     If .External_Internal_Rack = Spur.ExternalInternalRack.Face Then
                                         DrawCircle3d(g, myPenPitchLine2, .dblPitchDiameter, x3, y3, intZ, 0, sngEW(Indx), sngNS(Indx), 60, cI(Indx) / .Inch, 0.25, False, 0)
                                     Else
@@ -681,14 +683,14 @@ Partial Public Class frmGearTrax
                                 LastX = r * Math.Sin(objAssyPosition.sngMateCompensateAngle * (Math.PI / 180)) - r * Math.Cos(objAssyPosition.sngMateCompensateAngle * (Math.PI / 180))
                                 LastY = r * Math.Cos(objAssyPosition.sngMateCompensateAngle * (Math.PI / 180)) + r * Math.Sin(objAssyPosition.sngMateCompensateAngle * (Math.PI / 180))
                                 Dim myPen66 = New Pen(Color.FromArgb(120, myPen6.Color), 1 / g.DpiX)
-                                If (.External_Internal_Rack = Spur.ExternalInternalRack.None) Then
+                                If (.External_Internal_Rack = Spur.ExternalInternalRack.External) Then
                                     DrawSpurCyclinder3dRev1(g, colGT, objAssyPosition, myPen66, myPen66, "Z"c, sngEW(Indx), sngNS(Indx), cI(Indx))
                                 ElseIf .External_Internal_Rack = Spur.ExternalInternalRack.Internal Then
                                     DrawSpurCyclinder3d(g, colGT, objAssyPosition, myPen66, myPen66, "Z"c, sngEW(Indx), sngNS(Indx), cI(Indx))
                                 ElseIf .External_Internal_Rack = Spur.ExternalInternalRack.Face Then
                                     DrawSpurCyclinder3d(g, colGT, objAssyPosition, myPen66, myPen66, "Z"c, sngEW(Indx), sngNS(Indx), cI(Indx))
                                 End If
-                                If .External_Internal_Rack = Spur.ExternalInternalRack.None Then DrawHub(g, colGT, objAssyPosition, 0, 0, 0, sngEW(Indx), sngNS(Indx), cI(Indx), myPen6, 0)
+                                If .External_Internal_Rack = Spur.ExternalInternalRack.External Then DrawHub(g, colGT, objAssyPosition, 0, 0, 0, sngEW(Indx), sngNS(Indx), cI(Indx), myPen6, 0)
                                 ' Over-pin marks are shown for external and internal spurs only,
                                 ' never for rack or face gears.
                                 If objOptions.Show_Over_Under_Pins And Not (.External_Internal_Rack = Spur.ExternalInternalRack.Rack) And Not (.External_Internal_Rack = Spur.ExternalInternalRack.Face) Then

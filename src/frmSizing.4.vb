@@ -606,8 +606,8 @@ Partial Public Class frmSizing
             ' and ends up in a notetext window
             'Put the file in the last selected file path
 
-            If DefaultGTX.objSpurAssy.strAssyPath = "File Not Saved" Then
-                ' "File Not Saved" means the assembly has no folder yet, so the file goes beside
+            If DefaultGTX.objSpurAssy.strAssyPath = "" Then
+                ' An empty path means the assembly has no folder yet, so the file goes beside
                 ' the executable.
                 sFName = Application.StartupPath & "\" & strFileName & ".txt"
             Else
@@ -702,7 +702,7 @@ Partial Public Class frmSizing
             Dim x As Integer
             Dim r As Double
             sFileOutput = ""
-            If DefaultGTX.objSpurAssy.strAssyPath = "File Not Saved" Then
+            If DefaultGTX.objSpurAssy.strAssyPath = "" Then
                 sFileOutput = Application.StartupPath & "\" & strFileName & ".csv"
             Else
                 sFileOutput = DefaultGTX.objSpurAssy.strAssyPath & strFileName & ".csv"

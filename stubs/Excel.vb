@@ -46,9 +46,10 @@ Namespace Excel
         Friend Sub New(app As Application)
             m_App = app
         End Sub
-        ''' <summary>A new workbook holds no sheet until Sheets.Add is called.</summary>
+        ''' <summary>A new workbook holds one sheet, as Excel's does; Sheets.Add adds more.</summary>
         Public Function Add() As Workbook
             Dim book As New Workbook(Items.Count + 1)
+            book.Sheets.Add()
             Items.Add(book)
             Return book
         End Function

@@ -5,29 +5,7 @@
 Public Class SpurTests
 
     Public Sub New()
-        If Default1.objOptions Is Nothing Then Default1.objOptions = New Options()
-        objAPSpurGear1.strComponentName = objSpurGear1.strName
-        objAPSpurGear1.Mate_Type = MateType.None
-        objAPSpurGear2.strComponentName = objSpurGear2.strName
-        objAPSpurGear2.Mate_Type = MateType.Gear
-        objAPSpurGear2.strMate = objAPSpurGear1.strName
-        For Each o As Object In {objAPSpurGear1, objAPSpurGear2}
-            If Not objSpurAssy.colAssyPositions.Cast(Of Object).Contains(o) Then objSpurAssy.colAssyPositions.Add(o)
-        Next
-        For Each o As Object In {objSpurGear1, objSpurGear2}
-            If Not colGears.Cast(Of Object).Contains(o) Then colGears.Add(o)
-        Next
-        objAssemblyGearTeq = objSpurAssy
-        For Each s As Spur In {objSpurGear1, objSpurGear2}
-            s.Units = ciUnits.Inches
-            s.Gear_Standard = Spur.Standards.Coarse_Pitch_Involute_20deg
-            s.Helix_Angle = "0"
-            s.Pitch_Diametral = "10"
-            s.Addendum_Modification_Coefficient = "0"
-            s.Backlash = "0"
-        Next
-        objSpurGear1.Number_of_teeth = "18"
-        objSpurGear2.Number_of_teeth = "28"
+        DefaultSpurPair()
     End Sub
 
     <Fact>

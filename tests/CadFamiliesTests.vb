@@ -1,0 +1,175 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+
+''' <summary>
+''' CAD creation of each family. From the CAD panel the Create button stops at the licence check
+''' (the licence stand-in always refuses); behind the check, each family's part is built by
+''' CreatePartInCad on the CAD stand-in as CreateActiveComponent calls it (kind 0, worm wheel 1 and
+''' worm 2, ACME nut 10 and screw 11, cycloidal lobes 12, pins 13, internal 14, external 15). The
+''' stand-in saves a document as a text listing; only unit-free values are checked here.
+''' </summary>
+Public Class CadFamiliesTests
+    Implements IDisposable
+
+    Private ReadOnly f As Form1
+    Private ReadOnly m_strDir As String = Path.Combine(Path.GetTempPath(), "cadf_" & Guid.NewGuid.ToString("N")) & Path.DirectorySeparatorChar
+    ''' <summary>The tooth counts the tests set, put back when each test ends (the program's globals are shared).</summary>
+    Private ReadOnly m_arrTeeth() As Object
+
+    Public Sub New()
+        f = StartedForm1()
+        Directory.CreateDirectory(m_strDir)
+        m_arrTeeth = {objBevel01.intNumberOfTeeth, objBevel02.intNumberOfTeeth, objSprocket01.intNumberofTeeth, objGearBelt01.intNumberOfTeeth,
+            objWorm01.intNumberOfTeeth, objSplineEXT.intNumberOfTeeth, objSplineINT.intNumberOfTeeth, objCycloidalSet.intLobes}
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        objBevel01.intNumberOfTeeth = m_arrTeeth(0) : objBevel02.intNumberOfTeeth = m_arrTeeth(1)
+        objSprocket01.intNumberofTeeth = m_arrTeeth(2) : objGearBelt01.intNumberOfTeeth = m_arrTeeth(3)
+        objWorm01.intNumberOfTeeth = m_arrTeeth(4) : objSplineEXT.intNumberOfTeeth = m_arrTeeth(5)
+        objSplineINT.intNumberOfTeeth = m_arrTeeth(6) : objCycloidalSet.intLobes = m_arrTeeth(7)
+        RecalculateALL()
+        Directory.Delete(m_strDir, True)
+    End Sub
+
+    Private Shared Sub Raise(target As Control, strOn As String, e As EventArgs)
+        GetType(Control).GetMethod(strOn, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {e})
+    End Sub
+
+    Private Sub ClickOn(c As BasicInherit)
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, c.Left + c.Width \ 2, c.Top + c.Height \ 2, 0)
+        Raise(f.PIX, "OnMouseDown", e)
+        Raise(f.PIX, "OnMouseUp", e)
+    End Sub
+
+    Private Sub Pick(c As ComboBoxKC, strItem As String)
+        ClickOn(c)
+        f.List1.SelectedIndex = f.List1.Items.Cast(Of Object).ToList.FindIndex(Function(o) o.ToString = strItem)
+    End Sub
+
+    Private Shared Function Find(Of T As BasicInherit)(col As Collection, strName As String) As T
+        For Each c As Object In col
+            If TypeOf c Is T AndAlso CType(c, BasicInherit).UniqueName = strName Then Return CType(c, T)
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>Builds one part of objC as CreateActiveComponent does and returns the saved listing.</summary>
+    Private Function Build(objC As Object, ap As AssyPosition, intKind As Short) As String
+        Dim strFile As String = m_strDir & objC.strName & intKind & strPartExtension
+        Assert.True(CreatePartInCad(objC, ap, strFile, intKind))
+        Return File.ReadAllText(strFile)
+    End Function
+
+    <Fact>
+    Public Sub CreateFromTheSpurCADPanelStopsAtTheLicenceCheck()
+        Pick(cboGearTraxTabs, "Spur_Helical")
+        objOptions.Tooth_Creation = Options.enmToothCreation.With_Splines
+        Dim btnPanel = Find(Of SideButtonKC)(f.colActive, "SpurCAD")
+        ClickOn(btnPanel)
+        Dim btnCreate = Find(Of ButtonImgKC)(colExpandedCollection, "btnSpurCreateInCAD")
+        Try
+            ' Parts and assembly (CreateAll), one part (CreateActiveComponent) and the tooth
+            ' entities (CreateToothOnly): each refuses with no window and disables both forms.
+            For Each strChoice In {"Both_models_and_assembly", "Pinion_only", "Pinion_Tooth_Entities"}
+                Pick(cboSpurCreate, strChoice)
+                Assert.Equal(strChoice, cboSpurCreate.Text)
+                Dim shown = Answering(Sub() ClickOn(btnCreate))
+                Assert.Empty(shown)
+                Assert.False(f.Enabled)
+                Assert.False(GearTrax.My.MyProject.Forms.frmGearTrax.Enabled)
+                Assert.True(btnCreate.Enabled)
+                GearTrax.My.MyProject.Forms.frmGearTrax.EnableGearTrax(True)
+            Next
+        Finally
+            GearTrax.My.MyProject.Forms.frmGearTrax.EnableGearTrax(True)
+            Pick(cboSpurCreate, "Both_models_and_assembly")
+            ClickOn(btnPanel)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub BevelPartIsBlendCutAndPatterned()
+        objBevel01.intNumberOfTeeth = 20 : objBevel02.intNumberOfTeeth = 40
+        Dim strList = Build(objBevel01, objAPBevel01, 0)
+        ' Pitch angle atan(20 / 40) = 26.5651°; the tooth space is blended through 7 sections and
+        ' patterned 20 times, 2π / 20 = 0.314159265 rad apart.
+        Assert.Contains("Pitch Angle = 26.5651°", strList)
+        Assert.Contains("BlendCut ""ToothCutBevel01"" profiles=ToothSection1Bevel01,", strList)
+        Assert.Contains("CirPattern ""PatternBevel01"" seeds=ToothCutBevel01 axis=Axis1 instances=20 D1=0.314159265", strList)
+    End Sub
+
+    <Fact>
+    Public Sub SprocketPartIsPatterned()
+        objSprocket01.intNumberofTeeth = 20
+        Dim strList = Build(objSprocket01, objAPSprocket01, 0)
+        ' 20 teeth: 2π / 20 = 0.314159265 rad.
+        Assert.Contains("CirPattern ""PatternSprocket01"" seeds=ToothExtrudeCutSprocket01 axis=Axis1 instances=20 geometry-pattern D1=0.314159265", strList)
+    End Sub
+
+    <Fact>
+    Public Sub GearBeltPulleyPartIsPatterned()
+        objGearBelt01.intNumberOfTeeth = 30
+        Dim strList = Build(objGearBelt01, objAPGearBelt01, 0)
+        ' 30 teeth: 2π / 30 = 0.20943951 rad.
+        Assert.Contains("CirPattern ""PatternGearBelt01"" seeds=ToothExtrudeCutGearBelt01 axis=Axis1 instances=30 geometry-pattern D1=0.20943951", strList)
+    End Sub
+
+    <Fact>
+    Public Sub VBeltPulleyPartIsRevolved()
+        Dim strList = Build(objPulley01, objAPPulley01, 0)
+        ' The grooved section is revolved a full turn, 2π rad.
+        Assert.Contains("Revolution ""Pulley01"" sketch=SketchRevolvePulley01 axis=Line1 D1=6.283185307", strList)
+    End Sub
+
+    <Fact>
+    Public Sub WormWheelAndWormPartsAreCut()
+        objWorm01.intNumberOfTeeth = 40
+        Dim strWheel = Build(objWorm01, objAPWorm01, 1)
+        ' The wheel's tooth space is blended through its sections and patterned 40 times,
+        ' 2π / 40 = 0.157079633 rad apart.
+        Assert.Contains("BlendCut ""ToothCutWorm01"" profiles=ToothSection1Worm01,", strWheel)
+        Assert.Contains("CirPattern ""PatternWorm01"" seeds=ToothCutWorm01 axis=Axis1 instances=40 D1=0.157079633", strWheel)
+        ' The worm's thread is swept along its helix.
+        Dim strWorm = Build(objWorm01, objAPWorm01, 2)
+        Assert.Contains("CutSweep ""ThreadCutWorm01"" profile=ThreadSketchWorm01 path=WormHelixWorm01", strWorm)
+    End Sub
+
+    <Fact>
+    Public Sub AcmeNutAndScrewAreThreaded()
+        ' Default set: pitch 0.2 in, screw 6 in, nut 1.5 in long: 6 / 0.2 = 30 and 1.5 / 0.2 = 7.5 turns.
+        Dim objACME As New ACMEScrewThreadSet("ACME01")
+        Dim ap As New AssyPosition("apACME01")
+        Assert.Contains("Revolutions=7.5 ", Build(objACME, ap, 10))
+        Dim strScrew = Build(objACME, ap, 11)
+        Assert.Contains("Revolutions=30 ", strScrew)
+        Assert.Contains("CutSweep ""ThreadCutACME01_screw"" profile=ThreadSketchACME01_screw path=HelixACME01_screw", strScrew)
+    End Sub
+
+    <Fact>
+    Public Sub SplinePartsArePatterned()
+        objSplineEXT.intNumberOfTeeth = 24 : objSplineINT.intNumberOfTeeth = 24
+        ' 24 teeth: 2π / 24 = 0.261799388 rad.
+        Assert.Contains("CirPattern ""PatternSplineEXT"" seeds=ToothExtrudeCutSplineEXT axis=Axis1 instances=24 D1=0.261799388", Build(objSplineEXT, objAPSplineEXT, 0))
+        Assert.Contains("CirPattern ""PatternSplineINT"" seeds=ToothExtrudeCutSplineINT axis=Axis1 instances=24 D1=0.261799388", Build(objSplineINT, objAPSplineINT, 0))
+    End Sub
+
+    <Fact>
+    Public Sub CycloidalPartsAreBuilt()
+        objCycloidalSet.intLobes = 12
+        Assert.Contains("Cut ""BoreCutLobes"" sketch=BoreSketchLobes", Build(objCycloidalSet, objAPCycloidal, 12))
+        ' 12 lobes run on 13 pins: the one pin is patterned 13 times, 2π / 13 = 0.483321947 rad apart.
+        Assert.Contains("CirPattern ""PatternCycloidal01Pins"" seeds=Cycloidal01Pins axis=Axis1 instances=13 D1=0.483321947", Build(objCycloidalSet, objAPCycloidal, 13))
+        Assert.Contains("Extrusion ""Cycloidal01INT""", Build(objCycloidalSet, objAPCycloidal, 14))
+        Assert.Contains("Extrusion ""Cycloidal01EXT""", Build(objCycloidalSet, objAPCycloidal, 15))
+    End Sub
+
+    <Fact>
+    Public Sub EllipticalPartIsCutAndMirrored()
+        Dim strList = Build(objEllipticalGear, objAPElliptical1, 0)
+        ' The teeth of one quarter are cut, then mirrored about the Top and the Right planes.
+        Assert.Contains("Cut ""TeethCutExtrude"" sketch=TeethCutSketch", strList)
+        Assert.Contains("MirrorPattern ""Mirror2"" seeds=Mirror1 plane=Right Plane", strList)
+    End Sub
+End Class

@@ -1,0 +1,87 @@
+Imports System.IO
+Imports System.Text.RegularExpressions
+
+''' <summary>
+''' CAD creation on the CAD system's stand-in, behind the licence check: the calls the gate's
+''' callers (CreateActiveComponent, CreateAll) make once it has passed, on the default spur pair
+''' (18 and 28 teeth, 10 diametral pitch, 20°, face 1 in, bore 0.5 in). The stand-in saves a
+''' document as a text listing, lengths in metres.
+''' </summary>
+Public Class CadTests
+
+    Private ReadOnly m_strDir As String = Path.Combine(Path.GetTempPath(), "cad_" & Guid.NewGuid.ToString("N")) & Path.DirectorySeparatorChar
+
+    Public Sub New()
+        ' The program builds its screen controls (av) at start, before any creation; the centre
+        ' distance lock the part properties read is one of them.
+        DefaultSpurPair()
+        Directory.CreateDirectory(m_strDir)
+    End Sub
+
+    <Fact>
+    Public Sub SpurGearPartIsBuiltAndSaved()
+        Dim strFile As String = m_strDir & "SpurGear1" & strPartExtension
+        Assert.True(CreatePartInCad(objSpurGear1, objAPSpurGear1, strFile, 0))
+        Dim strList As String = File.ReadAllText(strFile)
+        ' The tooth space sketch is cut through the blank and patterned 18 times, 360° / 18 = 20°
+        ' = 0.34906585 rad apart.
+        Assert.Contains("Sketch ""SketchToothSpurGear1"" plane=Front Plane", strList)
+        Assert.Contains("Cut ""ToothExtrudeCutSpurGear1"" sketch=SketchToothSpurGear1", strList)
+        Assert.Contains("CirPattern ""PatternSpurGear1"" seeds=ToothExtrudeCutSpurGear1 axis=Axis1 instances=18 D1=0.34906585", strList)
+        ' Outside diameter (N + 2) / P = 20 / 10 = 2.0 in = 0.0508 m; root diameter
+        ' (N - 2 × 1.25) / P = 15.5 / 10 = 1.55 in = 0.03937 m.
+        Assert.Contains("MajorDiameter@AuxiliarySketchSpurGear1 Diameter [Circle3] = 0.0508", strList)
+        Assert.Contains("MinorDiameter@AuxiliarySketchSpurGear1 Diameter [Circle4] = 0.03937", strList)
+        Assert.Contains("OutsideRadius@SketchRevolveSpurGear1 Vertical [Line3, Point1@Origin] = 0.0254", strList)
+        ' The tooth space reaches down to the root circle: its spline's innermost point lies on
+        ' radius 0.775 in = 0.019685 m.
+        Dim strSpline As String = Regex.Match(strList, "Spline1 Spline points=\d+ (.*)").Groups(1).Value
+        Dim dblMin As Double = Regex.Matches(strSpline, "\(([-\d.E]+), ([-\d.E]+), ").Cast(Of Match) _
+            .Min(Function(m) Math.Sqrt(Val(m.Groups(1).Value) ^ 2 + Val(m.Groups(2).Value) ^ 2))
+        Assert.Equal(0.019685, dblMin, 5)
+        ' The gear data go with it as custom properties.
+        Assert.Contains("Number of Teeth = 18", strList)
+        Assert.Contains("InternalID = " & objSpurGear1.strInternalID, strList)
+    End Sub
+
+    <Fact>
+    Public Sub SpurPairIsPlacedAndMatedAsCreateAllDoes()
+        For Each ap In {objAPSpurGear1, objAPSpurGear2}
+            Assert.True(CreatePartInCad(ap.objComponent, ap, m_strDir & ap.objComponent.strName & strPartExtension, 0))
+        Next
+        Dim objCad = GetCAD()
+        Dim objAssy = StartNewAssembly(objCad, "in")
+        SaveCadAssembly(objAssy, m_strDir & "Pair")
+        Dim dblScale As Double = GetCadScaling(objSpurGear1)
+        For Each ap In {objAPSpurGear1, objAPSpurGear2}
+            Assert.NotNull(AddComponentToAssembly(objCad, objAssy, m_strDir & ap.objComponent.strName & strPartExtension, ap.objComponent.strName,
+                ap.dblX * dblScale, ap.dblY * dblScale, ap.dblZ * dblScale, ap.sngMateCompensateAngle, "Z"))
+        Next
+        AddCadGearFixedMates(objAssy, "SpurGear1", "-1@Pair")
+        AddCadGearMates(objAssy, 28, 18, objAPSpurGear2.dblX * dblScale, 0, 0, objAPSpurGear2.sngMateCompensateAngle, "SpurGear2", 1, "SpurGear1", 1, "", "Pair")
+        Assert.True(SaveCadAssembly(objAssy, m_strDir & "Pair"))
+        Dim strList As String = File.ReadAllText(m_strDir & "Pair" & strAssemblyExtension)
+        ' Centre distance (18 + 28) / (2 × 10) = 2.3 in = 0.05842 m along X; the gear is turned
+        ' half its tooth pitch, π / 28 = 0.1121997 rad (cos 0.993712, sin 0.111964), to mesh.
+        Assert.Contains("SpurGear2-1 file=" & m_strDir & "SpurGear2" & strPartExtension & " config=SpurGear2 floating transform=(0.993712211, -0.11196447, 0, 0.11196447, 0.993712211, 0, 0, 0, 1, 0.05842, 0, 0, 1", strList)
+        ' The pinion is fixed on the origin by its three planes; the pair turns in the ratio of the teeth.
+        Assert.Contains("COINCIDENT [Right Plane@SpurGear1-1 | Right Plane] align=ALIGNED", strList)
+        Assert.Contains("GEAR [Axis1@SpurGear2-1 | Axis1@SpurGear1-1] align=ALIGNED ratio=28:18", strList)
+        Assert.Contains("COINCIDENT [Front Plane@SpurGear2-1 | Front Plane@SpurGear1-1] align=ALIGNED", strList)
+    End Sub
+
+    <Fact>
+    Public Sub OpenByCadPartFindsTheComponentOfTheSavedAssembly()
+        ' A part saved from a saved assembly names its .gtx file; with that assembly open, File >
+        ' Open by CAD part links the active part to the component it was made from.
+        Dim strOld As String = objSpurAssy.strFullAssyName
+        objSpurAssy.strFullAssyName = m_strDir & "Pair.gtx"
+        Try
+            Assert.True(CreatePartInCad(objSpurGear2, objAPSpurGear2, m_strDir & "SpurGear2" & strPartExtension, 0))
+            Assert.Contains("GearTrax File = " & m_strDir & "Pair.gtx", File.ReadAllText(m_strDir & "SpurGear2" & strPartExtension))
+            Assert.Equal(objSpurGear2.strInternalID, LinkGTX())
+        Finally
+            objSpurAssy.strFullAssyName = strOld
+        End Try
+    End Sub
+End Class

@@ -1,0 +1,108 @@
+Imports System.Drawing
+Imports System.Reflection
+Imports System.Windows.Forms
+
+''' <summary>
+''' The Spur screen as the program starts it: Form1's default instance is shown, so Form1_Load
+''' builds the controls (av) and switches to the Spur screen. The mouse and keys go through the
+''' handlers the program wires on PIX and Text1.
+''' </summary>
+Public Class ControlsTests
+
+    ''' <summary>
+    ''' Starts the form before a test body is compiled: Mono may run a module's initializer when a
+    ''' method naming it is compiled, and the program first uses its modules from Form1.
+    ''' </summary>
+    Public Sub New()
+        DefaultSpurPair()
+        StartedForm1().ResetValuesAll()
+    End Sub
+
+    ''' <summary>Raises a control's event the way Windows Forms does, through its protected On... method.</summary>
+    Private Shared Sub Raise(target As Control, strOn As String, e As EventArgs)
+        GetType(Control).GetMethod(strOn, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {e})
+    End Sub
+
+    ''' <summary>A left click (down, up) on PIX at the centre of the control.</summary>
+    Private Shared Sub ClickOn(f As Form1, c As BasicInherit)
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, c.Left + c.Width \ 2, c.Top + c.Height \ 2, 0)
+        Raise(f.PIX, "OnMouseDown", e)
+        Raise(f.PIX, "OnMouseUp", e)
+    End Sub
+
+    ''' <summary>The first control of type T on the active screen bound to strProperty for the given gear.</summary>
+    Private Shared Function Bound(Of T As BasicInherit)(f As Form1, strProperty As String, Optional objComponent As Object = Nothing) As T
+        For Each c As Object In f.colActive
+            If TypeOf c Is T AndAlso c.PropertyName = strProperty AndAlso
+               (objComponent Is Nothing OrElse c.Components(1) Is objComponent) Then Return CType(c, T)
+        Next
+        Return Nothing
+    End Function
+
+    <Fact>
+    Public Sub SpurScreenIsDrawnOnPIX()
+        Dim f = StartedForm1()
+        Assert.Same(colControlsSpur, f.colActive)
+        Dim txt = Bound(Of TextBoxKC)(f, "Pitch_Diametral")
+        Assert.True(txt.Visible)
+
+        ' A point inside the box, left of its right-aligned text: PIX's Paint draws it with the
+        ' text box fill (a gradient between the style's two text box colours); hidden, the screen shows.
+        Dim x = txt.Left + 3, y = txt.Top + txt.Height \ 2
+        Dim bmp As New Bitmap(f.PIX.Width, f.PIX.Height)
+        f.PIX.DrawToBitmap(bmp, New Rectangle(0, 0, bmp.Width, bmp.Height))
+        Dim pxShown = bmp.GetPixel(x, y)
+        txt.Visible = False
+        f.PIX.DrawToBitmap(bmp, New Rectangle(0, 0, bmp.Width, bmp.Height))
+        Dim pxHidden = bmp.GetPixel(x, y)
+        txt.Visible = True
+
+        Dim cU = objOptions.Style.Color_Textbox_Upper, cL = objOptions.Style.Color_Textbox_Lower
+        Assert.InRange(CInt(pxShown.R), Math.Min(cU.R, cL.R) - 2, Math.Max(cU.R, cL.R) + 2)
+        Assert.InRange(CInt(pxShown.G), Math.Min(cU.G, cL.G) - 2, Math.Max(cU.G, cL.G) + 2)
+        Assert.InRange(CInt(pxShown.B), Math.Min(cU.B, cL.B) - 2, Math.Max(cU.B, cL.B) + 2)
+        Assert.NotEqual(pxShown, pxHidden)
+    End Sub
+
+    <Fact>
+    Public Sub TextBoxClickOpensEditorAndEnterWritesAndRecalculates()
+        Dim f = StartedForm1()
+        Dim txt = Bound(Of TextBoxKC)(f, "Pitch_Diametral")
+        Dim txtPD = Bound(Of TextBoxKC)(f, "Diameter_Pitch", objSpurGear1)
+
+        Dim strPDBefore = txtPD.Text
+
+        ClickOn(f, txt)
+        Assert.True(f.Text1.Visible)
+        Assert.Equal(New Point(txt.Left, txt.Top), f.Text1.Location)
+        Assert.Equal(txt.Text, f.Text1.Text)
+
+        f.Text1.Text = "8"
+        Raise(f.Text1, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+
+        ' Written to every gear of the text box; the pinion's pitch diameter, 18 teeth / 8 = 2.25 in,
+        ' is recalculated and its box shows the new value.
+        Assert.False(f.Text1.Visible)
+        Assert.Equal(8.0, objSpurGear1.dblDiametralPitch, 9)
+        Assert.Equal(8.0, objSpurGear2.dblDiametralPitch, 9)
+        Assert.Equal(2.25 * objSpurGear1.Inch, objSpurGear1.dblPitchDiameter, 9)
+        Assert.Equal(objSpurGear1.Diameter_Pitch, txtPD.Text)
+        Assert.NotEqual(strPDBefore, txtPD.Text)
+        Assert.Equal("8.0000", txt.Text)
+    End Sub
+
+    <Fact>
+    Public Sub CheckBoxClickTogglesItAndItsProperty()
+        Dim f = StartedForm1()
+        Dim chk = Bound(Of CheckBoxKC)(f, "Visiblep")
+        Dim blnBefore = chk.Checked
+
+        ClickOn(f, chk)
+        Assert.Equal(Not blnBefore, chk.Checked)
+        Assert.Equal(chk.Checked, objSpurGear1.Visiblep)
+
+        ClickOn(f, chk)
+        Assert.Equal(blnBefore, chk.Checked)
+        Assert.Equal(blnBefore, objSpurGear1.Visiblep)
+    End Sub
+End Class

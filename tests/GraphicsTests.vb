@@ -1,0 +1,145 @@
+Imports System.Drawing
+Imports System.Reflection
+Imports System.Windows.Forms
+
+''' <summary>
+''' The graphics window as the program starts it (Form1 shown, which shows frmGearTrax), driven
+''' through its toolbar and mouse events on the default spur pair.
+''' </summary>
+Public Class GraphicsTests
+
+    Private ReadOnly gfx As frmGearTrax
+
+    Public Sub New()
+        StartedForm1()
+        gfx = GearTrax.My.MyProject.Forms.frmGearTrax
+        DefaultGTX.tabGearTraxSelectedIndex = 0
+        Default1.objAssemblyGearTeq = DefaultGTX.objSpurAssy
+        Default1.objActiveComponent = DefaultGTX.objSpurGear1
+        Default1.objActivePosition = DefaultGTX.objAPSpurGear1
+    End Sub
+
+    ''' <summary>Raises a protected mouse event of c (OnMouseDown, OnMouseMove, OnMouseUp).</summary>
+    Private Shared Sub Mouse(c As Control, strEvent As String, x As Integer, y As Integer)
+        GetType(Control).GetMethod(strEvent, BindingFlags.NonPublic Or BindingFlags.Instance) _
+            .Invoke(c, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
+    End Sub
+
+    ''' <summary>A click on toolbar button b: a mouse-up in the middle of its slot on picScreen2.</summary>
+    Private Sub Tool(b As ToolBarButtonsKC)
+        With CreateControls.myToolBars
+            Mouse(gfx.picScreen2, "OnMouseUp", .Left + CInt(b) * .Spacing + .Spacing \ 2, .Top + .Height \ 2)
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Paints picScreen into a bitmap through its Paint event and returns the box around the
+    ''' pixels drawn in the colours of the active assembly's parts.
+    ''' </summary>
+    Private Function DrawnBox() As Rectangle
+        Dim w As Integer = gfx.picScreen.Width, h As Integer = gfx.picScreen.Height
+        Dim colColors As New List(Of Color)
+        For Each ap As AssyPosition In Default1.objAssemblyGearTeq.colAssyPositions
+            colColors.Add(ap.objComponent.Part_Color)
+        Next
+        Dim x0 = w, y0 = h, x1 = -1, y1 = -1
+        Using bmp As New Bitmap(w, h)
+            Using g = Graphics.FromImage(bmp)
+                GetType(Control).GetMethod("OnPaint", BindingFlags.NonPublic Or BindingFlags.Instance) _
+                    .Invoke(gfx.picScreen, {New PaintEventArgs(g, New Rectangle(0, 0, w, h))})
+            End Using
+            For y = 0 To h - 1
+                For x = 0 To w - 1
+                    Dim p = bmp.GetPixel(x, y)
+                    If colColors.Exists(Function(c) Near(p, c)) Then
+                        x0 = Math.Min(x0, x) : x1 = Math.Max(x1, x)
+                        y0 = Math.Min(y0, y) : y1 = Math.Max(y1, y)
+                    End If
+                Next
+            Next
+        End Using
+        Return Rectangle.FromLTRB(x0, y0, x1 + 1, y1 + 1)
+    End Function
+
+    Private Shared Function Near(a As Color, b As Color) As Boolean
+        Return Math.Abs(CInt(a.R) - b.R) + Math.Abs(CInt(a.G) - b.G) + Math.Abs(CInt(a.B) - b.B) < 30
+    End Function
+
+    <Fact>
+    Public Sub ZoomToFitFramesTheSpurPair()
+        Tool(ToolBarButtonsKC.Front)
+        Tool(ToolBarButtonsKC.Zoom_to_Fit)
+        Dim r = DrawnBox()
+        Dim w = gfx.picScreen.Width, h = gfx.picScreen.Height
+        ' Both gears lie inside the drawing, and the pair's outside circles fill 0.9 of it along
+        ' the tighter side, less the tooth spaces at the very edge (the OD is met only at tips).
+        Assert.True(r.Left > 0 And r.Top > 0 And r.Right < w And r.Bottom < h, r.ToString)
+        Dim fill = Math.Max(r.Width / w, r.Height / h)
+        Assert.InRange(fill, 0.85, 0.91)
+    End Sub
+
+    <Fact>
+    Public Sub PanDragMovesTheDrawing()
+        Tool(ToolBarButtonsKC.Front)
+        Tool(ToolBarButtonsKC.Zoom_to_Fit)
+        Dim before = DrawnBox()
+        Tool(ToolBarButtonsKC.Pan)
+        ' Drag 40 right and 25 down: the drawing follows by the same pixels.
+        Mouse(gfx.picScreen, "OnMouseDown", 200, 200)
+        Mouse(gfx.picScreen, "OnMouseMove", 240, 225)
+        Mouse(gfx.picScreen, "OnMouseUp", 240, 225)
+        Tool(ToolBarButtonsKC.Pan)
+        Dim after = DrawnBox()
+        Assert.Equal(New Point(before.X + 40, before.Y + 25), after.Location)
+    End Sub
+
+    <Fact>
+    Public Sub AnimationStepTurnsTheDriverAndItsMate()
+        Dim a1 = DefaultGTX.objAPSpurGear1.sngMateCompensateAngle
+        Dim a2 = DefaultGTX.objAPSpurGear2.sngMateCompensateAngle
+        Tool(ToolBarButtonsKC.Step_Forward)
+        ' The driver (18 teeth) turns 1° = 0.017453 rad; the 28-tooth mate turns back by the
+        ' pitch diameter ratio: -0.017453 × 18 / 28 = -0.011220 rad.
+        Assert.Equal(0.017453, DefaultGTX.objAPSpurGear1.sngMateCompensateAngle - a1, 5)
+        Assert.Equal(-0.01122, DefaultGTX.objAPSpurGear2.sngMateCompensateAngle - a2, 5)
+    End Sub
+
+    <Fact>
+    Public Sub TopViewShowsThePairEdgeOn()
+        Tool(ToolBarButtonsKC.Front)
+        Tool(ToolBarButtonsKC.Zoom_to_Fit)
+        Dim front = DrawnBox()
+        Tool(ToolBarButtonsKC.Top)
+        Dim top = DrawnBox()
+        Tool(ToolBarButtonsKC.Front)
+        ' From above the pair is still drawn but shrinks to its face and hub widths.
+        Assert.True(top.Width > front.Width / 2 And top.Height < front.Height / 2, top.ToString)
+    End Sub
+
+    ''' <summary>
+    ''' Each family's screen, with the assembly and active part that SwitchComponentScreen sets,
+    ''' draws its default parts, and Zoom to fit brings them to more than half the window.
+    ''' </summary>
+    <Theory>
+    <InlineData(1)>
+    <InlineData(2)>
+    <InlineData(3)>
+    <InlineData(4)>
+    <InlineData(5)>
+    <InlineData(6)>
+    <InlineData(7)>
+    <InlineData(8)>
+    Public Sub EachFamilyIsDrawnOnItsScreen(intTab As Integer)
+        Dim asm = {DefaultGTX.objSpurAssy, DefaultGTX.objBevelAssy, DefaultGTX.objSprocketAssy, DefaultGTX.objGearBeltAssy,
+                   DefaultGTX.objPulleyAssy, DefaultGTX.objWormAssy, DefaultGTX.objSplineAssy, DefaultGTX.objCycloidalAssy,
+                   DefaultGTX.objEllipticalAssy}(intTab)
+        DefaultGTX.tabGearTraxSelectedIndex = intTab
+        Default1.objAssemblyGearTeq = asm
+        Default1.objActivePosition = asm.colAssyPositions.Item(1)
+        Default1.objActiveComponent = Default1.objActivePosition.objComponent
+        Tool(ToolBarButtonsKC.Front)
+        Tool(ToolBarButtonsKC.Zoom_to_Fit)
+        Dim r = DrawnBox()
+        Assert.True(Math.Max(r.Width / gfx.picScreen.Width, r.Height / gfx.picScreen.Height) > 0.5, r.ToString)
+    End Sub
+End Class

@@ -1,0 +1,209 @@
+Imports System.Drawing
+Imports System.IO
+Imports System.Windows.Forms
+
+''' <summary>
+''' The jobs of Form1's menus, each run from the program's start by a click on its menu item; the
+''' dialogs a job shows are answered through TestDialogs.Answering.
+''' </summary>
+Public Class MenuTests
+    Implements IDisposable
+
+    Private ReadOnly f As Form1
+    Private ReadOnly strDir As String
+
+    Public Sub New()
+        DefaultSpurPair()
+        f = StartedForm1()
+        DefaultGTX.tabGearTraxSelectedIndex = 0
+        Default1.objActiveComponent = DefaultGTX.objSpurGear1
+        Default1.objActivePosition = DefaultGTX.objAPSpurGear1
+        strDir = Path.Combine(Path.GetTempPath(), "MenuTests-" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(strDir)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Directory.Delete(strDir, True)
+    End Sub
+
+    <Fact>
+    Public Sub SaveAsSaveOpenAndRecentFileRoundTrip()
+        Dim strFile = Path.Combine(strDir, "Pair.gtx")
+        DefaultGTX.objSpurGear1.intNumberOfTeeth = 17
+        Assert.Equal({"Save GearTrax File As"}, Answering(Sub() f.mnuFileSaveAsAssembly.PerformClick(), strFile))
+        Assert.True(File.Exists(strFile))
+        Assert.Equal("PairPinion", DefaultGTX.objSpurGear1.Name_Component)
+        Assert.Equal(strFile, f.mnuNewRecentFilesItem0.Text)
+
+        ' Save: the assembly has its file now, so no dialog.
+        DefaultGTX.objSpurGear1.intNumberOfTeeth = 19
+        Assert.Empty(Answering(Sub() f.mnuFileSaveAssembly.PerformClick()))
+
+        DefaultGTX.objSpurGear1.intNumberOfTeeth = 23
+        Assert.Single(Answering(Sub() f.mnuFileOpenAssembly.PerformClick(), strFile))
+        Assert.Equal(19, DefaultGTX.objSpurGear1.intNumberOfTeeth)
+        ' The opened pair is what the positions and the screen work on.
+        Assert.Same(DefaultGTX.objSpurGear1, DefaultGTX.objAPSpurGear1.objComponent)
+        Assert.Same(DefaultGTX.objSpurGear2, DefaultGTX.objAPSpurGear2.objComponent)
+        ' The other families still find theirs when their screen makes them current.
+        Default1.objAssemblyGearTeq = DefaultGTX.objBevelAssy
+        Assert.Same(DefaultGTX.objBevel02, DefaultGTX.objAPBevel02.objComponent)
+        Default1.objAssemblyGearTeq = DefaultGTX.objSpurAssy
+
+        DefaultGTX.objSpurGear1.intNumberOfTeeth = 31
+        Assert.Empty(Answering(Sub() f.mnuNewRecentFilesItem0.PerformClick()))
+        Assert.Equal(19, DefaultGTX.objSpurGear1.intNumberOfTeeth)
+    End Sub
+
+    <Fact>
+    Public Sub SaveAsCancelledTellsTheFileWasNotSaved()
+        Default1.objAssemblyGearTeq.strFullAssyName = ""
+        Dim shown = Answering(Sub() f.mnuFileSaveAssembly.PerformClick(), DialogResult.Cancel)
+        Assert.Equal({"Save GearTrax File As", "The GearTrax File was not saved."}, shown)
+    End Sub
+
+    <Fact>
+    Public Sub DataSheetAsTextCsvAndExcel()
+        Default1.objAssemblyGearTeq.strFullAssyName = Path.Combine(strDir, "Sheet.gtx")
+        DefaultGTX.objSpurGear1.intNumberOfTeeth = 18
+        DefaultGTX.objSpurGear2.intNumberOfTeeth = 29
+        f.mnuCreateTextFile.PerformClick()
+        f.mnuCreateCSVFile.PerformClick()
+        Excel.Application.OutputFolder = strDir
+        f.mnuCreateExcelFile.PerformClick()
+
+        Dim strText = File.ReadAllText(Path.Combine(strDir, "Sheet.txt"))
+        Assert.StartsWith("DATA SHEET", strText)
+        ' Pinion (the gear's mate) and gear side by side.
+        Dim rowText = File.ReadAllLines(Path.Combine(strDir, "Sheet.txt")).First(Function(s) s.Contains("|Number of Teeth") OrElse s.Contains("|Number of teeth"))
+        Assert.Matches("\|\s*18\s*\|\s*29\s*\|$", rowText)
+        Dim rowCsv = File.ReadAllLines(Path.Combine(strDir, "Sheet.csv")).First(Function(s) s.ToLower.Contains("""number of teeth"""))
+        Assert.EndsWith(",""18"",""29""", rowCsv)
+        ' A new workbook's first sheet stays empty; the data goes to the sheet added for it.
+        Dim rowXls = File.ReadAllLines(Path.Combine(strDir, "Book1-Sheet2.csv")).First(Function(s) s.ToLower.Contains("number of teeth"))
+        Assert.EndsWith(",18,29", rowXls)
+    End Sub
+
+    <Fact>
+    Public Sub InvoluteXYAndXYZFilesAreProOnly()
+        Assert.False(DefaultGTX.PROMode)
+        Assert.False(f.CreateAnInvoluteXYFileToolStripMenuItem.Enabled)
+        Assert.False(f.CreateAXYZSurfaceFileToolStripMenuItem.Enabled)
+        ' The XY items check the mode themselves: a click asks nothing (no pinion/gear choice) and writes nothing.
+        For Each it In {f.mnuToolsCreateXYText, f.mnuToolsCreateXYCSV, f.mnuToolsCreateXYExcel}
+            Assert.Empty(Answering(Sub() it.PerformClick()))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub ProMenuIsClosedUnregistered()
+        Assert.False(GearTrax.My.MyProject.Forms.frmRegistration.OK_to_Run)
+        Assert.False(f.mnuGearTraxPRO.Enabled)
+        Assert.False(f.mnuPROToolsCreateDXFFile.Enabled)
+        Assert.False(f.mnuPROEditModel.Enabled)
+        Assert.False(f.mnuPROAdditionalCADTools.Enabled)
+        ' A disabled item does not run its job: no DXF save dialog, no edit-model window.
+        Assert.Empty(Answering(Sub() f.mnuPROToolsCreateDXFFile.PerformClick()))
+        Assert.Empty(Answering(Sub() f.mnuPROEditModel.PerformClick()))
+    End Sub
+
+    <Fact>
+    Public Sub CaptureToClipboardAndToImageFile()
+        Dim shown = Answering(Sub() f.mnuFileCaptureToClipboard.PerformClick())
+        ' (Mono's clipboard takes the image but gives no image back, so only the message is checked.)
+        Assert.Equal({"The image was saved to the clipboard."}, shown)
+
+        Dim strFile = Path.Combine(Application.UserAppDataPath, "GearTraxTempSave1.jpg")
+        If File.Exists(strFile) Then File.Delete(strFile)
+        Assert.Empty(Answering(Sub() f.mnuFileCaptureToPaint.PerformClick()))
+        Using img = Image.FromFile(strFile)
+            Assert.Equal(Imaging.ImageFormat.Jpeg.Guid, img.RawFormat.Guid)
+            Assert.Equal(f.Size, img.Size)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ConvertLegacyFileTakesItsSpurPair()
+        Dim strFile = Path.Combine(strDir, "Legacy.gtx")
+        Dim objOld As Spur = DefaultGTX.objSpurGear1
+        File.WriteAllLines(strFile, {"GearTrax", "Version = 7", "ProductType = Spur/Helical",
+            "Number of Teeth - Pinion = 21", "Number of Teeth - Gear = 44", "Diametral Pitch = 12", ""})
+        Assert.Equal({"Open GearTrax File"}, Answering(Sub() f.mnuFileConvertLegacyGearTrax.PerformClick(), strFile))
+        Assert.Equal(21, DefaultGTX.objSpurGear1.intNumberOfTeeth)
+        Assert.Equal(44, DefaultGTX.objSpurGear2.intNumberOfTeeth)
+        Assert.Equal(12.0, DefaultGTX.objSpurGear2.dblDiametralPitch)
+        Assert.Same(DefaultGTX.objSpurGear1, DefaultGTX.objAPSpurGear1.objComponent)
+        Assert.Same(DefaultGTX.objSpurGear2, DefaultGTX.objAPSpurGear2.objComponent)
+        ' The spur screen's controls edit the new pair.
+        Assert.DoesNotContain(colControlsSpur.Cast(Of Object).OfType(Of BasicInherit), Function(c) c.Components.Cast(Of Object).Contains(objOld))
+    End Sub
+
+    <Fact>
+    Public Sub SizingWindowExportsAndCopies()
+        Default1.objAssemblyGearTeq.strFullAssyName = Path.Combine(strDir, "Sized.gtx")
+        Dim sz As frmSizing = GearTrax.My.MyProject.Forms.frmSizing
+        sz.Show()
+        Application.DoEvents()
+        sz.mnuToolsDataTextFile.PerformClick()
+        sz.mnuToolsDataCSV.PerformClick()
+        Excel.Application.OutputFolder = strDir
+        Assert.Equal({"Would you like to create a new Excel Workbook?" & vbCr & "Or select No to add a sheet to the existing workbook."},
+                     Answering(Sub() sz.mnuToolsDataExcellFile.PerformClick(), DialogResult.Yes))
+        Assert.Equal({"The image was saved to the clipboard."}, Answering(Sub() sz.btnClipboard.PerformClick()))
+        sz.Close()
+
+        Assert.Contains("BENDING STRENGTH AND PITTING RESISTANCE", File.ReadAllText(Path.Combine(strDir, "Sized.txt")))
+        Assert.StartsWith("BENDING STRENGTH", File.ReadAllText(Path.Combine(strDir, "Sized.csv")))
+        Assert.Contains("Torque", File.ReadAllText(Path.Combine(strDir, "Book1-Sheet1.csv")))
+    End Sub
+
+    <Fact>
+    Public Sub HelpRegistrationAboutAndUpdate()
+        Dim strAbout As String = ""
+        Assert.Equal({"About GearTrax"}, Answering(Sub() f.AboutGearTraxToolStripMenuItem.PerformClick(),
+            New Action(Of Form)(Sub(dlg) strAbout = CType(dlg, frmAbout).lblAbout.Text)))
+        Assert.Equal("GearTrax" & vbCrLf & "Version " & GetType(Form1).Assembly.GetName.Version.ToString, strAbout)
+
+        Assert.Equal({"GearTrax - Registration"}, Answering(Sub() f.RegistrationToolStripMenuItem.PerformClick()))
+        Assert.False(GearTrax.My.MyProject.Forms.frmRegistration.OK_to_Run)
+
+        ' The update check reads the UpdateCheckPath setting; under the test host nothing answers.
+        Dim shown = Answering(Sub() f.mnuHelpCheckForUpdate.PerformClick())
+        Assert.Single(shown)
+        Assert.StartsWith("The update information could not be read from", shown(0))
+    End Sub
+
+    <Fact>
+    Public Sub HelpFilesMissingAreReported()
+        Assert.EndsWith("GearTraxHelp.chm could not be located.", Answering(Sub() f.mnuHelpHelp.PerformClick()).Single)
+        Assert.EndsWith("GearTraxManual.pdf could not be located.", Answering(Sub() f.mnuHelpGearTraxManual.PerformClick()).Single)
+        Assert.EndsWith("LicenseGTX.txt license file could not be located.", Answering(Sub() f.mnuHelpLicense.PerformClick()).Single)
+    End Sub
+
+    <Fact>
+    Public Sub ReverseAnimationAndGeneralOptionsAndExit()
+        f.mnuToolsReverseAnimationDirection.Checked = False
+        f.mnuToolsReverseAnimationDirection.PerformClick()
+        Assert.True(f.mnuToolsReverseAnimationDirection.Checked)
+        f.mnuToolsReverseAnimationDirection.PerformClick()
+        Assert.False(f.mnuToolsReverseAnimationDirection.Checked)
+
+        f.mnuToolsGeneralOptions.PerformClick()
+        Assert.Equal(9, DefaultGTX.tabGearTraxSelectedIndex)
+        Assert.Same(colControlsOptions, f.colActive)
+        DefaultGTX.tabGearTraxSelectedIndex = 0
+        f.colActive = colControlsSpur
+
+        ' Exit closes the main window; the test keeps it open by cancelling the close.
+        Dim blnClosing As Boolean = False
+        Dim h As FormClosingEventHandler = Sub(s, e)
+                                               blnClosing = True
+                                               e.Cancel = True
+                                           End Sub
+        AddHandler f.FormClosing, h
+        f.ExitToolStripMenuItem.PerformClick()
+        RemoveHandler f.FormClosing, h
+        Assert.True(blnClosing)
+        Assert.True(f.Visible)
+    End Sub
+End Class
