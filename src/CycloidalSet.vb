@@ -9,6 +9,7 @@ Imports GearTrax.OrderedPropertyGrid
 ''' offset by the pin radius plus the clearance. Lengths are in part units (Inch = 1 or 25.4).
 ''' </summary>
 <Serializable()> Public Class CycloidalSet
+    Inherits Mating
 
 #Region "Enumerations"
     Public Enum TypeOfSet
@@ -24,11 +25,6 @@ Imports GearTrax.OrderedPropertyGrid
 #End Region
 
 #Region "Private Variables"
-    Private m_strName As String
-    Private m_strNameComponent As String
-    Private m_strInternalID As String = Guid.NewGuid.ToString
-    Private m_Color As Color = Color.DarkBlue
-    Private m_intUnits As ciUnits = ciUnits.Inches
     Private m_Type As TypeOfSet = TypeOfSet.Cycloidal_Parallel
     Private m_Tangency As CycloidTangency = CycloidTangency.Epicycloidal
     Private m_Create As CycloidalCreation = CycloidalCreation.Both_models_only
@@ -44,52 +40,13 @@ Imports GearTrax.OrderedPropertyGrid
 #End Region
 
     Public Sub New(ByVal Name As String)
-        m_strName = Name
-        m_strNameComponent = Name
+        strName = Name
     End Sub
 
-#Region "Names and units"
-    <Browsable(False)> Public Property strName() As String
-        Get
-            Return m_strName
-        End Get
-        Set(ByVal value As String)
-            m_strName = value
-        End Set
-    End Property
-
-    <Browsable(False)> Public Property strInternalID() As String
-        Get
-            Return m_strInternalID
-        End Get
-        Set(ByVal value As String)
-            m_strInternalID = value
-        End Set
-    End Property
-
-    <Category("b Part Modeling"), PropertyOrder(1), Description("Name of the part in CAD.")>
-    Public Property Name_Component() As String
-        Get
-            Return m_strNameComponent
-        End Get
-        Set(ByVal value As String)
-            m_strNameComponent = value
-        End Set
-    End Property
-
-    <Category("b Part Modeling"), PropertyOrder(2), Description("Color of the part.")>
-    Public Property Part_Color() As Color
-        Get
-            Return m_Color
-        End Get
-        Set(ByVal value As Color)
-            m_Color = value
-        End Set
-    End Property
-
+#Region "Units"
     ''' <summary>Switching units rescales every length.</summary>
     <Category("b Part Modeling"), PropertyOrder(3), Description("Sets the units for the component, select inches or mm.")>
-    Public Property Units() As ciUnits
+    Public Overrides Property Units() As ciUnits
         Get
             Return m_intUnits
         End Get
@@ -102,19 +59,7 @@ Imports GearTrax.OrderedPropertyGrid
         End Set
     End Property
 
-    <Browsable(False)> Public ReadOnly Property Inch() As Double
-        Get
-            Return If(m_intUnits = ciUnits.Inches, 1.0, 25.4)
-        End Get
-    End Property
-
-    <Browsable(False)> Public ReadOnly Property LengthUnits() As String
-        Get
-            Return If(m_intUnits = ciUnits.Inches, " in", " mm")
-        End Get
-    End Property
-
-    <Browsable(False)> Public ReadOnly Property strDecimals() As String
+    <Browsable(False)> Public Overrides ReadOnly Property strDecimals() As String
         Get
             Return If(m_intUnits = ciUnits.Inches, "0.0000", "0.000")
         End Get

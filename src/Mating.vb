@@ -157,7 +157,7 @@ Imports System.ComponentModel
     ''' Number format for lengths with the decimal places chosen in the options, e.g. "0.0000".
     ''' </summary>
     <Browsable(False)>
-    Public ReadOnly Property strDecimals() As String
+    Public Overridable ReadOnly Property strDecimals() As String
         Get
             Return Default1.DecimalFormat(Default1.objOptions.Decimal_Places)
         End Get

@@ -15,7 +15,6 @@ Partial Public Class SplineExternal
     Private m_Deviation As enmTolerance_Position = enmTolerance_Position.h
     Private m_Manufacturing As ManufacturingMethod = ManufacturingMethod.Hobbing
     Private m_GoNoGo As CADCreatingGoNoGo = CADCreatingGoNoGo.NotCreatingGoNoGo
-    Private m_dblMajorDiameterMax, m_dblMajorDiameterMin, m_dblMinorDiameterMax, m_dblMinorDiameterMin As Double
 
     Public Sub New(ByVal Name As String)
         MyBase.New(Name)
@@ -28,8 +27,6 @@ Partial Public Class SplineExternal
         m_dblMaxActualToothThickness *= dblFactor
         m_dblMinEffectiveToothThickness *= dblFactor
         m_dblMaxEffectiveToothThickness *= dblFactor
-        m_dblMajorDiameterMax *= dblFactor : m_dblMajorDiameterMin *= dblFactor
-        m_dblMinorDiameterMax *= dblFactor : m_dblMinorDiameterMin *= dblFactor
         m_dblStream(1) *= dblFactor
     End Sub
 
@@ -129,7 +126,7 @@ Partial Public Class SplineExternal
         End Get
     End Property
 
-    <Browsable(False)> Public ReadOnly Property dblAddendumModification() As Double
+    <Browsable(False)> Public Overrides ReadOnly Property dblAddendumModification() As Double
         Get
             Return dblAddModCoef * dblModule * Inch / 25.4
         End Get
@@ -149,7 +146,7 @@ Partial Public Class SplineExternal
     End Property
 
     ''' <summary>Pin of the go/no-go gages: the spline's own measuring pin.</summary>
-    <Browsable(False)> Public ReadOnly Property dblPinDiameterGoNoGo() As Double
+    <Browsable(False)> Public Overrides ReadOnly Property dblPinDiameterGoNoGo() As Double
         Get
             Return dblPinDiameter
         End Get
@@ -191,7 +188,7 @@ Partial Public Class SplineExternal
 
 #Region "DIN deviations"
     ''' <summary>Total DIN tolerance T_G in mm from the grade digit of Tolerance_Grade (e.g. 8 of "8f").</summary>
-    Public ReadOnly Property dblDINTG() As Double
+    Public Overrides ReadOnly Property dblDINTG() As Double
         Get
             Return DINTotalTolerance(Tolerance_Grade, dblModule * intNumberOfTeeth, dblModule)
         End Get
@@ -225,48 +222,16 @@ Partial Public Class SplineExternal
         End Get
     End Property
 
-    <Category("c Tolerances"), PropertyOrder(11), Description("Effective tolerance in microns.")>
-    Public ReadOnly Property Teff_um() As String
-        Get
-            Return Format(0.4 * dblDINTG * 1000, "0")
-        End Get
-    End Property
-
-    <Category("c Tolerances"), PropertyOrder(12), Description("Actual tolerance in microns.")>
-    Public ReadOnly Property Tact_um() As String
-        Get
-            Return Format(0.6 * dblDINTG * 1000, "0")
-        End Get
-    End Property
-
     <Browsable(False)> Public ReadOnly Property As_() As String
         Get
             Return Format(dblDINAse, strDecimals) & LengthUnits
-        End Get
-    End Property
-
-    <Browsable(False)> Public ReadOnly Property Teff() As String
-        Get
-            Return Format(0.4 * dblDINTG * Inch / 25.4, strDecimals) & LengthUnits
-        End Get
-    End Property
-
-    <Browsable(False)> Public ReadOnly Property Tact() As String
-        Get
-            Return Format(0.6 * dblDINTG * Inch / 25.4, strDecimals) & LengthUnits
-        End Get
-    End Property
-
-    <Browsable(False)> Public ReadOnly Property TG() As String
-        Get
-            Return Format(dblDINTG * Inch / 25.4, strDecimals) & LengthUnits
         End Get
     End Property
 #End Region
 
 #Region "Diameters"
     ''' <summary>Maximum major (outside) diameter from the standard, or the entered value without a class.</summary>
-    <Browsable(False)> Public Property dblMajorDiameterMax() As Double
+    <Browsable(False)> Public Overrides Property dblMajorDiameterMax() As Double
         Get
             If Not HasClass() Then Return m_dblMajorDiameterMax
             Dim fExtMaj, fExtMin, fIntMaj, fIntMin As Double
@@ -289,7 +254,7 @@ Partial Public Class SplineExternal
     End Property
 
     ''' <summary>Major diameter less its h11 tolerance (h7 for a major diameter fit).</summary>
-    <Browsable(False)> Public Property dblMajorDiameterMin() As Double
+    <Browsable(False)> Public Overrides Property dblMajorDiameterMin() As Double
         Get
             If Not HasClass() Then Return m_dblMajorDiameterMin
             Dim dblMax As Double = dblMajorDiameterMax
@@ -302,7 +267,7 @@ Partial Public Class SplineExternal
         End Set
     End Property
 
-    <Browsable(False)> Public Property dblMinorDiameterMax() As Double
+    <Browsable(False)> Public Overrides Property dblMinorDiameterMax() As Double
         Get
             If Not HasClass() Then Return m_dblMinorDiameterMax
             Dim fExtMaj, fExtMin, fIntMaj, fIntMin As Double
@@ -323,7 +288,7 @@ Partial Public Class SplineExternal
     End Property
 
     ''' <summary>Minor diameter less the root tolerance 0.2 m^0.667 - 0.01 m^-0.5 (mm) and the fit allowance over tan(a).</summary>
-    <Browsable(False)> Public Property dblMinorDiameterMin() As Double
+    <Browsable(False)> Public Overrides Property dblMinorDiameterMin() As Double
         Get
             If Not HasClass() Then Return m_dblMinorDiameterMin
             Dim m As Double = dblModule
@@ -350,7 +315,7 @@ Partial Public Class SplineExternal
     End Property
 
     ''' <summary>True involute form diameter: the mate's minor diameter less twice the form clearance.</summary>
-    <Browsable(False)> Public ReadOnly Property dblFormDiameter() As Double
+    <Browsable(False)> Public Overrides ReadOnly Property dblFormDiameter() As Double
         Get
             Dim fExtMaj, fExtMin, fIntMaj, fIntMin As Double
             GetDiameterFactors(fExtMaj, fExtMin, fIntMaj, fIntMin)
@@ -460,53 +425,6 @@ Partial Public Class SplineExternal
         End Get
     End Property
 
-    <Category("a Spline"), PropertyOrder(15), Description("True involute form diameter (maximum).")>
-    Public ReadOnly Property Diameter_True_Involute_Form() As String
-        Get
-            Return Format(dblFormDiameter, strDecimals) & LengthUnits
-        End Get
-    End Property
-
-    <Category("a Spline"), PropertyOrder(16), Description("Maximum major diameter.")>
-    Public Property Diameter_Major_Maximum() As String
-        Get
-            Return Format(dblMajorDiameterMax, strDecimals) & LengthUnits
-        End Get
-        Set(ByVal value As String)
-            SetLinear(value, m_dblMajorDiameterMax)
-        End Set
-    End Property
-
-    <Category("a Spline"), PropertyOrder(17), Description("Minimum major diameter.")>
-    Public Property Diameter_Major_Minimum() As String
-        Get
-            Return Format(dblMajorDiameterMin, strDecimals) & LengthUnits
-        End Get
-        Set(ByVal value As String)
-            SetLinear(value, m_dblMajorDiameterMin)
-        End Set
-    End Property
-
-    <Category("a Spline"), PropertyOrder(18), Description("Maximum minor diameter.")>
-    Public Property Diameter_Minor_Maximum() As String
-        Get
-            Return Format(dblMinorDiameterMax, strDecimals) & LengthUnits
-        End Get
-        Set(ByVal value As String)
-            SetLinear(value, m_dblMinorDiameterMax)
-        End Set
-    End Property
-
-    <Category("a Spline"), PropertyOrder(19), Description("Minimum minor diameter.")>
-    Public Property Diameter_Minor_Minimum() As String
-        Get
-            Return Format(dblMinorDiameterMin, strDecimals) & LengthUnits
-        End Get
-        Set(ByVal value As String)
-            SetLinear(value, m_dblMinorDiameterMin)
-        End Set
-    End Property
-
     <Category("a Spline"), PropertyOrder(20), Description("Addendum.")>
     Public ReadOnly Property Addendum() As String
         Get
@@ -518,13 +436,6 @@ Partial Public Class SplineExternal
     Public ReadOnly Property Dedendum() As String
         Get
             Return Format(dblDedendum, strDecimals) & LengthUnits
-        End Get
-    End Property
-
-    <Category("a Spline"), PropertyOrder(22), Description("Profile shift x m.")>
-    Public ReadOnly Property Addendum_Modification() As String
-        Get
-            Return Format(dblAddendumModification, strDecimals) & LengthUnits
         End Get
     End Property
 
@@ -642,13 +553,6 @@ Partial Public Class SplineExternal
                 blnUseAutoPin = (tmp = 0)
             End If
         End Set
-    End Property
-
-    <Category("h Inspection"), PropertyOrder(451), Description("Gage pin diameter.")>
-    Public ReadOnly Property Pin_Diameter_GoNoGo() As String
-        Get
-            Return Format(dblPinDiameterGoNoGo, strDecimals) & LengthUnits
-        End Get
     End Property
 
     <Category("h Inspection"), PropertyOrder(452), Description("Measurement over pins at the maximum actual tooth thickness.")>
@@ -799,12 +703,6 @@ Partial Public Class SplineExternal
 #End Region
 
 #Region "Helpers"
-    Private Sub SetLinear(ByVal value As String, ByRef dblField As Double)
-        Dim tmp As Double, blnValid As Boolean
-        Default1.ExtractLinearValue(value, tmp, 4, LengthUnits, blnValid)
-        If blnValid Then dblField = tmp : Recalculate = True
-    End Sub
-
     ''' <summary>Picks the maximum, minimum or mean of two limits by the text of an option value.</summary>
     Friend Shared Function PickLimit(ByVal strOption As String, ByVal dblMax As Double, ByVal dblMin As Double) As Double
         If strOption.Contains("Max") Then Return dblMax

@@ -7,6 +7,7 @@ Imports GearTrax.OrderedPropertyGrid
 ''' share. Lengths are kept in the part's own units; Inch is 1 for inches and 25.4 for millimetres.
 ''' </summary>
 <Serializable()> Public MustInherit Class SplineInherit
+    Inherits Mating
 
 #Region "Enumerations"
     ''' <summary>The standard the spline follows. The combo on the spline screen lists every member.</summary>
@@ -49,11 +50,6 @@ Imports GearTrax.OrderedPropertyGrid
     Protected m_dblDB() As Double
     Protected m_dblPinDiameter As Double
     <NonSerialized()> Protected m_colAuxiliarySketch As Microsoft.VisualBasic.Collection
-    Protected m_intUnits As ciUnits = ciUnits.Inches
-    Private m_strName As String = ""
-    Private m_strNameComponent As String = ""
-    Private m_strInternalID As String = Guid.NewGuid.ToString
-    Private m_Color As Color = Color.DarkBlue
     Private m_Standard As InternationalStandard = InternationalStandard.ANSI_Diametral_B92_1_1996
     Private m_RootAndFit As RootAndFit = RootAndFit.Flat_Root_Side_Fit
     Private m_TeethToPattern As TeethToPattern = TeethToPattern.All
@@ -70,55 +66,18 @@ Imports GearTrax.OrderedPropertyGrid
     Private m_strItem(40) As String
     Private m_blnUseAutoChordal As Boolean = True
     Private m_blnUseAutoPin As Boolean = True
+    ''' <summary>Diameter limits entered by hand, kept when no tolerance class computes them.</summary>
+    Protected m_dblMajorDiameterMax, m_dblMajorDiameterMin, m_dblMinorDiameterMax, m_dblMinorDiameterMin As Double
 #End Region
 
     Protected Sub New(ByVal Name As String)
-        m_strName = Name
-        m_strNameComponent = Name
+        strName = Name
     End Sub
 
-#Region "Names, units and colour"
-    <Browsable(False)> Public Property strName() As String
-        Get
-            Return m_strName
-        End Get
-        Set(ByVal value As String)
-            m_strName = value
-        End Set
-    End Property
-
-    <Browsable(False)> Public Property strInternalID() As String
-        Get
-            Return m_strInternalID
-        End Get
-        Set(ByVal value As String)
-            m_strInternalID = value
-        End Set
-    End Property
-
-    <Category("b Part Modeling"), PropertyOrder(1), Description("Name of the part in CAD.")>
-    Public Property Name_Component() As String
-        Get
-            Return m_strNameComponent
-        End Get
-        Set(ByVal value As String)
-            m_strNameComponent = value
-        End Set
-    End Property
-
-    <Category("b Part Modeling"), PropertyOrder(2), Description("Color of the part.")>
-    Public Property Part_Color() As Color
-        Get
-            Return m_Color
-        End Get
-        Set(ByVal value As Color)
-            m_Color = value
-        End Set
-    End Property
-
+#Region "Units"
     ''' <summary>Changing the units rescales every stored length; pitch and angles stay as they are.</summary>
     <Category("b Part Modeling"), PropertyOrder(3), Description("Sets the units for the component, select inches or mm.")>
-    Public Property Units() As ciUnits
+    Public Overrides Property Units() As ciUnits
         Get
             Return m_intUnits
         End Get
@@ -130,6 +89,8 @@ Imports GearTrax.OrderedPropertyGrid
             m_dblFilletRadius *= dblFactor
             m_dblDiameterNominalSAE *= dblFactor
             m_dblPinDiameter *= dblFactor
+            m_dblMajorDiameterMax *= dblFactor : m_dblMajorDiameterMin *= dblFactor
+            m_dblMinorDiameterMax *= dblFactor : m_dblMinorDiameterMin *= dblFactor
             ScaleLengths(dblFactor)
             Recalculate = True
         End Set
@@ -139,21 +100,8 @@ Imports GearTrax.OrderedPropertyGrid
     Protected Overridable Sub ScaleLengths(ByVal dblFactor As Double)
     End Sub
 
-    ''' <summary>1 for inch parts, 25.4 for millimetre parts.</summary>
-    <Browsable(False)> Public ReadOnly Property Inch() As Double
-        Get
-            Return If(m_intUnits = ciUnits.Inches, 1.0, 25.4)
-        End Get
-    End Property
-
-    <Browsable(False)> Public ReadOnly Property LengthUnits() As String
-        Get
-            Return If(m_intUnits = ciUnits.Inches, " in", " mm")
-        End Get
-    End Property
-
     ''' <summary>Format pattern: four places for inches, three for millimetres.</summary>
-    <Browsable(False)> Public ReadOnly Property strDecimals() As String
+    <Browsable(False)> Public Overrides ReadOnly Property strDecimals() As String
         Get
             Return If(m_intUnits = ciUnits.Inches, "0.0000", "0.000")
         End Get
@@ -531,6 +479,116 @@ Imports GearTrax.OrderedPropertyGrid
     Public Function GetEffectiveVariation(ByVal dblMateMBD As Double) As Double
         Return dblMBD
     End Function
+#End Region
+
+#Region "Values each spline computes for itself, and their texts"
+    <Browsable(False)> Public MustOverride ReadOnly Property dblDINTG() As Double
+    <Browsable(False)> Public MustOverride ReadOnly Property dblFormDiameter() As Double
+    <Browsable(False)> Public MustOverride Property dblMajorDiameterMax() As Double
+    <Browsable(False)> Public MustOverride Property dblMajorDiameterMin() As Double
+    <Browsable(False)> Public MustOverride Property dblMinorDiameterMax() As Double
+    <Browsable(False)> Public MustOverride Property dblMinorDiameterMin() As Double
+    <Browsable(False)> Public MustOverride ReadOnly Property dblAddendumModification() As Double
+    <Browsable(False)> Public MustOverride ReadOnly Property dblPinDiameterGoNoGo() As Double
+
+    <Category("c Tolerances"), PropertyOrder(11), Description("Effective tolerance in microns.")>
+    Public ReadOnly Property Teff_um() As String
+        Get
+            Return Format(0.4 * dblDINTG * 1000, "0")
+        End Get
+    End Property
+
+    <Category("c Tolerances"), PropertyOrder(12), Description("Actual tolerance in microns.")>
+    Public ReadOnly Property Tact_um() As String
+        Get
+            Return Format(0.6 * dblDINTG * 1000, "0")
+        End Get
+    End Property
+
+    <Browsable(False)> Public ReadOnly Property Teff() As String
+        Get
+            Return Format(0.4 * dblDINTG * Inch / 25.4, strDecimals) & LengthUnits
+        End Get
+    End Property
+
+    <Browsable(False)> Public ReadOnly Property Tact() As String
+        Get
+            Return Format(0.6 * dblDINTG * Inch / 25.4, strDecimals) & LengthUnits
+        End Get
+    End Property
+
+    <Browsable(False)> Public ReadOnly Property TG() As String
+        Get
+            Return Format(dblDINTG * Inch / 25.4, strDecimals) & LengthUnits
+        End Get
+    End Property
+
+    <Category("a Spline"), PropertyOrder(15), Description("True involute form diameter (maximum external, minimum internal).")>
+    Public ReadOnly Property Diameter_True_Involute_Form() As String
+        Get
+            Return Format(dblFormDiameter, strDecimals) & LengthUnits
+        End Get
+    End Property
+
+    <Category("a Spline"), PropertyOrder(16), Description("Maximum major diameter.")>
+    Public Property Diameter_Major_Maximum() As String
+        Get
+            Return Format(dblMajorDiameterMax, strDecimals) & LengthUnits
+        End Get
+        Set(ByVal value As String)
+            SetLinear(value, m_dblMajorDiameterMax)
+        End Set
+    End Property
+
+    <Category("a Spline"), PropertyOrder(17), Description("Minimum major diameter.")>
+    Public Property Diameter_Major_Minimum() As String
+        Get
+            Return Format(dblMajorDiameterMin, strDecimals) & LengthUnits
+        End Get
+        Set(ByVal value As String)
+            SetLinear(value, m_dblMajorDiameterMin)
+        End Set
+    End Property
+
+    <Category("a Spline"), PropertyOrder(18), Description("Maximum minor diameter.")>
+    Public Property Diameter_Minor_Maximum() As String
+        Get
+            Return Format(dblMinorDiameterMax, strDecimals) & LengthUnits
+        End Get
+        Set(ByVal value As String)
+            SetLinear(value, m_dblMinorDiameterMax)
+        End Set
+    End Property
+
+    <Category("a Spline"), PropertyOrder(19), Description("Minimum minor diameter.")>
+    Public Property Diameter_Minor_Minimum() As String
+        Get
+            Return Format(dblMinorDiameterMin, strDecimals) & LengthUnits
+        End Get
+        Set(ByVal value As String)
+            SetLinear(value, m_dblMinorDiameterMin)
+        End Set
+    End Property
+
+    <Category("a Spline"), PropertyOrder(22), Description("Profile shift x m.")>
+    Public ReadOnly Property Addendum_Modification() As String
+        Get
+            Return Format(dblAddendumModification, strDecimals) & LengthUnits
+        End Get
+    End Property
+
+    <Category("h Inspection"), PropertyOrder(451), Description("Gage pin diameter.")>
+    Public ReadOnly Property Pin_Diameter_GoNoGo() As String
+        Get
+            Return Format(dblPinDiameterGoNoGo, strDecimals) & LengthUnits
+        End Get
+    End Property
+
+    Protected Sub SetLinear(ByVal value As String, ByRef dblField As Double)
+        Dim tmp As Double, blnValid As Boolean
+        Default1.ExtractLinearValue(value, tmp, 4, LengthUnits, blnValid)
+        If blnValid Then dblField = tmp : Recalculate = True
+    End Sub
 #End Region
 
 #Region "Involute helpers"

@@ -62,7 +62,6 @@ Imports GearTrax.OrderedPropertyGrid
     Private m_GoNoGo As CADCreatingGoNoGo = CADCreatingGoNoGo.NotCreatingGoNoGo
     Private m_dblBlankDiameter As Double = 1.5
     Private m_dblMinEffectiveSpaceWidth, m_dblMaxEffectiveSpaceWidth, m_dblMinActualSpaceWidth, m_dblMaxActualSpaceWidth As Double
-    Private m_dblMajorDiameterMax, m_dblMajorDiameterMin, m_dblMinorDiameterMax, m_dblMinorDiameterMin As Double
     Private m_intNumberOfTeethtoGageOver As Int32
 #End Region
 
@@ -74,8 +73,6 @@ Imports GearTrax.OrderedPropertyGrid
         m_dblBlankDiameter *= dblFactor
         m_dblMinEffectiveSpaceWidth *= dblFactor : m_dblMaxEffectiveSpaceWidth *= dblFactor
         m_dblMinActualSpaceWidth *= dblFactor : m_dblMaxActualSpaceWidth *= dblFactor
-        m_dblMajorDiameterMax *= dblFactor : m_dblMajorDiameterMin *= dblFactor
-        m_dblMinorDiameterMax *= dblFactor : m_dblMinorDiameterMin *= dblFactor
     End Sub
 
 #Region "Selections"
@@ -278,7 +275,7 @@ Imports GearTrax.OrderedPropertyGrid
         End Set
     End Property
 
-    <Browsable(False)> Public ReadOnly Property dblAddendumModification() As Double
+    <Browsable(False)> Public Overrides ReadOnly Property dblAddendumModification() As Double
         Get
             Return dblAddModCoef * dblModule * Inch / 25.4
         End Get
@@ -332,7 +329,7 @@ Imports GearTrax.OrderedPropertyGrid
 #End Region
 
 #Region "DIN deviations"
-    <Browsable(False)> Public ReadOnly Property dblDINTG() As Double
+    <Browsable(False)> Public Overrides ReadOnly Property dblDINTG() As Double
         Get
             Return SplineExternal.DINTotalTolerance(Tolerance_Grade, dblModule * intNumberOfTeeth, dblModule)
         End Get
@@ -366,41 +363,9 @@ Imports GearTrax.OrderedPropertyGrid
         End Get
     End Property
 
-    <Category("c Tolerances"), PropertyOrder(11), Description("Effective tolerance in microns.")>
-    Public ReadOnly Property Teff_um() As String
-        Get
-            Return Format(0.4 * dblDINTG * 1000, "0")
-        End Get
-    End Property
-
-    <Category("c Tolerances"), PropertyOrder(12), Description("Actual tolerance in microns.")>
-    Public ReadOnly Property Tact_um() As String
-        Get
-            Return Format(0.6 * dblDINTG * 1000, "0")
-        End Get
-    End Property
-
     <Browsable(False)> Public ReadOnly Property Ae() As String
         Get
             Return Format(dblDinAei, strDecimals) & LengthUnits
-        End Get
-    End Property
-
-    <Browsable(False)> Public ReadOnly Property Teff() As String
-        Get
-            Return Format(0.4 * dblDINTG * Inch / 25.4, strDecimals) & LengthUnits
-        End Get
-    End Property
-
-    <Browsable(False)> Public ReadOnly Property Tact() As String
-        Get
-            Return Format(0.6 * dblDINTG * Inch / 25.4, strDecimals) & LengthUnits
-        End Get
-    End Property
-
-    <Browsable(False)> Public ReadOnly Property TG() As String
-        Get
-            Return Format(dblDINTG * Inch / 25.4, strDecimals) & LengthUnits
         End Get
     End Property
 #End Region
@@ -507,7 +472,7 @@ Imports GearTrax.OrderedPropertyGrid
 
 #Region "Diameters"
     ''' <summary>Minimum major (root) diameter of the internal spline.</summary>
-    <Browsable(False)> Public Property dblMajorDiameterMin() As Double
+    <Browsable(False)> Public Overrides Property dblMajorDiameterMin() As Double
         Get
             If Not HasClass() Then Return m_dblMajorDiameterMin
             Dim fExtMaj, fExtMin, fIntMaj, fIntMin As Double
@@ -528,7 +493,7 @@ Imports GearTrax.OrderedPropertyGrid
     End Property
 
     ''' <summary>Maximum major diameter: the minimum plus H7 for a major diameter fit, else the root tolerance 0.2 m^0.667 - 0.01 m^-0.5 plus (T + lambda) / tan(a) (mm).</summary>
-    <Browsable(False)> Public Property dblMajorDiameterMax() As Double
+    <Browsable(False)> Public Overrides Property dblMajorDiameterMax() As Double
         Get
             If Not HasClass() Then Return m_dblMajorDiameterMax
             Dim dblMin As Double = dblMajorDiameterMin
@@ -548,7 +513,7 @@ Imports GearTrax.OrderedPropertyGrid
     End Property
 
     ''' <summary>Minimum minor diameter (the internal teeth tips).</summary>
-    <Browsable(False)> Public Property dblMinorDiameterMin() As Double
+    <Browsable(False)> Public Overrides Property dblMinorDiameterMin() As Double
         Get
             If Not HasClass() Then Return m_dblMinorDiameterMin
             Dim fExtMaj, fExtMin, fIntMaj, fIntMin As Double
@@ -569,7 +534,7 @@ Imports GearTrax.OrderedPropertyGrid
     End Property
 
     ''' <summary>Maximum minor diameter: the minimum plus H11 (H7 for a major diameter fit is on the major).</summary>
-    <Browsable(False)> Public Property dblMinorDiameterMax() As Double
+    <Browsable(False)> Public Overrides Property dblMinorDiameterMax() As Double
         Get
             If Not HasClass() Then Return m_dblMinorDiameterMax
             Dim dblMin As Double = dblMinorDiameterMin
@@ -594,7 +559,7 @@ Imports GearTrax.OrderedPropertyGrid
     End Property
 
     ''' <summary>True involute form diameter (minimum): the mate's major diameter plus twice the form clearance.</summary>
-    <Browsable(False)> Public ReadOnly Property dblFormDiameter() As Double
+    <Browsable(False)> Public Overrides ReadOnly Property dblFormDiameter() As Double
         Get
             Dim fExtMaj, fExtMin, fIntMaj, fIntMin As Double
             GetDiameterFactors(fExtMaj, fExtMin, fIntMaj, fIntMin)
@@ -620,7 +585,7 @@ Imports GearTrax.OrderedPropertyGrid
         End Get
     End Property
 
-    <Browsable(False)> Public ReadOnly Property dblPinDiameterGoNoGo() As Double
+    <Browsable(False)> Public Overrides ReadOnly Property dblPinDiameterGoNoGo() As Double
         Get
             Return dblPinDiameter
         End Get
@@ -772,53 +737,6 @@ Imports GearTrax.OrderedPropertyGrid
         End Get
     End Property
 
-    <Category("a Spline"), PropertyOrder(15), Description("True involute form diameter (minimum).")>
-    Public ReadOnly Property Diameter_True_Involute_Form() As String
-        Get
-            Return Format(dblFormDiameter, strDecimals) & LengthUnits
-        End Get
-    End Property
-
-    <Category("a Spline"), PropertyOrder(16), Description("Maximum major diameter.")>
-    Public Property Diameter_Major_Maximum() As String
-        Get
-            Return Format(dblMajorDiameterMax, strDecimals) & LengthUnits
-        End Get
-        Set(ByVal value As String)
-            SetLinear(value, m_dblMajorDiameterMax)
-        End Set
-    End Property
-
-    <Category("a Spline"), PropertyOrder(17), Description("Minimum major diameter.")>
-    Public Property Diameter_Major_Minimum() As String
-        Get
-            Return Format(dblMajorDiameterMin, strDecimals) & LengthUnits
-        End Get
-        Set(ByVal value As String)
-            SetLinear(value, m_dblMajorDiameterMin)
-        End Set
-    End Property
-
-    <Category("a Spline"), PropertyOrder(18), Description("Maximum minor diameter.")>
-    Public Property Diameter_Minor_Maximum() As String
-        Get
-            Return Format(dblMinorDiameterMax, strDecimals) & LengthUnits
-        End Get
-        Set(ByVal value As String)
-            SetLinear(value, m_dblMinorDiameterMax)
-        End Set
-    End Property
-
-    <Category("a Spline"), PropertyOrder(19), Description("Minimum minor diameter.")>
-    Public Property Diameter_Minor_Minimum() As String
-        Get
-            Return Format(dblMinorDiameterMin, strDecimals) & LengthUnits
-        End Get
-        Set(ByVal value As String)
-            SetLinear(value, m_dblMinorDiameterMin)
-        End Set
-    End Property
-
     <Category("a Spline"), PropertyOrder(20), Description("Addendum of the internal teeth (pitch to minor diameter).")>
     Public ReadOnly Property Addendum() As String
         Get
@@ -830,13 +748,6 @@ Imports GearTrax.OrderedPropertyGrid
     Public ReadOnly Property Dedendum() As String
         Get
             Return Format((dblMajorDiameter - dblPitchDiameter) / 2, strDecimals) & LengthUnits
-        End Get
-    End Property
-
-    <Category("a Spline"), PropertyOrder(22), Description("Profile shift x m.")>
-    Public ReadOnly Property Addendum_Modification() As String
-        Get
-            Return Format(dblAddendumModification, strDecimals) & LengthUnits
         End Get
     End Property
 
@@ -953,13 +864,6 @@ Imports GearTrax.OrderedPropertyGrid
             Default1.ExtractLinearValue(value, tmp, 4, LengthUnits, blnValid)
             If blnValid Then m_dblPinDiameter = tmp : blnUseAutoPin = (tmp = 0)
         End Set
-    End Property
-
-    <Category("h Inspection"), PropertyOrder(451), Description("Gage pin diameter.")>
-    Public ReadOnly Property Pin_Diameter_GoNoGo() As String
-        Get
-            Return Format(dblPinDiameterGoNoGo, strDecimals) & LengthUnits
-        End Get
     End Property
 
     <Category("h Inspection"), PropertyOrder(452), Description("Measurement between pins at the maximum actual space width.")>
@@ -1213,12 +1117,6 @@ Imports GearTrax.OrderedPropertyGrid
         End Get
     End Property
 #End Region
-
-    Private Sub SetLinear(ByVal value As String, ByRef dblField As Double)
-        Dim tmp As Double, blnValid As Boolean
-        Default1.ExtractLinearValue(value, tmp, 4, LengthUnits, blnValid)
-        If blnValid Then dblField = tmp : Recalculate = True
-    End Sub
 
     ''' <summary>Tooth width to nominal diameter ratio of SAE straight sided splines.</summary>
     Friend Shared Function SAEToothRatio(ByVal intTeeth As Int32) As Double

@@ -11,7 +11,7 @@ Public Class GraphicsTests
     Private ReadOnly gfx As frmGearTrax
 
     Public Sub New()
-        StartedForm1()
+        DefaultSpurPair()
         gfx = GearTrax.My.MyProject.Forms.frmGearTrax
         DefaultGTX.tabGearTraxSelectedIndex = 0
         Default1.objAssemblyGearTeq = DefaultGTX.objSpurAssy

@@ -76,8 +76,6 @@ Public Class OptionsTests
         ' Then, 30 teeth: √(1.6² - 1.4095389²) - 1.5 · sin 20° = 0.7570997 - 0.5130302 = 0.2440695
         RecalculateALL()
         Assert.Equal(0.2440695, objAPSpurGear2.dblRecessLength, 5)
-        objSpurGear1.intNumberOfTeeth = 18
-        objSpurGear2.intNumberOfTeeth = 28
     End Sub
 
     <Fact>

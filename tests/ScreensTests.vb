@@ -39,11 +39,17 @@ Public Class ScreensTests
         Assert.False(f.List1.Visible)
     End Sub
 
-    ''' <summary>Switches the screen through the component selector.</summary>
+    ''' <summary>
+    ''' Switches the screen through the component selector, with four decimals, and picks inches
+    ''' in the screen's units combo.
+    ''' </summary>
     Private Shared Sub SwitchTo(f As Form1, tab As FormControls.enmGearTraxTabs)
+        objOptions.Decimal_Places = Options.enmDecimalPlaces.Four
         Pick(f, cboGearTraxTabs, tab.ToString)
         Assert.Equal(CShort(tab), tabGearTraxSelectedIndex)
         Assert.Equal(CInt(intFormWidthRetracted), f.Width)
+        Dim cboUnits = Bound(Of ComboBoxKC)(f.colActive, "Units")
+        If cboUnits IsNot Nothing Then Pick(f, cboUnits, ciUnits.Inches.ToString)
     End Sub
 
     ''' <summary>A click in the box, the text typed over its value, and Enter.</summary>
@@ -137,7 +143,9 @@ Public Class ScreensTests
     Public Sub WormScreenDiametralPitchEditRecalculatesWheel()
         Dim f = StartedForm1()
         objWorm01.intNumberOfTeeth = 60
+        objWorm01.Units = ciUnits.Inches
         SwitchTo(f, FormControls.enmGearTraxTabs.Worm_Gears)
+        Pick(f, Bound(Of ComboBoxKC)(f.colActive, "Gear_System"), "Axial_Module")
 
         TypeInto(f, Bound(Of TextBoxKC)(f.colActive, "Diametral_Pitch"), "10")
 
@@ -241,7 +249,6 @@ Public Class ScreensTests
         Dim f = StartedForm1()
         SwitchTo(f, FormControls.enmGearTraxTabs.Synchronous_Belt_Pulleys)
         Dim cboUnits = Bound(Of ComboBoxKC)(f.colActive, "Units")
-        Pick(f, cboUnits, ciUnits.Inches.ToString)
         objGearBelt01.dblBore = 0.5
 
         ' Picking the units in force keeps the bore; a change converts it.
