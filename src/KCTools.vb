@@ -80,8 +80,6 @@ Partial Public Module KCTools
             .mnuPROEditModel.Enabled = PROMode
             .mnuPROToolsCreateDXFFile.Enabled = PROMode
             .mnuPROAdditionalCADTools.Enabled = PROMode
-            .CreateAnInvoluteXYFileToolStripMenuItem.Enabled = PROMode
-            .CreateAXYZSurfaceFileToolStripMenuItem.Enabled = PROMode
             .mnuPROShowAlertReadout.Checked = mnuPROShowMinimumToothThicknessChecked
         End With
     End Sub

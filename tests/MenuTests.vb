@@ -85,14 +85,16 @@ Public Class MenuTests
     End Sub
 
     <Fact>
-    Public Sub InvoluteXYAndXYZFilesAreProOnly()
+    Public Sub InvoluteXYIsProOnlyAndXYZNeedsACrownedSpur()
         Assert.False(DefaultGTX.PROMode)
-        Assert.False(f.CreateAnInvoluteXYFileToolStripMenuItem.Enabled)
-        Assert.False(f.CreateAXYZSurfaceFileToolStripMenuItem.Enabled)
         ' The XY items check the mode themselves: a click asks nothing (no pinion/gear choice) and writes nothing.
         For Each it In {f.mnuToolsCreateXYText, f.mnuToolsCreateXYCSV, f.mnuToolsCreateXYExcel}
             Assert.Empty(Answering(Sub() it.PerformClick()))
         Next
+        ' An uncrowned spur's tooth cut is a plain extrusion: the XYZ file sends the user to the XY file.
+        Dim shown = Answering(Sub() f.mnuToolsCreateXYZSurfaceFileText.PerformClick(), DialogResult.Yes, DialogResult.Yes)
+        Assert.Equal(2, shown.Count)
+        Assert.StartsWith("The spur gear does not have a crowning drop", shown(1))
     End Sub
 
     <Fact>
