@@ -161,6 +161,53 @@ Imports System.ComponentModel
     End Property
 
     ''' <summary>
+    ''' How far the bevel tooth cut's loft runs past the toe (inside) and past the heel (outside), as
+    ''' a share of the face width; the bevel CAD panel sets them.
+    ''' </summary>
+    <System.Runtime.Serialization.OptionalField()> Private m_dblLoftFactorInside As Double = 0.05
+    <System.Runtime.Serialization.OptionalField()> Private m_dblLoftFactorOutside As Double = 0.05
+
+    ''' <summary>An options file saved without the loft factors keeps their defaults.</summary>
+    <System.Runtime.Serialization.OnDeserializing()>
+    Private Sub SetLoftFactorDefaults(ByVal context As System.Runtime.Serialization.StreamingContext)
+        m_dblLoftFactorInside = 0.05
+        m_dblLoftFactorOutside = 0.05
+    End Sub
+
+    Friend ReadOnly Property dblLoftFactorInside() As Double
+        Get
+            Return m_dblLoftFactorInside
+        End Get
+    End Property
+
+    Friend ReadOnly Property dblLoftFactorOutside() As Double
+        Get
+            Return m_dblLoftFactorOutside
+        End Get
+    End Property
+
+    ''' <summary>The loft factors as text for the bevel CAD panel; only a number from 0 to 1 is taken.</summary>
+    Public Property Tooth_Cut_Loft_Factor_Inside() As String
+        Get
+            Return Format(m_dblLoftFactorInside, "0.00")
+        End Get
+        Set(ByVal value As String)
+            Dim dblValue As Double
+            If Double.TryParse(Trim(value), dblValue) AndAlso dblValue >= 0 AndAlso dblValue <= 1 Then m_dblLoftFactorInside = dblValue
+        End Set
+    End Property
+
+    Public Property Tooth_Cut_Loft_Factor_Outside() As String
+        Get
+            Return Format(m_dblLoftFactorOutside, "0.00")
+        End Get
+        Set(ByVal value As String)
+            Dim dblValue As Double
+            If Double.TryParse(Trim(value), dblValue) AndAlso dblValue >= 0 AndAlso dblValue <= 1 Then m_dblLoftFactorOutside = dblValue
+        End Set
+    End Property
+
+    ''' <summary>
     ''' The assembly template; Form1 shows it for the template boxes.
     ''' </summary>
     Public ReadOnly Property Template_File_for_Assembly() As String
