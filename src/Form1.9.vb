@@ -155,9 +155,9 @@ Partial Public Class Form1
 			Case "btnSplineLoadDefaultAnno" '3322
 				Dim objDummy = frmGearTrax.GetDefaultAnnotation(grdData.SelectedObject)
 				If Not objDummy Is Nothing Then
-					DefaultGTX.objSplineEXT.Annotation = CType(objDummy, AnnotationSplineExternal)
+					Default1.objActiveComponent.Annotation = objDummy
 				End If
-				grdData.SelectedObject = DefaultGTX.objSplineEXT.Annotation
+				grdData.SelectedObject = Default1.objActiveComponent.Annotation
 				'Prevent grdData from being deleted at the end of the routine
 				blnKeep_grdDataAlive = True
 			Case "btnSplineSaveasDefault" '3218

@@ -25,7 +25,11 @@ Partial Public Class Form1
                 arHead.Add(CStr(CallByName(objC, "strName", CallType.Get)))
             Next
             arRows.Add(arHead.ToArray)
-            For Each pd As PropertyDescriptor In TypeDescriptor.GetProperties(colComps(0), New Attribute() {BrowsableAttribute.Yes})
+            ' The rows of every component, each once: the mate's own values (e.g. an internal spline's space widths) too.
+            Dim colDone As New List(Of String)
+            For Each pd As PropertyDescriptor In colComps.SelectMany(Function(o) TypeDescriptor.GetProperties(o, New Attribute() {BrowsableAttribute.Yes}).Cast(Of PropertyDescriptor))
+                If colDone.Contains(pd.Name) Then Continue For
+                colDone.Add(pd.Name)
                 Dim arRow As New List(Of String) From {pd.Category, Replace(pd.DisplayName, "_", " ")}
                 For Each objC In colComps
                     Dim strValue As String = ""

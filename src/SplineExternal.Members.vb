@@ -705,8 +705,8 @@ Partial Public Class SplineExternal
 #Region "Helpers"
     ''' <summary>Picks the maximum, minimum or mean of two limits by the text of an option value.</summary>
     Friend Shared Function PickLimit(ByVal strOption As String, ByVal dblMax As Double, ByVal dblMin As Double) As Double
-        If strOption.Contains("Max") Then Return dblMax
-        If strOption.Contains("Min") Then Return dblMin
+        If strOption.Contains("Maximum") Then Return dblMax
+        If strOption.Contains("Minimum") Then Return dblMin
         Return (dblMax + dblMin) / 2
     End Function
 

@@ -376,10 +376,12 @@ Imports GearTrax.OrderedPropertyGrid
         Return 0.004 * d + 2.1
     End Function
 
-    ''' <summary>IT grade tolerance in mm for a size in mm (IT10 = 64 i, IT11 = 100 i, IT12 = 160 i).</summary>
+    ''' <summary>IT grade tolerance in mm for a size in mm (IT7 = 16 i, IT8 = 25 i, IT9 = 40 i, IT10 = 64 i, IT11 = 100 i, IT12 = 160 i).</summary>
     Protected Shared Function ITTolerance(ByVal d As Double, ByVal intGrade As Int32) As Double
         Dim dblK As Double
         Select Case intGrade
+            Case 7 : dblK = 16
+            Case 8 : dblK = 25
             Case 9 : dblK = 40
             Case 10 : dblK = 64
             Case 11 : dblK = 100
@@ -502,6 +504,20 @@ Imports GearTrax.OrderedPropertyGrid
     Public ReadOnly Property Tact_um() As String
         Get
             Return Format(0.6 * dblDINTG * 1000, "0")
+        End Get
+    End Property
+
+    ''' <summary>Total tolerance T + lambda of the ANSI class in microns.</summary>
+    <Browsable(False)> Public ReadOnly Property TotalTolerance_um() As String
+        Get
+            Return Format(dblTotalToleranceModule(intClassANSI), "0")
+        End Get
+    End Property
+
+    ''' <summary>Minimum effective clearance c_v of the ANSI fit class in microns (none for H and h).</summary>
+    <Browsable(False)> Public ReadOnly Property MinEffectiveClearance_um() As String
+        Get
+            Return Format(GetToothThicknessReductionModule(dblPitchDiameterMM, intClassFitANSI) * 1000, "0")
         End Get
     End Property
 

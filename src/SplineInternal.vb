@@ -363,6 +363,13 @@ Imports GearTrax.OrderedPropertyGrid
         End Get
     End Property
 
+    ''' <summary>Minimum effective clearance c_v of the internal spline's fit position H in microns: none.</summary>
+    <Browsable(False)> Public ReadOnly Property H() As String
+        Get
+            Return "0"
+        End Get
+    End Property
+
     <Browsable(False)> Public ReadOnly Property Ae() As String
         Get
             Return Format(dblDinAei, strDecimals) & LengthUnits

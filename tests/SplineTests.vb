@@ -1,3 +1,5 @@
+Imports System.Windows.Forms
+
 ''' <summary>Involute splines (tab 6): the ANSI B92.1 inch pair built by DefaultGTX.</summary>
 Public Class SplineTests
 
@@ -55,5 +57,115 @@ Public Class SplineTests
         SetPair(SplineInherit.RootAndFit.Flat_Root_Major_Diameter_Fit)
         Assert.Equal(1.25, objSplineINT.dblMajorDiameterMin, 6)
         Assert.Equal(1.1325, objSplineEXT.dblMinorDiameterMax, 6)
+    End Sub
+End Class
+
+''' <summary>
+''' The splines screen reached and set as a user does (clicks on PIX, typed values): the metric
+''' B92.2M pair, module 2, 20 teeth, 30°, flat root side fit. D = 40 mm, Do = 42, Dre = 37 (flat root).
+''' </summary>
+Public Class SplineScreenTests
+    Implements IDisposable
+
+    Private ReadOnly f As Form1 = StartedForm1()
+
+    Public Sub New()
+        objOptions.Decimal_Places = Options.enmDecimalPlaces.Four
+        Pick(cboGearTraxTabs, "Splines")
+        Pick(Bound(Of ComboBoxKC)("Standard"), "ANSI_Module_B92_2M_1980_R1989")
+        Pick(Bound(Of ComboBoxKC)("Root_and_Fit"), "Flat_Root_Side_Fit")
+        Pick(Bound(Of ComboBoxKC)("Units"), "Metric")
+        TypeInto(Bound(Of TextBoxKC)("Modular"), "2")
+        TypeInto(Bound(Of NumericUpDownBoxKC)("Number_of_teeth"), "20")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each s As SplineInherit In {objSplineEXT, objSplineINT}
+            s.Units = ciUnits.Inches : s.Standard = SplineInherit.InternationalStandard.ANSI_Diametral_B92_1_1996
+        Next
+        objSplineEXT.Spline_Fit_Class = SplineExternal.enmSplineFitClass.H_h
+        Pick(cboGearTraxTabs, "Spur_Helical")
+    End Sub
+
+    Private Sub ClickOn(c As BasicInherit)
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, c.Left + c.Width \ 2, c.Top + c.Height \ 2, 0)
+        For Each strOn In {"OnMouseDown", "OnMouseUp"}
+            GetType(Control).GetMethod(strOn, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.PIX, {e})
+        Next
+    End Sub
+
+    Private Sub Pick(c As ComboBoxKC, strItem As String)
+        ClickOn(c)
+        f.List1.SelectedIndex = f.List1.Items.Cast(Of Object).ToList.FindIndex(Function(o) o.ToString = strItem)
+    End Sub
+
+    Private Sub TypeInto(c As BasicInherit, strText As String)
+        ClickOn(c)
+        f.Text1.Text = strText
+        GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.Text1, {New KeyPressEventArgs(ChrW(13))})
+    End Sub
+
+    ''' <summary>The control of type T on the screen or its open panel bound to strName (or so named), for objC when given.</summary>
+    Private Function Bound(Of T As BasicInherit)(strName As String, Optional objC As Object = Nothing) As T
+        For Each col In {f.colActive, colExpandedCollection}
+            For Each c As Object In col
+                If TypeOf c Is T AndAlso (c.PropertyName = strName OrElse c.UniqueName = strName) AndAlso
+                   (objC Is Nothing OrElse c.Components(1) Is objC) Then Return CType(c, T)
+            Next
+        Next
+        Return Nothing
+    End Function
+
+    <Fact>
+    Public Sub AverageMinorDiametersGiveTheMeanRoots()
+        ClickOn(Bound(Of SideButtonKC)("SplineOptions"))
+        Pick(cboMinorDiameterEXT, "Use_Average_Minor_Diameter")
+        Pick(cboMinorDiameterINT, "Use_Average_Minor_Diameter")
+        ClickOn(Bound(Of SideButtonKC)("SplineOptions"))
+        ' External: (40 - (37 + 36.690) / 2) / 2 = 1.5775; internal: (40 - (38 + 38.155) / 2) / 2 = 0.961.
+        Assert.Equal("1.578 mm", Bound(Of TextBoxKC)("Dedendum", objSplineEXT).Text)
+        Assert.Equal("0.961 mm", Bound(Of TextBoxKC)("Addendum", objSplineINT).Text)
+    End Sub
+
+    <Fact>
+    Public Sub MajorDiameterFitIsH7h7()
+        Pick(Bound(Of ComboBoxKC)("Root_and_Fit"), "Flat_Root_Major_Diameter_Fit")
+        ClickOn(Bound(Of SideButtonKC)("SplineEXTDiameterMajor"))
+        ' IT7 at 42 mm: 16 i = 16 (0.45 x 42^(1/3) + 0.001 x 42) = 26 um.
+        Assert.Equal("42.026 mm", Bound(Of TextBoxKC)("Diameter_Major_Maximum", objSplineINT).Text)
+        Assert.Equal("41.974 mm", Bound(Of TextBoxKC)("Diameter_Major_Minimum", objSplineEXT).Text)
+    End Sub
+
+    <Fact>
+    Public Sub AnsiModuleChartShowsItsOwnTolerances()
+        Pick(cboFitClassEXT, "H_e")
+        ClickOn(Bound(Of SideButtonKC)("SplineChart"))
+        ' Class 5: T + lambda = 16 i(40) + 64 i(pi) = 68 um; fit e: c_v = 11 x 40^0.41 = 50 um, H: none.
+        Assert.Equal({"0", "68", "68", "50"}, {txtAee.Text, txtAeiE.Text, txtAseE.Text, txtAsi.Text})
+    End Sub
+
+    <Fact>
+    Public Sub LoadDefaultAnnotationFillsTheGridsAnnotation()
+        ClickOn(Bound(Of SideButtonKC)("SplineCAD"))
+        ClickOn(Bound(Of TabsKC)("SplineCAD"))
+        Dim objSaved = CType(f.grdData.SelectedObject, AnnotationSplineInternal)
+        objSaved.Base_Diameter = False
+        ClickOn(Bound(Of ButtonTxtKC)("btnSplineSaveasDefault"))
+        objSaved.Base_Diameter = True
+        ClickOn(Bound(Of ButtonTxtKC)("btnSplineLoadDefaultAnno"))
+        Assert.Same(objSplineINT.Annotation, f.grdData.SelectedObject)
+        Assert.False(objSplineINT.Annotation.Base_Diameter)
+    End Sub
+
+    <Fact>
+    Public Sub DataSheetListsTheInternalSplinesOwnRows()
+        Dim strDir = IO.Path.Combine(IO.Path.GetTempPath(), "sheet_" & Guid.NewGuid.ToString("N"))
+        IO.Directory.CreateDirectory(strDir)
+        objAssemblyGearTeq.strFullAssyName = IO.Path.Combine(strDir, "Splines.gtx")
+        f.mnuCreateTextFile.PerformClick()
+        Dim arLines = IO.File.ReadAllLines(IO.Path.Combine(strDir, "Splines.txt"))
+        IO.Directory.Delete(strDir, True)
+        Assert.Matches("\|Space Width Basic\s*\|\s*\|3\.142 mm\s*\|$", arLines.Single(Function(s) s.Contains("|Space Width Basic ")))
+        Assert.Contains(arLines, Function(s) s.Contains("|Measurement Between Pins Act Max "))
     End Sub
 End Class
