@@ -169,8 +169,8 @@ Module CreateModelsGTX
 
     ''' <summary>
     ''' Draws the tooth cut entities for the component at objAP into the active sketch of the CAD
-    ''' part, then reports the result code. If registration fails, it disables the main form and
-    ''' stops.
+    ''' part, then reports the result code. If registration fails, it turns the CAD functions off
+    ''' and stops.
     ''' </summary>
     Public Sub CreateToothOnly(ByVal objAP As AssyPosition)
 

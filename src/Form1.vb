@@ -163,6 +163,6 @@ Partial Public Class Form1
 
     Private updaterModulePath As String
 
-    Const strPDisabledFeature = "CAD functions are disabled for this type of registration."
+    Friend Const strPDisabledFeature = "CAD functions are disabled for this type of registration."
 
 End Class

@@ -112,17 +112,12 @@ Partial Public Class frmGearTrax
     End Property
 
     ''' <summary>
-    ''' Turns both windows on or off while a CAD model is made; the wait cursor shows meanwhile.
+    ''' Turns the licensed CAD functions on or off. The licence check calls it with False when it
+    ''' refuses: the user is told, and the CAD panels show the same message until it is turned on.
     ''' </summary>
     Public Sub EnableGearTrax(ByVal blnEnable As Boolean)
-        Me.Enabled = blnEnable
-        My.Forms.Form1.Enabled = blnEnable
-        If blnEnable Then
-            System.Windows.Forms.Cursor.Current = Cursors.Default
-        Else
-            System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
-        End If
-        Application.DoEvents()
+        Default1.blnCAD_Functions_Disabled = Not blnEnable
+        If Not blnEnable Then MessageBox.Show(Form1.strPDisabledFeature, "GearTrax", MessageBoxButtons.OK)
     End Sub
 
     ''' <summary>

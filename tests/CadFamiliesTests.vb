@@ -69,21 +69,24 @@ Public Class CadFamiliesTests
         Dim btnPanel = Find(Of SideButtonKC)(f.colActive, "SpurCAD")
         ClickOn(btnPanel)
         Dim btnCreate = Find(Of ButtonImgKC)(colExpandedCollection, "btnSpurCreateInCAD")
+        Dim intDocs As Integer = SldWorks.SldWorks.Documents.Count
         Try
             ' Parts and assembly (CreateAll), one part (CreateActiveComponent) and the tooth
-            ' entities (CreateToothOnly): each refuses with no window and disables both forms.
+            ' entities (CreateToothOnly): each refuses with the program's message, makes no
+            ' document, turns the CAD functions off and leaves both windows usable.
             For Each strChoice In {"Both_models_and_assembly", "Pinion_only", "Pinion_Tooth_Entities"}
                 Pick(cboSpurCreate, strChoice)
                 Assert.Equal(strChoice, cboSpurCreate.Text)
-                Dim shown = Answering(Sub() ClickOn(btnCreate))
-                Assert.Empty(shown)
-                Assert.False(f.Enabled)
-                Assert.False(GearTrax.My.MyProject.Forms.frmGearTrax.Enabled)
+                Dim shown = Answering(Sub() ClickOn(btnCreate), DialogResult.OK)
+                Assert.Equal({"CAD functions are disabled for this type of registration."}, shown)
+                Assert.Equal(intDocs, SldWorks.SldWorks.Documents.Count)
+                Assert.True(blnCAD_Functions_Disabled)
+                Assert.True(f.Enabled)
+                Assert.True(GearTrax.My.MyProject.Forms.frmGearTrax.Enabled)
                 Assert.True(btnCreate.Enabled)
-                GearTrax.My.MyProject.Forms.frmGearTrax.EnableGearTrax(True)
             Next
         Finally
-            GearTrax.My.MyProject.Forms.frmGearTrax.EnableGearTrax(True)
+            blnCAD_Functions_Disabled = False
             Pick(cboSpurCreate, "Both_models_and_assembly")
             ClickOn(btnPanel)
         End Try

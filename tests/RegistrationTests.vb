@@ -4,7 +4,7 @@ Public Class RegistrationTests
     <Fact>
     Public Sub CreatingAPartUnregisteredStopsAtTheLicenceCheck()
         Assert.False(GearTrax.My.MyProject.Forms.frmRegistration.OK_to_Run)
-        Assert.False(CreateModelsGTX.CreateActiveComponent(objSpurGear1, objAPSpurGear1, objSpurGear1.strName))
+        Answering(Sub() Assert.False(CreateModelsGTX.CreateActiveComponent(objSpurGear1, objAPSpurGear1, objSpurGear1.strName)), Windows.Forms.DialogResult.OK)
         ' The check comes before the run starts, so no model is marked as being created.
         Assert.False(GearTrax.My.MyProject.Forms.frmGearTrax.blnCreatingModel)
     End Sub

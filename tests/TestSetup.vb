@@ -22,8 +22,8 @@ Friend Module TestProgram
             Next
         End If
         If Not f.Visible Then f.Show()
-        ' A refused licence check disables the windows (EnableGearTrax(False)); at start they are enabled.
-        If Not f.Enabled Then GearTrax.My.MyProject.Forms.frmGearTrax.EnableGearTrax(True)
+        ' A refused licence check turns the CAD functions off (EnableGearTrax(False)); at start they are on.
+        blnCAD_Functions_Disabled = False
         Application.DoEvents()
         Return f
     End Function
