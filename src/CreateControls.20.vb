@@ -13,6 +13,7 @@ Partial Module CreateControls
         ' CreateControlsSpurCenterDist and "SpurCenterDistanceActual".
         CreateControlsSpurCAD()
         CreateControlsSpurAnnotate()
+        CreateControlsSpurPlanet()
         CreateControlsSpurHub()
         CreateControlsSpurBalance()
         CreateControlsSpurInspect()
@@ -1649,21 +1650,39 @@ Partial Module CreateControls
             ' from Form1.Width at this call, so it does not follow later resizes by itself.
             .Left = (Form1.Width) - ControlBorderSpacingY
             ' Navigation buttons stack downward from Y 24 in steps of buttonHeight (65): CAD 24,
-            ' Hub 89, Balance 154, Inspect 219, Sizing 284, Options 349, with the last ending at
-            ' 414. A new button needs its own FirstButtonY += buttonHeight before it.
+            ' Planet 89, Hub 154, Balance 219, Inspect 284, Sizing 349, Options 414, with the last
+            ' ending at 479. A new button needs its own FirstButtonY += buttonHeight before it.
             .Top = FirstButtonY
             .Width = TitleWidth
             .Height = buttonHeight
             .Text = objOptions.Language.CAD.ToString
             .PropertyName = "CAD"
             ' The navigation buttons are bound to objFormControls rather than to any gear object,
-            ' and all six set VisibleEnabledOnRetractedOnly to False.
+            ' and all seven set VisibleEnabledOnRetractedOnly to False.
             .Components.Add(objFormControls)
             .UniqueName = "SpurCAD"
             .FontStyle = FontStyle.Regular
             .VisibleEnabledOnRetractedOnly = False
             ' Vertical text is what lets the caption fit in a button only 14 px wide and 65 px
             ' tall.
+            .Alignment = StringFormatFlags.DirectionVertical
+        End With
+
+        'PLANET
+        FirstButtonY += buttonHeight
+
+        colControlsSpur.Add(btnPlanetSpur)
+        With btnPlanetSpur
+            .Left = (Form1.Width) - ControlBorderSpacingY
+            .Top = FirstButtonY
+            .Width = TitleWidth
+            .Height = buttonHeight
+            .Text = objOptions.Language.Planetary.ToString
+            .PropertyName = "Planetary"
+            .Components.Add(objFormControls)
+            .UniqueName = "SpurPlanet"
+            .FontStyle = FontStyle.Regular
+            .VisibleEnabledOnRetractedOnly = False
             .Alignment = StringFormatFlags.DirectionVertical
         End With
 

@@ -56,8 +56,7 @@ Partial Public Class Form1
         End If
 
         ' Every flag is cleared before the Select, so at most one Spur flag is True afterwards,
-        ' and a closing press leaves all of them False. No case below sets blnSpurActivePlanet
-        ' back to True.
+        ' and a closing press leaves all of them False.
         blnSpurActiveCAD = False
         blnSpurActivePlanet = False
         blnSpurActiveHub = False
@@ -119,6 +118,26 @@ Partial Public Class Form1
                 ' The CAD tab is reset to 1 only when the panel opens; the closing press leaves it
                 ' alone.
                 mySpurTabCAD.SelectedTab = 1
+                Call ShiftControlsLeft(colControlsSpur, False)
+
+            Case "SpurPlanet"
+
+                If (btnLastExpansionButtonPushed = mySB.UniqueName) Then
+
+                    btnLastExpansionButtonPushed = "nothing"
+                    colExpandedCollection.Clear()
+                    IsExpanded = False
+                    Me.Width = intFormWidthStandard(0)
+                    Call ShiftControlsLeft(colControlsSpur, True)
+                    Exit Select '==============================================================
+
+                End If
+
+                Me.Width = intFormWidthStandard(2)
+                btnSideRetractor.Left = intFormWidthStandard(1) - 40
+                blnSpurActivePlanet = True
+                colExpandedCollection = CopyCollection(colSpurExpPlanet)
+                IsExpanded = True
                 Call ShiftControlsLeft(colControlsSpur, False)
 
             Case "SpurHub"

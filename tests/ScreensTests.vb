@@ -259,4 +259,25 @@ Public Class ScreensTests
         Pick(f, cboUnits, ciUnits.Inches.ToString)
         Assert.Equal(0.5, objGearBelt01.dblBore, 4)
     End Sub
+
+    <Fact>
+    Public Sub PlanetSideButtonOpensThePlanetarySetUp()
+        Dim f = StartedForm1()
+        SwitchTo(f, FormControls.enmGearTraxTabs.Spur_Helical)
+        ClickOn(f, btnPlanetSpur)
+        Assert.True(f.IsExpanded)
+        Dim txtRatio = Bound(Of TextBoxKC)(colExpandedCollection, "Ratio")
+
+        ' The ring adjusts itself: Sun 30 with planets 31 and 17 makes Ring 78, and the ratio
+        ' 1 + 78·31 / (17·30) = 5.741.
+        TypeInto(f, nudSun, "30")
+        Assert.Equal(78, objPlanetarySetup.sngRing)
+        Assert.Equal("1:5.741", txtRatio.Text)
+        ' OK sets the assembly up only in the PRO version.
+        Dim shown = Answering(Sub() ClickOn(f, Bound(Of ButtonTxtKC)(colExpandedCollection, "btnOK")), DialogResult.OK)
+        Assert.Equal({"This is a PRO feature and cannot be changed because the standard version is active."}, shown)
+
+        ClickOn(f, btnPlanetSpur)
+        Assert.False(f.IsExpanded)
+    End Sub
 End Class
