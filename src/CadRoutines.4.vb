@@ -203,6 +203,32 @@ Partial Module CadRoutines
     End Sub
 
     Sub CreateDXF_Spline(ByVal db1 As Double(), ByVal Layer As String, ByVal mySW As TextWriter)
+        ' A polyline through the x, y pairs of db1: one VERTEX per point, ended by SEQEND.
+        mySW.WriteLine(" 0")
+        mySW.WriteLine("POLYLINE")
+        mySW.WriteLine("8")
+        mySW.WriteLine(Layer)
+        ' Group 66 = 1 tells that vertices follow.
+        mySW.WriteLine("66")
+        mySW.WriteLine(" 1")
+        mySW.WriteLine("10")
+        mySW.WriteLine(" 0")
+        mySW.WriteLine("20")
+        mySW.WriteLine(" 0")
+        For i As Integer = 0 To db1.Length - 2 Step 2
+            mySW.WriteLine(" 0")
+            mySW.WriteLine("VERTEX")
+            mySW.WriteLine("8")
+            mySW.WriteLine(Layer)
+            mySW.WriteLine("10")
+            mySW.WriteLine(" " & Replace(db1(i).ToString, ",", "."))
+            mySW.WriteLine("20")
+            mySW.WriteLine(" " & Replace(db1(i + 1).ToString, ",", "."))
+        Next
+        mySW.WriteLine(" 0")
+        mySW.WriteLine("SEQEND")
+        mySW.WriteLine("8")
+        mySW.WriteLine(Layer)
     End Sub
 
     Public Sub DrawDxfCircle(ByVal X As Double, ByVal Y As Double, ByVal Radius As Double, ByVal Layer As String, ByVal mySW As TextWriter)

@@ -372,6 +372,7 @@ Partial Public Class Form1
         cboMinorDiameterINT.Text = objOptions.Component_Creation_Minor_Diameter_Int.ToString
 
         mnuPROShowAlertReadout.Checked = objOptions.Show_Assembly_Readout
+        objOptions.ShowRecentFiles()
 
         objSpurGear1.Units = objOptions.Default_Units
         objSpurGear2.Units = objOptions.Default_Units

@@ -159,6 +159,7 @@ Partial Public Class Form1
         Me.mnuGearTraxPRO.Text = "&PRO"
         Me.mnuPROAdditionalCADTools.Text = "Additional CAD tools"
         Me.mnuPROEditModel.Text = "Edit model..."
+        Me.mnuPROShowAlertReadout.CheckOnClick = True
         Me.mnuPROShowAlertReadout.Text = "Show alert readout"
         Me.mnuPROToolsCreateDXFFile.Text = "Create DXF file..."
         Me.mnuTools.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuToolsReverseAnimationDirection, Me.ToolStripSeparator3, Me.mnuToolsCreateDataSheet, Me.CreateAnInvoluteXYFileToolStripMenuItem, Me.CreateAXYZSurfaceFileToolStripMenuItem, Me.ToolStripSeparator4, Me.ToolStripMenuItem1, Me.ToolStripSeparator5, Me.mnuToolsOpenInstallFolder, Me.mnuToolsGeneralOptions})

@@ -72,7 +72,7 @@ Partial Public Module KCTools
 
     ''' <summary>
     ''' Sets Form1's menu items from the program mode: the PRO menu and the PRO-only tools are
-    ''' enabled only in PRO mode, and the alert readout shows its check state.
+    ''' enabled only in PRO mode, and the alert readout's tick shows the readout option.
     ''' </summary>
     Public Sub SetMenuEnables()
         With My.Forms.Form1
@@ -80,7 +80,7 @@ Partial Public Module KCTools
             .mnuPROEditModel.Enabled = PROMode
             .mnuPROToolsCreateDXFFile.Enabled = PROMode
             .mnuPROAdditionalCADTools.Enabled = PROMode
-            .mnuPROShowAlertReadout.Checked = mnuPROShowMinimumToothThicknessChecked
+            .mnuPROShowAlertReadout.Checked = objOptions.Show_Assembly_Readout
         End With
     End Sub
 

@@ -13,7 +13,7 @@ Imports System.ComponentModel
     Private m_strInternalID As String = Guid.NewGuid().ToString
     Private m_colPart As Color = Color.DarkBlue
     Private m_strNotes As String = ""
-    Private m_strPath As String = ""
+    Private m_strPath As String = "File Not Saved"
     Private m_blnLocked As Boolean
     Private m_blnIsDirty As Boolean
     ''' <summary>

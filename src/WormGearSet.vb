@@ -1091,18 +1091,20 @@ Imports GearTrax.OrderedPropertyGrid
 
 #Region "Geometry"
     ''' <summary>
-    ''' Transverse tooth space of the wheel at axial offset z from its middle plane, as x, y pairs
-    ''' (space centred on +y), from the tip of one flank to the root and up the other. The section
-    ''' turns by z tan γ / r2 along the helix (sign by hand).
+    ''' Transverse tooth space of the wheel at axial offset z from its middle plane, as x, y, z triples
+    ''' (space centred on +y), from the tip of one flank to the root and up the other: the worm's
+    ''' thread, widening toward the tip. The section turns by z tan γ / r2 along the helix (sign by hand).
     ''' </summary>
     Public Function WheelSpaceSection(ByVal z As Double) As Double()
         Dim a As Double = dblPressureAngleAxial
         Dim r As Double = dblPitchDiameter / 2, rb As Double = r * Math.Cos(a)
         Dim ra As Double = dblThroatDiameter / 2, rf As Double = dblGearRootDiameter / 2
-        ' the throat is cut by the worm: the tip rises toward the faces along the worm's OD circle
-        Dim rw As Double = dblWormOD / 2
-        If Math.Abs(z) < rw Then ra = dblCenterDistance - Math.Sqrt(rw ^ 2 - z ^ 2) Else ra = dblGearOD / 2
+        ' Tip and root run on circles about the worm axis: the tip on the throat's, up to the outside
+        ' diameter toward the faces; the root on the worm's outside circle (with clearance).
+        Dim rt As Double = dblCenterDistance - ra, rc As Double = dblCenterDistance - rf
+        If Math.Abs(z) < rt Then ra = dblCenterDistance - Math.Sqrt(rt ^ 2 - z ^ 2) Else ra = dblGearOD / 2
         ra = Math.Min(ra, dblGearOD / 2)
+        If Math.Abs(z) < rc Then rf = Math.Min(dblCenterDistance - Math.Sqrt(rc ^ 2 - z ^ 2), ra)
         Dim sHalf As Double = (dblAxialPitch - dblToothThicknessGear) / 2 / r
         Dim inv As Double = Math.Tan(a) - a
         Dim turn As Double = z * Math.Tan(dblLeadAngle) / r
@@ -1115,12 +1117,13 @@ Imports GearTrax.OrderedPropertyGrid
                 Dim idx As Integer = If(side < 0, n - j, j)
                 Dim rr As Double = r0 + (ra - r0) * idx / n
                 Dim ar As Double = Math.Acos(Math.Min(1, rb / rr))
-                Dim th As Double = side * (sHalf + inv - (Math.Tan(ar) - ar)) + turn
-                pts.Add(rr * Math.Sin(th)) : pts.Add(rr * Math.Cos(th))
+                Dim th As Double = side * (sHalf - inv + (Math.Tan(ar) - ar)) + turn
+                pts.Add(rr * Math.Sin(th)) : pts.Add(rr * Math.Cos(th)) : pts.Add(z)
             Next
             If side < 0 Then
-                For Each t As Double In New Double() {-sHalf - inv, 0, sHalf + inv}
-                    pts.Add(rf * Math.Sin(t + turn)) : pts.Add(rf * Math.Cos(t + turn))
+                ' radially down from the base circle where it lies above the root
+                For Each t As Double In If(rb > rf, New Double() {inv - sHalf, 0, sHalf - inv}, New Double() {0})
+                    pts.Add(rf * Math.Sin(t + turn)) : pts.Add(rf * Math.Cos(t + turn)) : pts.Add(z)
                 Next
             End If
         Next
@@ -1289,7 +1292,7 @@ Imports GearTrax.OrderedPropertyGrid
                         Dim sp As New SplineCI
                         sp.DB = WheelSpaceSection(z)
                         sp.Construction = False
-                        sp.Is2d = True
+                        sp.Is2d = False
                         sk.Entities = New Collection
                         sk.Entities.Add(sp)
                         sk.SketchName = "ToothSection" & (i + 1).ToString & strName

@@ -18,6 +18,8 @@ Public Class MenuTests
         DefaultGTX.tabGearTraxSelectedIndex = 0
         Default1.objActiveComponent = DefaultGTX.objSpurGear1
         Default1.objActivePosition = DefaultGTX.objAPSpurGear1
+        ' The start's precision (another test may leave Low, which makes the exports ask first).
+        objOptions.Involute_Precision = Options.InvolutePrecision.High
         strDir = Path.Combine(Path.GetTempPath(), "MenuTests-" & Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(strDir)
     End Sub
@@ -95,6 +97,89 @@ Public Class MenuTests
         Dim shown = Answering(Sub() f.mnuToolsCreateXYZSurfaceFileText.PerformClick(), DialogResult.Yes, DialogResult.Yes)
         Assert.Equal(2, shown.Count)
         Assert.StartsWith("The spur gear does not have a crowning drop", shown(1))
+    End Sub
+
+    <Fact>
+    Public Sub XYZAndXYFilesOfAnUnsavedDesignGoToMyDocuments()
+        Dim strDocs = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
+        Dim w As WormGearSet = DefaultGTX.objWorm01
+        DefaultGTX.tabGearTraxSelectedIndex = 5
+        Default1.objActiveComponent = w
+        Dim strFile = Path.Combine(strDocs, w.strName & ".txt")
+        File.Delete(strFile)
+        Assert.Empty(Answering(Sub() f.mnuToolsCreateXYZSurfaceFileText.PerformClick()))
+        Dim h = w.dblGearFaceWidth / 2, k = -1, n = w.intNumOfSketches, CD = w.dblCenterDistance
+        For Each strRow In File.ReadAllLines(strFile)
+            If strRow.StartsWith("Sketch") Then k += 1 : Continue For
+            Dim p = strRow.Split(","c).Select(AddressOf Double.Parse).ToArray
+            ' x, y, z of section k at its place across the face ...
+            Assert.Equal(-1.05 * h + 2.1 * h * k / (n - 1), p(2), 6)
+            ' ... where the worm's thread sweeps: between its root and outside circles (with clearance) ...
+            Dim rho = Math.Sqrt((CD - Math.Sqrt(p(0) ^ 2 + p(1) ^ 2)) ^ 2 + p(2) ^ 2)
+            Assert.InRange(rho, CD - w.dblThroatDiameter / 2 - 0.000001, CD - w.dblGearRootDiameter / 2 + 0.000001)
+            ' ... and in the middle plane (the worm's axial section) along the thread's straight flanks
+            ' where the wheel's involute runs (off the root's middle, above the base circle).
+            Dim a = w.dblPressureAngleAxial, dblOff = Math.Abs(p(0)) - (w.dblAxialPitch - w.dblToothThicknessGear) / 2 - (p(1) - w.dblPitchDiameter / 2) * Math.Tan(a)
+            If p(2) = 0 AndAlso p(0) <> 0 AndAlso Math.Sqrt(p(0) ^ 2 + p(1) ^ 2) > w.dblPitchDiameter / 2 * Math.Cos(a) Then Assert.InRange(dblOff, -0.1 * w.dblAxialPitch, 0.1 * w.dblAxialPitch)
+        Next
+        Assert.Equal(n - 1, k)
+        File.Delete(strFile)
+
+        ' The splines' XY file (PRO only: begun behind the menu's check).
+        DefaultGTX.tabGearTraxSelectedIndex = 6
+        strFile = Path.Combine(strDocs, DefaultGTX.objSplineEXT.strName & ".txt")
+        File.Delete(strFile)
+        Assert.Single(Answering(Sub() GearTrax.My.MyProject.Forms.frmGearTrax.CreateInvoluteXYFile(FileType.Text), DialogResult.No))
+        Assert.True(File.Exists(strFile))
+        File.Delete(strFile)
+        DefaultGTX.tabGearTraxSelectedIndex = 0
+    End Sub
+
+    <Fact>
+    Public Sub SpurDxfHoldsTheToothOutline()
+        ' PRO > Create DXF file, begun behind the menu's check.
+        Dim strFile = Path.Combine(strDir, "Pinion.dxf")
+        Answering(Sub() GearTrax.My.MyProject.Forms.frmGearTrax.subCreateDXF(), DialogResult.Yes, strFile, DialogResult.No)
+        Dim s = File.ReadAllLines(strFile)
+        Dim pts = Enumerable.Range(0, s.Length).Where(Function(i) s(i) = "VERTEX").Select(Function(i) New Double() {Double.Parse(s(i + 4)), Double.Parse(s(i + 6))}).ToList
+        Assert.Equal(DefaultGTX.objSpurGear1.myDB.Length \ 2, pts.Count)
+        ' On the involute: along either flank, |angle| - inv(pressure angle at the radius) stays the same.
+        Dim rb = DefaultGTX.objSpurGear1.dblBaseDiameter / 2
+        Dim c = pts.Select(Function(p) New With {.R = Math.Sqrt(p(0) ^ 2 + p(1) ^ 2), .Phi = Math.Abs(Math.Atan2(p(1), p(0)))}).Where(Function(q) q.R > rb * 1.001).
+            Select(Function(q) q.Phi - Math.Tan(Math.Acos(rb / q.R)) + Math.Acos(rb / q.R)).ToList
+        Assert.True(c.Count > 20)
+        Assert.InRange(c.Max - c.Min, 0, 0.002)
+    End Sub
+
+    <Fact>
+    Public Sub RecentFilesShowAfterRestart()
+        Dim strFile = Path.Combine(strDir, "Recent.gtx")
+        Answering(Sub() f.mnuFileSaveAsAssembly.PerformClick(), strFile)
+        ' A restart: the item as the designer makes it, the options read back as Form1_Load reads them.
+        f.mnuNewRecentFilesItem0.Text = ""
+        f.mnuNewRecentFilesItem0.Available = False
+        objOptions = Nothing
+        f.LoadOptionsGTX_1ST()
+        f.LoadOptionsGTX_2ND()
+        Assert.Equal(strFile, f.mnuNewRecentFilesItem0.Text)
+        Assert.True(f.mnuNewRecentFilesItem0.Available)
+    End Sub
+
+    <Fact>
+    Public Sub AlertReadoutTogglesAndIsSaved()
+        ' PRO > Show alert readout, begun behind the menu's check.
+        Dim blnStart = objOptions.Show_Assembly_Readout
+        f.mnuPROShowAlertReadout.PerformClick()
+        ' A repaint of the graphics window sets the menus again.
+        GearTrax.My.MyProject.Forms.frmGearTrax.picScreen.Refresh()
+        Assert.Equal(Not blnStart, objOptions.Show_Assembly_Readout)
+        Assert.Equal(Not blnStart, f.mnuPROShowAlertReadout.Checked)
+        objOptions = Nothing
+        f.LoadOptionsGTX_1ST()
+        Assert.Equal(Not blnStart, objOptions.Show_Assembly_Readout)
+        f.mnuPROShowAlertReadout.PerformClick()
+        Assert.Equal(blnStart, objOptions.Show_Assembly_Readout)
+        Assert.Equal(blnStart, f.mnuPROShowAlertReadout.Checked)
     End Sub
 
     <Fact>
