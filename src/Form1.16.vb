@@ -39,8 +39,9 @@ Partial Public Class Form1
         Call Tether(objOptions.Tether_Graphics_Form)
     End Sub
 
-    Private Sub Form1_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
-        ' InitializeComponent's resize comes before the form exists, and Tether and frmGearTrax read Form1.
+    Private Sub Form1_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize, Me.Shown
+        ' InitializeComponent's resize comes before the form exists, and Tether and frmGearTrax read Form1;
+        ' Shown then shows and places frmGearTrax.
         If Not Me.IsHandleCreated Then Exit Sub
         If Not Me.WindowState = FormWindowState.Minimized Then
             frmGearTrax.Visible = True

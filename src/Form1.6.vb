@@ -194,6 +194,7 @@ Partial Public Class Form1
 				Text1.Visible = False
 				Text1.Enabled = False
 			End If
+			PIX.Focus()
 			Exit Sub
 		ElseIf TypeOf objActiveControl Is CheckBoxKC Then
 			' An unchanged check box caption leaves the editor visible.
@@ -213,6 +214,7 @@ Partial Public Class Form1
 				End If
 				Text1.Visible = False
 				Text1.Enabled = False
+				PIX.Focus()
 			End If
 			Exit Sub
 		ElseIf TypeOf objActiveControl Is ButtonTxtKC Then
@@ -249,6 +251,7 @@ Partial Public Class Form1
 			End If
 			Text1.Visible = False
 			Text1.Enabled = False
+			PIX.Focus()
 			Exit Sub
 		ElseIf TypeOf objActiveControl Is TextBoxKC Then
 			TextboxKC_LostFocus(sender.text)
@@ -467,7 +470,7 @@ Partial Public Class Form1
 				End Select
 		End Select
 		' Runs after every button, including ones on other tabs.
-		ResetValue(colControlsSpur)
+		ResetValues(colControlsSpur)
 	End Sub
 	Private Sub SliderKC_MouseUp(mySlider As SliderKC, e As MouseEventArgs)
 		With mySlider

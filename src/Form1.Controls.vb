@@ -194,9 +194,10 @@ Partial Public Class Form1
         frmGearTrax.picScreen.Refresh()
     End Sub
 
-    ''' <summary>Reloads the values of myCOL from their components and repaints.</summary>
+    ''' <summary>Reloads the values of myCOL and of the open side panel from their components and repaints.</summary>
     Private Sub ResetValues(ByVal myCOL As Collection)
         ResetValue(myCOL)
+        ResetValue(colExpandedCollection)
         PIX.Refresh()
     End Sub
 
@@ -274,7 +275,8 @@ Partial Public Class Form1
     ''' <summary>
     ''' After a file is opened the global design objects are new instances. Each control's
     ''' Components is rebound: a component is replaced by the current global object of the same
-    ''' type and name (the assemblies by the type of their first component).
+    ''' type and name (the assemblies by the type of their first component). PIX is repainted once
+    ''' the caller has reloaded the values.
     ''' </summary>
     Private Sub ReassignComponentsToControlsKC()
         Dim arrNow() As Object = {objSpurGear1, objSpurGear2, objSpurGear3, objSpurGear4,
@@ -309,6 +311,7 @@ Partial Public Class Form1
                 End If
             Next
         Next
+        PIX.Invalidate()
     End Sub
 
     ''' <summary>Type name and name of a design object, as ReassignComponentsToControlsKC matches them.</summary>

@@ -195,7 +195,7 @@ Partial Public Class Form1
         'Form1
         '
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
-        Me.ClientSize = New System.Drawing.Size(800, 720)
+        Me.ClientSize = New System.Drawing.Size(800, 500)
         Me.Controls.Add(Me.Text1)
         Me.Controls.Add(Me.List1)
         Me.Controls.Add(Me.grdData)

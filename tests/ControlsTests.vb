@@ -1,4 +1,5 @@
 Imports System.Drawing
+Imports System.IO
 Imports System.Reflection
 Imports System.Windows.Forms
 
@@ -104,5 +105,108 @@ Public Class ControlsTests
         ClickOn(f, chk)
         Assert.Equal(blnBefore, chk.Checked)
         Assert.Equal(blnBefore, objSpurGear1.Visiblep)
+    End Sub
+    <Fact>
+    Public Sub TetherButtonOnTheWindowUntethersAndTethersAndIsSaved()
+        Dim f = StartedForm1()
+        Dim g = GearTrax.My.MyProject.Forms.frmGearTrax
+        Dim strOptions = Path.Combine(Path_Options(), f.OptionsFileName())
+        ' The buttons placed from the window's height at start lie on it.
+        Assert.InRange(btnTether.Top + btnTether.Height, 0, f.ClientSize.Height)
+        Assert.InRange(btnSpurSizingRefresh.Top + btnSpurSizingRefresh.Height, 0, f.ClientSize.Height)
+        Assert.Equal(f.Top + f.Height, g.Top)
+
+        ClickOn(f, btnTether)
+        Assert.False(objOptions.Tether_Graphics_Form)
+        Assert.Contains("Tether_Graphics_Form>false<", File.ReadAllText(strOptions))
+        Assert.Equal(f.Top + f.Height + 20, g.Top)
+
+        ClickOn(f, btnTether)
+        Assert.True(objOptions.Tether_Graphics_Form)
+        Assert.Contains("Tether_Graphics_Form>true<", File.ReadAllText(strOptions))
+        Assert.Equal(f.Top + f.Height, g.Top)
+    End Sub
+
+    <Fact>
+    Public Sub GraphicsWindowShowsWhenTheUntetheredProgramStarts()
+        Dim f = StartedForm1()
+        Dim g = GearTrax.My.MyProject.Forms.frmGearTrax
+        objOptions.Tether_Graphics_Form = False
+        g.Visible = False
+        Try
+            GetType(Form).GetMethod("OnShown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {EventArgs.Empty})
+            Assert.True(g.Visible)
+        Finally
+            objOptions.Tether_Graphics_Form = True
+            g.Visible = True
+            f.Tether(True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub OpenBalancePanelShowsTheAutoAdjustSplit()
+        Dim f = StartedForm1()
+        ClickOn(f, btnBalanceSpur)
+        Dim txt = colExpandedCollection.OfType(Of TextBoxKC).First(Function(c) c.PropertyName = "Addendum_Modification_Coefficient" AndAlso c.Components(1) Is objSpurGear1)
+        Try
+            ClickOn(f, colExpandedCollection.OfType(Of ButtonImgKC).First(Function(c) c.UniqueName = "btnAutoAdjust"))
+            Assert.NotEqual(0.0, objSpurGear1.dblAddModCoef)
+            Assert.Equal(objSpurGear1.Addendum_Modification_Coefficient, txt.Text)
+        Finally
+            ClickOn(f, btnBalanceSpur)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub OpenedFileIsRepaintedOnPIX()
+        Dim f = StartedForm1()
+        Dim strFile = Path.Combine(Path.GetTempPath(), "ctl_" & Guid.NewGuid.ToString("N") & ".gtx")
+        Answering(Sub() f.mnuFileSaveAsAssembly.PerformClick(), strFile)
+        objSpurGear1.Pitch_Diametral = "8"
+        f.ResetValuesAll()
+        Application.DoEvents()
+        Dim txt = Bound(Of TextBoxKC)(f, "Pitch_Diametral")
+        Dim strPainted As String = Nothing
+        Dim onPaint As PaintEventHandler = Sub() strPainted = txt.Text
+        AddHandler f.PIX.Paint, onPaint
+        Try
+            ' File > Recent files opens the saved pair (pitch 10); the screen is painted with it.
+            f.mnuNewRecentFilesItem0.PerformClick()
+            Application.DoEvents()
+            Assert.Equal("10.0000", strPainted)
+        Finally
+            RemoveHandler f.PIX.Paint, onPaint
+            File.Delete(strFile)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RenamedLabelLeavesTheNextTextButtonAlone()
+        Dim f = StartedForm1()
+        f.mnuToolsGeneralOptions.PerformClick()
+        Dim lbl = f.colActive.OfType(Of LabelKC).First(Function(c) c.PropertyName = "Default_Units")
+        Dim btn = f.colActive.OfType(Of ButtonTxtKC).First(Function(c) c.PropertyName = "Save_Language")
+        Dim strCaption = objOptions.Language.Default_Units, strSave = btn.Text1
+        ClickOn(f, chkEnableLabelEdit)
+        ' Ctrl held (Mono's X11 keyboard state) on the caption: its editor opens; the new caption and Return.
+        Dim kb = GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUIX11").GetField("Keyboard", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
+        Dim keys = CType(kb.GetType.GetField("key_state_table", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(kb), Byte())
+        keys(&H11) = &H80
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, lbl.Left + 10, lbl.Top + 8, 0)
+        Raise(f.PIX, "OnMouseDown", e)
+        Raise(f.PIX, "OnMouseUp", e)
+        keys(&H11) = 0
+        f.Text1.Text = "Units of new parts"
+        Raise(f.Text1, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+        Try
+            Answering(Sub() ClickOn(f, btn))
+            Assert.Equal(strSave, btn.Text1)
+            Assert.Equal(strSave, objOptions.Language.Save_Language)
+        Finally
+            objOptions.Language.Default_Units = strCaption
+            ClickOn(f, chkEnableLabelEdit)
+            ClickOn(f, cboGearTraxTabs)
+            f.List1.SelectedIndex = f.List1.Items.Cast(Of Object).ToList.FindIndex(Function(o) o.ToString = "Spur_Helical")
+        End Try
     End Sub
 End Class
