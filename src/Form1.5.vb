@@ -817,6 +817,9 @@ Partial Public Class Form1
                             Exit For
                         End If
                     Next
+                ElseIf TypeOf tmpObject.Components(1) Is FormControls And tmpObject.PropertyName = "Manufacturing_Method" Then
+                    ' Full Fillet Radius Hobbed shows the spur pair's method, which the .gtx keeps.
+                    tmpObject.Checked = objSpurGear1.Manufacturing_Method = Spur.ManufacturingMethod.Full_Fillet_Radius
                 End If
 
             End If

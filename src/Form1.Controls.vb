@@ -171,13 +171,19 @@ Partial Public Class Form1
             Exit Sub
         End If
         If Not myCHK.Enabled Then Exit Sub
-        If myCHK.IsPROFeature And Not PROMode Then Exit Sub
+        If myCHK.IsPROFeature And Not PROMode Then
+            MessageBox.Show(strPROFeature, "GearTrax", MessageBoxButtons.OK)
+            Exit Sub
+        End If
 
         myCHK.Checked = Not myCHK.Checked
         Dim strProperty As String = myCHK.PropertyName
         For Each objComponent As Object In myCHK.Components
             If TypeOf objComponent Is FormControls Then
                 Select Case strProperty
+                    Case "Manufacturing_Method" ' the spur pair's method: ticked is full fillet, else hobbed
+                        objSpurGear1.Manufacturing_Method = If(myCHK.Checked, Spur.ManufacturingMethod.Full_Fillet_Radius, Spur.ManufacturingMethod.Hobbing)
+                        objSpurGear2.Manufacturing_Method = objSpurGear1.Manufacturing_Method
                     Case "Joined_Parts" : strProperty = "blnJoinedParts"
                     Case "Internal_Spline_as_Bore_for_Pinion" : strProperty = "blnInternalSplineasBoreforPinion"
                     Case "Internal_Spline_as_Bore_for_Gear" : strProperty = "blnInternalSplineasBoreforGear"

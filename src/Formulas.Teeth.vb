@@ -31,6 +31,10 @@ Partial Public Module Formulas
         Dim D As Double = CDbl(objGear.dblPitchDiameter)
         Dim blnInternal As Boolean = False
         If TypeOf objGear Is Spur Then blnInternal = (CType(objGear, Spur).External_Internal_Rack = Spur.ExternalInternalRack.Internal)
+        If TypeOf objGear Is Spur AndAlso CType(objGear, Spur).External_Internal_Rack = Spur.ExternalInternalRack.Rack Then
+            dblDB = RackSpace(CType(objGear, Spur), blnMinTT)
+            Return
+        End If
         Dim s As Double
         If blnMinTT Then
             s = NumberOf(objGear, "dblToothThicknessMinimum", NumberOf(objGear, "dblMinActualToothThickness", NumberOf(objGear, "dblToothThickness", PI * D / N / 2)))
@@ -48,6 +52,24 @@ Partial Public Module Formulas
             Next
         End If
     End Sub
+
+    ''' <summary>
+    ''' The rack's tooth space as the graphics window draws it, in the rack's units with the pitch
+    ''' line on X = 0, the tips at X = -addendum and the space centred on Y = 0; the flanks are
+    ''' straight at the pressure angle. (0,1) the flank at the tip, (2,3) at the pitch line, (4,5)
+    ''' the centre of the root fillet, (6,7) where the flank meets the fillet, (8,9) where the
+    ''' fillet meets the root; the other flank is the mirror in Y.
+    ''' </summary>
+    Private Function RackSpace(ByVal objRack As Spur, ByVal blnMinTT As Boolean) As Double()
+        With objRack
+            Dim phi As Double = .dblPressureAngle * DEG2RAD
+            Dim e2 As Double = (.dblCirclePitch - If(blnMinTT, .dblToothThicknessMinimum, .dblToothThickness)) / 2
+            Dim a As Double = .dblAddendum, b As Double = .dblDedendum
+            Dim rf As Double = Max(0, Min(.dblFilletRadius, (e2 * Cos(phi) - b * Sin(phi)) / (1 - Sin(phi))))
+            Dim xc As Double = b - rf, yc As Double = (rf + xc * Sin(phi)) / Cos(phi) - e2
+            Return {-a, -e2 - a * Tan(phi), 0, -e2, xc, yc, xc + rf * Sin(phi), yc - rf * Cos(phi), b, yc}
+        End With
+    End Function
 
     ''' <summary>
     ''' The SAE spline space: the same involute construction with a flat root and no fillet,

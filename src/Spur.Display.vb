@@ -44,13 +44,12 @@ Partial Public Class Spur
 
 #Region "Numbers and pitch"
     <Category("a Gear Data"), Description("Number of teeth.")>
-    Public Property Number_of_teeth As String
+    Public Property Number_of_teeth As Integer
         Get
-            Return intNumberOfTeeth.ToString
+            Return intNumberOfTeeth
         End Get
-        Set(value As String)
-            Dim d As Double
-            If ParseNum(value, d) AndAlso d >= 1 Then intNumberOfTeeth = CInt(d)
+        Set(value As Integer)
+            intNumberOfTeeth = value
         End Set
     End Property
 

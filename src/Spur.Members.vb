@@ -194,6 +194,46 @@ Partial Public Class Spur
 
 #End Region
 
+#Region "Part Units"
+    <Category("b Part Modeling"), Description("Sets the units for the component, select inches or mm.")>
+    Public Overrides Property Units() As ciUnits
+        Get
+            Return m_intUnits
+        End Get
+        Set(ByVal value As ciUnits)
+            ' Runs before the store: SwitchUnits reads the old units.
+            SwitchUnits(value)
+            m_intUnits = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Converts the stored lengths when the units change. Pitches are per inch, and the values
+    ''' worked out with Inch follow by themselves.
+    ''' </summary>
+    Public Sub SwitchUnits(ByVal Value As ciUnits)
+        If Value = Units Then Exit Sub
+        Dim f As Double = If(Units = ciUnits.Inches, 25.4#, 1 / 25.4#)
+        m_dblFaceWidth *= f : m_dblBacklash *= f : m_dblToothTipRadius *= f : m_dblToppingAdjustment *= f
+        m_dblPinDiameter *= f : m_dblBlankODInternal *= f : m_dblPitchDepthRack *= f
+        m_dblFreeAddendum *= f : m_dblFreeDedendum *= f : m_dblFreeMajorDiameter *= f : m_dblFreeFilletRadius *= f
+        If m_dblToothThicknessMinimum > 0 Then m_dblToothThicknessMinimum *= f
+        m_dblStream(0) *= f : m_dblStream(4) *= f
+        If m_dblProfileMod IsNot Nothing Then
+            For i As Integer = 0 To m_dblProfileMod.Length - 1
+                m_dblProfileMod(i) *= f
+            Next
+        End If
+        dblBore(Me) *= f
+        dblBoreChamfer *= f
+        For i As Short = 1 To 2
+            dblHubDiameterSide(i) *= f
+            dblHubProjectionSide(i) *= f
+            dblHubFilletSide(i) *= f
+        Next
+    End Sub
+#End Region
+
 #Region "Basic values"
     <Browsable(False)> Public Property intNumberOfTeeth As Integer
         Get

@@ -1,3 +1,8 @@
+Imports System.Drawing
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+
 ''' <summary>
 ''' Tab 0: the spur/helical pair objSpurGear1/objSpurGear2 in objAPSpurGear1/objAPSpurGear2, joined
 ''' as DefaultGTX.CreateAssemblies joins them and set through the properties the spur screen writes.
@@ -62,6 +67,145 @@ Public Class SpurTests
         objSpurSizingp.RPM = "60"
         Assert.Equal(90.0, objSpurSizingp.dblTorque, 6)
         Assert.Equal(28.274, objSpurSizingp.dblPitchLineVelocity, 3)
+    End Sub
+
+    ''' <summary>A left click (down, up) on PIX at x, y, as the mouse gives it.</summary>
+    Private Shared Sub ClickAt(f As Form1, x As Integer, y As Integer)
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)
+        For Each strOn In {"OnMouseDown", "OnMouseUp"}
+            GetType(Control).GetMethod(strOn, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f.PIX, {e})
+        Next
+    End Sub
+
+    Private Shared Sub ClickOn(f As Form1, c As BasicInherit)
+        ClickAt(f, c.Left + c.Width \ 2, c.Top + c.Height \ 2)
+    End Sub
+
+    ''' <summary>A click in the box (the left part of an up-down box), the text typed over its value, and Enter.</summary>
+    Private Shared Sub TypeInto(f As Form1, c As BasicInherit, strText As String)
+        ClickAt(f, c.Left + 2, c.Top + c.Height \ 2)
+        f.Text1.Text = strText
+        GetType(Control).GetMethod("OnKeyPress", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f.Text1, {New KeyPressEventArgs(ChrW(13))})
+    End Sub
+
+    ''' <summary>Opens the combo's list with a click and picks strItem.</summary>
+    Private Shared Sub Pick(f As Form1, cbo As ComboBoxKC, strItem As String)
+        ClickOn(f, cbo)
+        f.List1.SelectedIndex = f.List1.Items.Cast(Of Object).ToList.FindIndex(Function(o) o.ToString = strItem)
+    End Sub
+
+    Private Shared Function Bound(Of T As BasicInherit)(col As Collection, strProperty As String, Optional objComponent As Object = Nothing) As T
+        Return CType(col.Cast(Of Object).First(Function(c) TypeOf c Is T AndAlso c.PropertyName = strProperty AndAlso (objComponent Is Nothing OrElse c.Components(1) Is objComponent)), T)
+    End Function
+
+    <Fact>
+    Public Sub TeethUpDownBoxStepsTakesTypedCountsAndUndoes()
+        Dim f = StartedForm1()
+        f.ResetValuesAll()
+        Dim nudP = Bound(Of NumericUpDownBoxKC)(f.colActive, "Number_of_teeth", objSpurGear1)
+        ' The up arrow: the right part of the box, upper half. 19 teeth at DP 10 span 1.9 in.
+        ClickAt(f, nudP.Left + nudP.Width - 2, nudP.Top + 2)
+        Assert.Equal(19, objSpurGear1.intNumberOfTeeth)
+        Assert.Equal(1.9, objSpurGear1.dblPitchDiameter, 9)
+        ClickOn(f, btnUndo)
+        Assert.Equal(18, objSpurGear1.intNumberOfTeeth)
+
+        ' Typed at DP 8: 23 / 8 = 2.875 in and 41 / 8 = 5.125 in, centre distance 4.0 in.
+        objSpurGear1.Pitch_Diametral = "8" : objSpurGear2.Pitch_Diametral = "8"
+        TypeInto(f, nudP, "23")
+        TypeInto(f, Bound(Of NumericUpDownBoxKC)(f.colActive, "Number_of_teeth", objSpurGear2), "41")
+        Assert.Equal(2.875, objSpurGear1.dblPitchDiameter, 9)
+        Assert.Equal(5.125, objSpurGear2.dblPitchDiameter, 9)
+        Assert.Equal(4.0, objAPSpurGear2.dblCenterDistanceActual, 9)
+        ' Letters are no count: the box keeps 23.
+        TypeInto(f, nudP, "abc")
+        Assert.Equal(23, objSpurGear1.intNumberOfTeeth)
+        Assert.Equal(23, nudP.intValue)
+    End Sub
+
+    <Fact>
+    Public Sub InspectPanelResultRowsRefuseTypedValues()
+        Dim f = StartedForm1()
+        ClickOn(f, btnInspectSpur)
+        For Each strProperty In {"Span_Measurement_Teeth_to_Gage_Over", "Test_Master_Gear_Pitch_Diameter"}
+            Dim txt = Bound(Of TextBoxKC)(colExpandedCollection, strProperty, objSpurGear1)
+            Dim strShown = txt.Text
+            TypeInto(f, txt, "7")
+            Assert.Equal(strShown, txt.Text)
+            Assert.False(f.Text1.Visible)
+        Next
+        ClickOn(f, btnInspectSpur)
+    End Sub
+
+    <Fact>
+    Public Sub UnitsSwitchKeepsTheStoredLengths()
+        Dim f = StartedForm1()
+        objSpurGear1.Face_Width = "1"
+        objSpurGear1.dblBore = 0.5
+        Dim cbo = Bound(Of ComboBoxKC)(f.colActive, "Units")
+        Pick(f, cbo, "Metric")
+        Assert.Equal(25.4, objSpurGear1.dblFaceWidth, 9)
+        Assert.Equal(12.7, objSpurGear1.dblBore, 9)
+        Pick(f, cbo, "Inches")
+        Assert.Equal(1.0, objSpurGear1.dblFaceWidth, 9)
+        Assert.Equal(0.5, objSpurGear1.dblBore, 9)
+    End Sub
+
+    ''' <summary>
+    ''' Rack and Pinion picked on the spur screen: the graphics window draws the rack with its teeth.
+    ''' A line across the teeth, along the rack, meets two flanks a tooth.
+    ''' </summary>
+    <Fact>
+    Public Sub RackAndPinionDrawsTheRackTeeth()
+        Dim f = StartedForm1()
+        Dim gfx = GearTrax.My.MyProject.Forms.frmGearTrax
+        Pick(f, cboSpurGearMode, SpurGearMode.Rack_and_Pinion.ToString)
+        Try
+            Dim w = gfx.picScreen.Width, h = gfx.picScreen.Height, intMost = 0
+            Dim c = objSpurGear2.Part_Color
+            Using bmp As New Bitmap(w, h), g = Graphics.FromImage(bmp)
+                GetType(Control).GetMethod("OnPaint", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(gfx.picScreen, {New PaintEventArgs(g, New Rectangle(0, 0, w, h))})
+                For x = 0 To w - 1
+                    Dim intRuns = 0, blnIn = False
+                    For y = 0 To h - 1
+                        Dim p = bmp.GetPixel(x, y)
+                        Dim blnNow = Math.Abs(CInt(p.R) - c.R) + Math.Abs(CInt(p.G) - c.G) + Math.Abs(CInt(p.B) - c.B) < 30
+                        If blnNow And Not blnIn Then intRuns += 1
+                        blnIn = blnNow
+                    Next
+                    intMost = Math.Max(intMost, intRuns)
+                Next
+            End Using
+            Assert.True(intMost >= 4, intMost.ToString)
+        Finally
+            Pick(f, cboSpurGearMode, SpurGearMode.External_Set.ToString)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub OptionsPanelFullFilletTickSetsThePairsMethodAndIsSaved()
+        Dim f = StartedForm1()
+        Dim strFile = Path.Combine(Path.GetTempPath(), "fillet_" & Guid.NewGuid.ToString("N") & ".gtx")
+        ClickOn(f, btnOptionsSpur)
+        Dim chk = Bound(Of CheckBoxKC)(colExpandedCollection, "Manufacturing_Method")
+        ' Full fillet of the coarse pitch 20° rack: 0.428 / P = 0.0428 in at DP 10, hobbed 0.3 / P.
+        ClickOn(f, chk)
+        Assert.True(chk.Checked)
+        Assert.Equal(0.0428, objSpurGear1.dblFilletRadius, 9)
+        Assert.Equal(0.0428, objSpurGear2.dblFilletRadius, 9)
+        Answering(Sub() f.mnuFileSaveAsAssembly.PerformClick(), strFile)
+        ClickOn(f, chk)
+        Assert.Equal(0.03, objSpurGear2.dblFilletRadius, 9)
+        ' The saved pair opens with its method, and the box shows the tick.
+        Answering(Sub() f.mnuFileOpenAssembly.PerformClick(), strFile)
+        Assert.True(chk.Checked)
+        Assert.Equal(0.0428, objSpurGear2.dblFilletRadius, 9)
+        ClickOn(f, chk)
+        ' A PRO box in the standard version says so.
+        Assert.Equal({"This is a PRO feature and cannot be changed because the standard version is active."},
+                     Answering(Sub() ClickOn(f, Bound(Of CheckBoxKC)(colExpandedCollection, "Joined_Parts"))))
+        ClickOn(f, btnOptionsSpur)
+        File.Delete(strFile)
     End Sub
 
 End Class
