@@ -1040,7 +1040,17 @@ Public Class SliderKC
         Select Case UniqueName
             Case "slrColorGradient"
                 ' The inverse of Form1.SetGradientSlider: 0 gives -1, 50 gives 0 and 100 gives 1.
-                objOptions.Style.dblGradientFactor = (Value - 50) / 50.0
+                ' The shades of each gradient colour follow, and the options are saved.
+                With objOptions.Style
+                    .dblGradientFactor = (Value - 50) / 50.0
+                    .Color_GearTrax_Frame_Upper = GetGradientColor(.Color_GearTrax_Frame, True) : .Color_GearTrax_Frame_Lower = GetGradientColor(.Color_GearTrax_Frame, False)
+                    .Color_Main_Screen_Upper = GetGradientColor(.Color_Main_Screen, True) : .Color_Main_Screen_Lower = GetGradientColor(.Color_Main_Screen, False)
+                    .Color_Graphics_Screen_Upper = GetGradientColor(.Color_Graphics_Screen, True) : .Color_Graphics_Screen_Lower = GetGradientColor(.Color_Graphics_Screen, False)
+                    .Color_Textbox_Upper = GetGradientColor(.Color_Textbox, True) : .Color_Textbox_Lower = GetGradientColor(.Color_Textbox, False)
+                    .Color_Textbox_Readonly_Upper = GetGradientColor(.Color_Textbox_Readonly, True) : .Color_Textbox_Readonly_Lower = GetGradientColor(.Color_Textbox_Readonly, False)
+                End With
+                SaveOptionsGTX()
+                frmGearTrax.picScreen.Refresh()
             Case "slrSpurBalance"
                 ' The inverse of the Auto Adjust placement: the sum of the two coefficients is
                 ' kept, and the pinion takes (50 - Value) / 50 above it.

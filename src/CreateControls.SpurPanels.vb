@@ -310,8 +310,8 @@ Partial Module CreateControls
 
         Dim arrRows(,) As String = {
             {"I_Geometry_Factor_for_Pitting_Resistance", "I_GeometryFactorPitting"},
-            {"Ch_Hardness_Ratio_Factor", "Ch"},
-            {"CV_Dynamic_Factor", "CV"},
+            {"CH_Hardness_Ratio_Factor", "HardnessRatioFactor"},
+            {"Kv_Dynamic_Factor", "Kv"},
             {"mN_Load_Sharing_Ratio", "mN"},
             {"mF_Face_Contact_Ratio", "mF"},
             {"Pitch_Line_Velocity", "PitchLineVelocity"},

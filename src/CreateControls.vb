@@ -585,7 +585,7 @@ Partial Module CreateControls
             .Width = defaultWidth * 2
             .Height = 12
             .Components.Add(objOptions)
-            .PropertyName = "chkConstrainInvoluteSketch"
+            .PropertyName = "Constrain_Involute_Sketch"
             .VisibleEnabledOnExpandedOnly = False
             .Checked = True
             .Enabled = True

@@ -15,12 +15,16 @@ Partial Public Module DrawRoutines
         End Try
     End Function
 
-    ''' <summary>Lighter (upper) or darker (lower) shade of a colour for a two-colour gradient.</summary>
+    ''' <summary>
+    ''' Upper or lower shade of a colour for a two-colour gradient, by the style's dblGradientFactor
+    ''' (-1 to 1): the upper shade goes 70 % of the factor toward white and the lower 50 % toward
+    ''' black (0.5 gives 35 % and 25 %); 0 leaves both the colour, and below 0 the upper darkens and the lower lightens.
+    ''' </summary>
     Public Function GetGradientColor(ByVal myColor As Color, ByVal blnUpper As Boolean) As Color
-        If blnUpper Then
-            Return Color.FromArgb(myColor.A, myColor.R + (255 - myColor.R) * 35 \ 100, myColor.G + (255 - myColor.G) * 35 \ 100, myColor.B + (255 - myColor.B) * 35 \ 100)
-        End If
-        Return Color.FromArgb(myColor.A, myColor.R * 75 \ 100, myColor.G * 75 \ 100, myColor.B * 75 \ 100)
+        Dim dblF As Double = objOptions.Style.dblGradientFactor * If(blnUpper, 0.7, -0.5)
+        Dim intTo As Integer = If(dblF > 0, 255, 0)
+        dblF = Abs(dblF)
+        Return Color.FromArgb(myColor.A, CInt(myColor.R + (intTo - myColor.R) * dblF), CInt(myColor.G + (intTo - myColor.G) * dblF), CInt(myColor.B + (intTo - myColor.B) * dblF))
     End Function
 
     ''' <summary>X (red), Y (green) and Z (blue) axes of fixed screen length at an assembly point.</summary>

@@ -187,6 +187,7 @@ Partial Public Class Form1
             If p IsNot Nothing AndAlso p.CanWrite AndAlso p.PropertyType Is GetType(Boolean) Then
                 p.SetValue(objComponent, myCHK.Checked)
             End If
+            If TypeOf objComponent Is Options Then SaveOptionsGTX()
         Next
         RecalculateALL()
         UpdateTABs()

@@ -11,12 +11,12 @@ Imports System.Math
 Public Class SpurSizing
 
     Private m_blnPinion As Boolean = True
-    Private m_dblRPM As Double = 60
-    Private m_dblToothLoad As Double = 100
+    ' The transmitted tangential load of the mesh, one for the pinion and the gear.
+    Private Shared m_dblToothLoad As Double = 100
     Private m_blnUseMinimumToothThickness As Boolean
     ' Results of Recalculate
     Private m_dblsF, m_dblhF, m_dbloF, m_dblLoadAngle, m_dblLoadRadius, m_dblRootRadius As Double
-    Private m_dblY, m_dblKf, m_dblJ, m_dblCh, m_dblmN, m_dblmF As Double
+    Private m_dblY, m_dblKf, m_dblJ, m_dblCh, m_dblKpsi, m_dblmN, m_dblmF As Double
     Private m_dblParabola() As Double = New Double() {}
     Private m_dblParabolaOvershoot() As Double = New Double() {}
 
@@ -44,19 +44,26 @@ Public Class SpurSizing
         End Get
     End Property
 
+    ''' <summary>Its assembly position, which holds its speed (the gear's follows the pinion's and the tooth ratio).</summary>
+    Private ReadOnly Property myAP As AssyPosition
+        Get
+            Return If(m_blnPinion, objAPSpurGear1, objAPSpurGear2)
+        End Get
+    End Property
+
 #Region "Inputs"
     <Browsable(False)> Public Property dblRPM As Double
         Get
-            Return m_dblRPM
+            Return myAP.dblRPM
         End Get
         Set(value As Double)
-            If value >= 0 Then m_dblRPM = value
+            If value >= 0 Then myAP.dblRPM = value
         End Set
     End Property
 
     Public Property RPM As String
         Get
-            Return Format(m_dblRPM, "#,##0.0")
+            Return Format(dblRPM, "#,##0.0")
         End Get
         Set(value As String)
             Dim d As Double, ok As Boolean
@@ -107,7 +114,7 @@ Public Class SpurSizing
     ''' <summary>Pitch line velocity V = π d n / 12, ft/min.</summary>
     <Browsable(False)> Public ReadOnly Property dblPitchLineVelocity As Double
         Get
-            Return PI * dblD * m_dblRPM / 12
+            Return PI * dblD * dblRPM / 12
         End Get
     End Property
 
@@ -153,16 +160,24 @@ Public Class SpurSizing
         End Set
     End Property
 
+    ''' <summary>The torque of this gear (the panel's pinion and gear columns).</summary>
     Public ReadOnly Property Transmitted_Pinion_Torque_T As String
         Get
-            Return Format(m_dblToothLoad * DefaultGTX.objSpurGear1.dblPitchDiameter / DefaultGTX.objSpurGear1.Inch / 2, "#,##0.0") & " lb-in"
+            Return Torque
         End Get
     End Property
 
-    ''' <summary>Velocity factor 50 / (50 + √V).</summary>
-    Public ReadOnly Property CV As String
+    ''' <summary>The dynamic factor Kv of the rating.</summary>
+    Public ReadOnly Property Kv As String
         Get
-            Return Format(50 / (50 + Sqrt(dblPitchLineVelocity)), "0.000")
+            Return Format(myS.dblKv, "0.000")
+        End Get
+    End Property
+
+    ''' <summary>The hardness ratio factor CH of the rating.</summary>
+    Public ReadOnly Property HardnessRatioFactor As String
+        Get
+            Return Format(myS.dblCH, "0.000")
         End Get
     End Property
 #End Region
@@ -233,9 +248,14 @@ Public Class SpurSizing
         Dim dblHc As Double = 0.34 - 0.458366 * an, dblLc As Double = 0.316 - 0.458366 * an, dblMc As Double = 0.29 + 0.458366 * an
         m_dblKf = dblHc + (sFn / m_dbloF) ^ dblLc * (sFn / hFe) ^ dblMc
 
-        ' Helical factor, face contact ratio and load sharing ratio.
-        Dim w As Double = S.dblHelicalAngle
+        ' Helical factor from the inclination ω of the contact line (degrees), helix angle factor
+        ' Kψ = cos ψ cos ψr (ψr at the operating pitch diameter), face contact ratio and load
+        ' sharing ratio.
+        Dim w As Double = Atan(Tan(betab) * Sin(an)) * 180 / PI
         m_dblCh = If(w > 0.0001, 1 / (1 - Sqrt(w / 100 * (1 - w / 100))), 1)
+        Dim dblTanR As Double = Tan(beta)
+        If objAPSpurGear2 IsNot Nothing AndAlso objAPSpurGear2.dblPitchDiameterOperating(False) > 0 Then dblTanR *= objAPSpurGear2.dblPitchDiameterOperating(False) / DefaultGTX.objSpurGear1.dblPitchDiameter
+        m_dblKpsi = Cos(beta) * Cos(Atan(dblTanR))
         Dim F As Double = Min(S.dblFaceWidth / S.Inch, If(M Is Nothing, S.dblFaceWidth / S.Inch, M.dblFaceWidth / M.Inch))
         If w > 0.0001 Then
             m_dblmF = F * Sin(beta) / (PI * mn)
@@ -246,7 +266,7 @@ Public Class SpurSizing
             m_dblmF = 0
             m_dblmN = 1
         End If
-        m_dblJ = m_dblY * m_dblCh / (m_dblKf * m_dblmN)
+        m_dblJ = m_dblY * m_dblKpsi * m_dblCh / (m_dblKf * m_dblmN)
 
         ' Lewis parabola: vertex at the load point on the tooth centre line, through the two
         ' tangent points ±sF/2 lying hF below it; the overshoot runs on to the root circle.
@@ -393,9 +413,17 @@ Public Class SpurSizing
         End Get
     End Property
 
+    ''' <summary>Helix angle factor Kψ.</summary>
     Public ReadOnly Property Kpsi As String
         Get
-            Return Format(dblToothThicknessPSIactual / 1000, "#,##0.00")
+            Return Format(m_dblKpsi, "0.000")
+        End Get
+    End Property
+
+    ''' <summary>Helical overlap factor Cψ: 1 for spur and helical sets alike, as J takes no overlap gain.</summary>
+    Public ReadOnly Property CV As String
+        Get
+            Return Format(1, "0.000")
         End Get
     End Property
 

@@ -36,4 +36,22 @@
     Public Property FontTextbox As Font = New Font("Microsoft Sans Serif", 8.25F, FontStyle.Regular)
     Public Property dblGradientFactor As Double = 0.5
 
+    ' Mono's SOAP round trip of a Font keeps its name and size but not its style and unit, so
+    ' these are saved beside the fonts (style and unit of each) and put back after loading. Files
+    ' saved before have none and load as they did.
+    <System.Runtime.Serialization.OptionalField> Private m_intFontStyleUnit() As Integer
+
+    <System.Runtime.Serialization.OnSerializing>
+    Private Sub KeepFontStyles(ByVal context As System.Runtime.Serialization.StreamingContext)
+        m_intFontStyleUnit = {FontLabel.Style, FontLabel.Unit, FontColumnLabel.Style, FontColumnLabel.Unit, FontTextbox.Style, FontTextbox.Unit}
+    End Sub
+
+    <System.Runtime.Serialization.OnDeserialized>
+    Private Sub PutFontStyles(ByVal context As System.Runtime.Serialization.StreamingContext)
+        If m_intFontStyleUnit Is Nothing Then Exit Sub
+        FontLabel = New Font(FontLabel.FontFamily, FontLabel.Size, CType(m_intFontStyleUnit(0), FontStyle), CType(m_intFontStyleUnit(1), GraphicsUnit))
+        FontColumnLabel = New Font(FontColumnLabel.FontFamily, FontColumnLabel.Size, CType(m_intFontStyleUnit(2), FontStyle), CType(m_intFontStyleUnit(3), GraphicsUnit))
+        FontTextbox = New Font(FontTextbox.FontFamily, FontTextbox.Size, CType(m_intFontStyleUnit(4), FontStyle), CType(m_intFontStyleUnit(5), GraphicsUnit))
+    End Sub
+
 End Class

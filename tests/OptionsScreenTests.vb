@@ -111,6 +111,56 @@ Public Class OptionsScreenTests
     End Sub
 
     <Fact>
+    Public Sub GradientSliderMovesTheShadesAndIsSaved()
+        objOptions.Style = New Style
+        ' The middle of the slider is factor 0: each gradient is flat, its colour top and bottom.
+        Dim x = slrColorGradient.Left + slrColorGradient.Width \ 2, y = slrColorGradient.Top + slrColorGradient.Height \ 2
+        ' The slider takes the mouse's position (MSX) that the move over PIX keeps.
+        Raise(f.PIX, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, x, y, 0))
+        ClickAt(x, y)
+        With objOptions.Style
+            Assert.Equal(0.0, .dblGradientFactor)
+            Assert.Equal(.Color_Main_Screen.ToArgb, .Color_Main_Screen_Upper.ToArgb)
+            Assert.Equal(.Color_Main_Screen.ToArgb, .Color_Main_Screen_Lower.ToArgb)
+            Assert.Equal(.Color_Textbox_Readonly.ToArgb, .Color_Textbox_Readonly_Lower.ToArgb)
+        End With
+        Assert.Contains("dblGradientFactor>0<", OptionsFile())
+    End Sub
+
+    <Fact>
+    Public Sub ConstrainInvoluteSketchBoxSetsAndSavesTheOption()
+        ' The box shows the option (as the screens are refreshed, e.g. at start).
+        objOptions.Constrain_Involute_Sketch = True
+        f.ResetValuesAll()
+        Assert.True(chkConstrainInvoluteSketch.Checked)
+        ClickOn(chkConstrainInvoluteSketch)
+        Assert.False(objOptions.Constrain_Involute_Sketch)
+        Assert.False(chkConstrainInvoluteSketch.Checked)
+        Assert.Contains("Constrain_Involute_Sketch>false<", OptionsFile())
+        ClickOn(chkConstrainInvoluteSketch)
+        Assert.True(objOptions.Constrain_Involute_Sketch)
+    End Sub
+
+    <Fact>
+    Public Sub FontStyleIsKeptAcrossARestart()
+        Dim frmG = GearTrax.My.MyProject.Forms.frmGearTrax
+        Answering(Sub() Pick(OnScreen(Of ComboBoxKC)("cboFontOptions"), "Text_Box"),
+                  New Action(Of Form)(Sub(d) frmG.FontDialog1.Font = New Font(FontFamily.GenericSerif, 11, FontStyle.Bold Or FontStyle.Italic)))
+        ' The pick saved the options; a start loads them.
+        Dim objBefore As Options = objOptions
+        Try
+            objOptions = Nothing
+            CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(Form1)), Form1).LoadOptionsGTX_1ST()
+            Assert.Equal(FontStyle.Bold Or FontStyle.Italic, objOptions.Style.FontTextbox.Style)
+            Assert.Equal(GraphicsUnit.Point, objOptions.Style.FontTextbox.Unit)
+            Assert.Equal(11.0F, objOptions.Style.FontTextbox.Size)
+            Assert.Equal(FontStyle.Bold, objOptions.Style.FontColumnLabel.Style)
+        Finally
+            objOptions = objBefore
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub LanguageIsSavedSwitchedExportedAndImported()
         Dim strLanguages = Path.Combine(Path_Options(), "Languages")
         Pick(cboLanguages, "English")
