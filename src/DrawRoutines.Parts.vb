@@ -18,7 +18,8 @@ Partial Public Module DrawRoutines
     ''' <summary>
     ''' Upper or lower shade of a colour for a two-colour gradient, by the style's dblGradientFactor
     ''' (-1 to 1): the upper shade goes 70 % of the factor toward white and the lower 50 % toward
-    ''' black (0.5 gives 35 % and 25 %); 0 leaves both the colour, and below 0 the upper darkens and the lower lightens.
+    ''' black (0.5 gives 35 % and 25 %); 0 leaves both the colour, and below 0 the upper darkens
+    ''' and the lower lightens.
     ''' </summary>
     Public Function GetGradientColor(ByVal myColor As Color, ByVal blnUpper As Boolean) As Color
         Dim dblF As Double = objOptions.Style.dblGradientFactor * If(blnUpper, 0.7, -0.5)
