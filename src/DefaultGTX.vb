@@ -499,8 +499,6 @@ Partial Module DefaultGTX
 		If Not o11 Is Nothing Then
 			objCycloidalSet.Annotation = o11
 		End If
-		' The view is fitted only after every default part has been set up.
-		frmGearTrax.subZoomToFit()
 	End Sub
 
 End Module

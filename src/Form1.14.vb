@@ -370,5 +370,7 @@ Partial Public Class Form1
 				objEllipticalGear.Recalculate()
 
 		End Select
+		' A family's first view is fitted to its parts.
+		If frmGearTrax.cI(tabGearTraxSelectedIndex) = 0 Then frmGearTrax.subZoomToFit()
 	End Sub
 End Class

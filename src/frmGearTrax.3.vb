@@ -347,7 +347,7 @@ Partial Public Class frmGearTrax
         blnRMouseDown = False
         blnLMouseDown = False
     End Sub
-    Private Sub picScreen_MouseWheel(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles picScreen.MouseWheel
+    Private Sub picScreen_MouseWheel(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles picScreen.MouseWheel, Me.MouseWheel
         Dim intTabNumber As Short = tabGearTraxSelectedIndex
         Dim sngMouseWheelSpeed As Single = 1.2
         Dim sngSign As Single
@@ -367,12 +367,8 @@ Partial Public Class frmGearTrax
         Dim xcoord As Integer
         Dim ycoord As Integer
         Dim MousePoint As Point = MousePosition ' Gets the screen coords of the mouse cursor
-        Dim picScreenLoc As Point = picScreen.Location         'picScreen.location is in relation to FRMGearTrax
-        Dim FRMGearTraxLoc As Point = Me.Location    'FRMGearTrax.location is in relation to the screen
-        ' The cursor position relative to the picture box is the screen position minus the form
-        ' location, minus the box location, minus fixed offsets.
-        xcoord = MousePoint.X - FRMGearTraxLoc.X - picScreenLoc.X - 9   'That little routine give the coordinates of the mouse in relation to picScreen.
-        ycoord = MousePoint.Y - FRMGearTraxLoc.Y - picScreenLoc.Y - 32
+        xcoord = picScreen.PointToClient(MousePoint).X   'The coordinates of the mouse in relation to picScreen.
+        ycoord = picScreen.PointToClient(MousePoint).Y
         ' The strict > 0 tests keep xcoord and ycoord non-zero, so the divisions that follow never
         ' divide by zero. A wheel event outside the picture box changes nothing.
         If xcoord > 0 And xcoord < picScreen.Width And ycoord > 0 And ycoord < picScreen.Height Then   ' if xcoord AND ycoord are on picscreen

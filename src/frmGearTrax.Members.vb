@@ -184,9 +184,12 @@ Partial Public Class frmGearTrax
     End Function
 
     ''' <summary>
-    ''' Sets zoom and origin of the current tab so that every drawn part fits the drawing with a
-    ''' tenth of it to spare. Each part counts as a circle of its outside (or pitch) diameter about
-    ''' its position; positions are in the part's units and are turned into inches by its Inch.
+    ''' Sets zoom and origin of the current tab so that everything drawn fills nine tenths of the
+    ''' drawing below the toolbar. A first guess counts each part as a circle of its outside (or
+    ''' pitch) diameter about its position (positions are in the part's units, turned into inches
+    ''' by its Inch) and shows it at a third of that, leaving room for what reaches past the
+    ''' circles; then the drawing is painted off screen, and the box of pixels that the parts
+    ''' change is what is fitted.
     ''' </summary>
     Public Sub subZoomToFit()
         Dim Indx As Short = ViewIndex()
@@ -203,16 +206,55 @@ Partial Public Class frmGearTrax
             xMin = Min(xMin, x - r) : xMax = Max(xMax, x + r)
             yMin = Min(yMin, y - r) : yMax = Max(yMax, y + r)
         Next
-        If xMax < xMin Or picScreen.Width = 0 Or picScreen.Height = 0 Then Exit Sub
+        Dim intTop As Integer = myToolBars.Top + myToolBars.Height
+        If xMax < xMin Or picScreen.Width = 0 Or picScreen.Height <= intTop Then Exit Sub
         Dim sngDpiX As Single = If(sngX = 0, 96.0F, sngX)
         Dim sngDpiY As Single = If(sngY = 0, 96.0F, sngY)
-        Dim dblW As Double = Max(xMax - xMin, 0.001)
-        Dim dblH As Double = Max(yMax - yMin, 0.001)
-        cI(Indx) = CSng(0.9 * Min(picScreen.Width / (dblW * sngDpiX), picScreen.Height / (dblH * sngDpiY)))
-        sngZeroX(Indx) = CSng(picScreen.Width / 2 - (xMin + xMax) / 2 * cI(Indx) * sngDpiX)
-        sngZeroY(Indx) = CSng(picScreen.Height / 2 - (yMin + yMax) / 2 * cI(Indx) * sngDpiY)
+        cI(Indx) = 1 : sngZeroX(Indx) = 0 : sngZeroY(Indx) = 0
+        FitBox(Indx, intTop, xMin * sngDpiX, yMin * sngDpiY, xMax * sngDpiX, yMax * sngDpiY, 0.3)
+        ' What the paint draws besides the parts (background, toolbar, name): the parts moved off it.
+        sngZeroX(Indx) += 10 * picScreen.Width
+        Dim intBack() As Integer = PaintedPixels()
+        sngZeroX(Indx) -= 10 * picScreen.Width
+        Dim intPix() As Integer = PaintedPixels()
+        Dim x0 As Integer = Integer.MaxValue, y0 As Integer = Integer.MaxValue, x1 As Integer = -1, y1 As Integer = -1
+        For i As Integer = 0 To intPix.Length - 1
+            If intPix(i) <> intBack(i) Then
+                x0 = Min(x0, i Mod picScreen.Width) : x1 = Max(x1, i Mod picScreen.Width)
+                y0 = Min(y0, i \ picScreen.Width) : y1 = Max(y1, i \ picScreen.Width)
+            End If
+        Next
+        If x1 >= 0 Then FitBox(Indx, intTop, x0, y0, x1 + 1, y1 + 1, 0.9)
         If Not picScreen Is Nothing Then picScreen.Refresh()
     End Sub
+
+    ''' <summary>
+    ''' Scales and moves the current view so that the box (x0, y0)-(x1, y1), in pixels of the
+    ''' drawing as it stands, fills sngShare of the drawing below intTop, in its middle.
+    ''' </summary>
+    Private Sub FitBox(ByVal Indx As Short, ByVal intTop As Integer, ByVal x0 As Double, ByVal y0 As Double, ByVal x1 As Double, ByVal y1 As Double, ByVal sngShare As Single)
+        Dim dblH As Double = picScreen.Height - intTop
+        Dim f As Double = sngShare * Min(picScreen.Width / Max(x1 - x0, 0.1), dblH / Max(y1 - y0, 0.1))
+        cI(Indx) = CSng(cI(Indx) * f)
+        sngZeroX(Indx) = CSng(picScreen.Width / 2 + (sngZeroX(Indx) - (x0 + x1) / 2) * f)
+        sngZeroY(Indx) = CSng(intTop + dblH / 2 + (sngZeroY(Indx) - (y0 + y1) / 2) * f)
+    End Sub
+
+    ''' <summary>
+    ''' The drawing's paint, made into a bitmap the size of picScreen: its pixels, row by row.
+    ''' </summary>
+    Private Function PaintedPixels() As Integer()
+        Using bmp As New Bitmap(picScreen.Width, picScreen.Height, Imaging.PixelFormat.Format32bppArgb)
+            Using grp As Graphics = Graphics.FromImage(bmp)
+                picScreen_Paint(picScreen, New PaintEventArgs(grp, picScreen.ClientRectangle))
+            End Using
+            Dim bd As Imaging.BitmapData = bmp.LockBits(New Rectangle(Point.Empty, bmp.Size), Imaging.ImageLockMode.ReadOnly, bmp.PixelFormat)
+            Dim intPix(bmp.Width * bmp.Height - 1) As Integer
+            Runtime.InteropServices.Marshal.Copy(bd.Scan0, intPix, 0, intPix.Length)
+            bmp.UnlockBits(bd)
+            Return intPix
+        End Using
+    End Function
 
     ''' <summary>
     ''' Half the largest diameter a part shows: outside diameter where it has one, else pitch
@@ -352,9 +394,11 @@ Partial Public Class frmGearTrax
     ''' <summary>
     ''' A press on the drawing: records the button and where it went down (client and screen
     ''' position), starts an edge resize when over the left, right or bottom edge of an untethered
-    ''' window, and switches smoothing off until the release.
+    ''' window, and switches smoothing off until the release. The window takes the focus, which the
+    ''' wheel follows.
     ''' </summary>
     Private Sub picScreen_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picScreen.MouseDown
+        Me.Focus()
         blnMMouseDown = False
         blnRMouseDown = False
         blnLMouseDown = False

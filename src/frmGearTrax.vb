@@ -109,12 +109,13 @@ Partial Public Class frmGearTrax
             ' origin is converted the same way, with DpiX used for both axes.
             g.PageUnit = GraphicsUnit.Inch
             g.TranslateTransform(sngZeroX(Indx) / g.DpiX, sngZeroY(Indx) / g.DpiX)
-            ' Intersect keeps any clip already on the Graphics. The untethered rectangle starts 26
+            ' The clip is r3 within the area being painted. The untethered rectangle starts 26
             ' pixels down and ends 8 pixels above the bottom, so geometry never paints over those
             ' strips.
             ' r3 is in pixels and is set after the transform, in its inches, as Mono's GDI+ keeps a clip in the
             ' units it was given and would read the pixels as inches once PageUnit changes.
-            g.SetClip(New RectangleF(r3.X / g.DpiX - sngZeroX(Indx) / g.DpiX, r3.Y / g.DpiY - sngZeroY(Indx) / g.DpiX, r3.Width / g.DpiX, r3.Height / g.DpiY), CombineMode.Intersect)
+            r3.Intersect(e.ClipRectangle)
+            g.SetClip(New RectangleF(r3.X / g.DpiX - sngZeroX(Indx) / g.DpiX, r3.Y / g.DpiY - sngZeroY(Indx) / g.DpiX, r3.Width / g.DpiX, r3.Height / g.DpiY), CombineMode.Replace)
 
             Dim myPenImageLines As New Pen(Color.Black, 2 / g.DpiX)
             Dim myPenProblem As New Pen(Color.Blue, 1 / g.DpiX)

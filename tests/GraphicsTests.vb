@@ -65,17 +65,66 @@ Public Class GraphicsTests
         Return Math.Abs(CInt(a.R) - b.R) + Math.Abs(CInt(a.G) - b.G) + Math.Abs(CInt(a.B) - b.B) < 30
     End Function
 
+    ''' <summary>
+    ''' Whether r lies whole in the drawing below the toolbar: under the toolbar strip and clear of
+    ''' the 5 pixels at the other edges, where the paint clips what passes them.
+    ''' </summary>
+    Private Function Whole(r As Rectangle) As Boolean
+        Return r.Left > 5 And r.Top > myToolBars.Top + myToolBars.Height And r.Right < gfx.picScreen.Width - 5 And r.Bottom < gfx.picScreen.Height - 5
+    End Function
+
     <Fact>
     Public Sub ZoomToFitFramesTheSpurPair()
         Tool(ToolBarButtonsKC.Front)
         Tool(ToolBarButtonsKC.Zoom_to_Fit)
         Dim r = DrawnBox()
-        Dim w = gfx.picScreen.Width, h = gfx.picScreen.Height
-        ' Both gears lie inside the drawing, and the pair's outside circles fill 0.9 of it along
-        ' the tighter side, less the tooth spaces at the very edge (the OD is met only at tips).
-        Assert.True(r.Left > 0 And r.Top > 0 And r.Right < w And r.Bottom < h, r.ToString)
+        Dim w = gfx.picScreen.Width, h = gfx.picScreen.Height - myToolBars.Top - myToolBars.Height
+        ' Both gears lie whole below the toolbar and fill 0.9 of that along the tighter side.
+        Assert.True(Whole(r), r.ToString)
         Dim fill = Math.Max(r.Width / w, r.Height / h)
-        Assert.InRange(fill, 0.85, 0.91)
+        Assert.InRange(fill, 0.87, 0.91)
+    End Sub
+
+    ''' <summary>
+    ''' The wheel over the drawing, after a click on it, zooms about the pointer: under Mono the
+    ''' wheel goes to the focused window, which the click makes the graphics window.
+    ''' </summary>
+    <Fact>
+    Public Sub WheelAfterAClickZoomsAboutThePointer()
+        Tool(ToolBarButtonsKC.Front)
+        Tool(ToolBarButtonsKC.Zoom_to_Fit)
+        Dim p As New Point(300, 150)
+        Cursor.Position = gfx.picScreen.PointToScreen(p)
+        Mouse(gfx.picScreen, "OnMouseDown", p.X, p.Y)
+        Mouse(gfx.picScreen, "OnMouseUp", p.X, p.Y)
+        Assert.True(gfx.Focused)
+        Dim ci = gfx.cI(0), x = gfx.sngZeroX(0), y = gfx.sngZeroY(0)
+        GetType(Control).GetMethod("OnMouseWheel", BindingFlags.NonPublic Or BindingFlags.Instance) _
+            .Invoke(gfx, {New MouseEventArgs(MouseButtons.None, 0, p.X, p.Y, -120)})
+        ' A notch down multiplies the zoom by 1.2; the point under the pointer stays there.
+        Assert.Equal(1.2, gfx.cI(0) / ci, 3)
+        Assert.Equal(p.X - (p.X - x) * 1.2, gfx.sngZeroX(0), 0)
+        Assert.Equal(p.Y - (p.Y - y) * 1.2, gfx.sngZeroY(0), 0)
+    End Sub
+
+    ''' <summary>
+    ''' A family not viewed yet (its view as at start), picked in the family combo on Form1, shows
+    ''' its parts whole in its first view.
+    ''' </summary>
+    <Fact>
+    Public Sub FirstViewOfAFamilyShowsItWhole()
+        Dim f = StartedForm1()
+        gfx.cI(8) = 0 : gfx.sngZeroX(8) = 0 : gfx.sngZeroY(8) = 0
+        For Each strFamily In {"Elliptical", "Spur_Helical"}
+            Dim e As New MouseEventArgs(MouseButtons.Left, 1, cboGearTraxTabs.Left + cboGearTraxTabs.Width \ 2, cboGearTraxTabs.Top + cboGearTraxTabs.Height \ 2, 0)
+            GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.PIX, {e})
+            GetType(Control).GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.PIX, {e})
+            f.List1.SelectedIndex = f.List1.Items.Cast(Of Object).ToList.FindIndex(Function(o) o.ToString = strFamily)
+            If strFamily = "Elliptical" Then
+                Dim r = DrawnBox()
+                Assert.True(Whole(r), r.ToString)
+            End If
+        Next
     End Sub
 
     <Fact>
@@ -118,7 +167,9 @@ Public Class GraphicsTests
 
     ''' <summary>
     ''' Each family's screen, with the assembly and active part that SwitchComponentScreen sets,
-    ''' draws its default parts, and Zoom to fit brings them to more than half the window.
+    ''' draws its default parts, and Zoom to fit brings them whole, also what reaches past their
+    ''' outside circles (the worm under its wheel, the internal spline's blank, the elliptical
+    ''' pair), to more than half the window.
     ''' </summary>
     <Theory>
     <InlineData(1)>
@@ -141,5 +192,6 @@ Public Class GraphicsTests
         Tool(ToolBarButtonsKC.Zoom_to_Fit)
         Dim r = DrawnBox()
         Assert.True(Math.Max(r.Width / gfx.picScreen.Width, r.Height / gfx.picScreen.Height) > 0.5, r.ToString)
+        Assert.True(Whole(r), r.ToString)
     End Sub
 End Class
