@@ -672,9 +672,63 @@ Partial Module CadRoutines
     End Sub
 
     ''' <summary>
+    ''' The annotation items a component keeps under other names: templates of its properties in
+    ''' braces, tried in turn ("|") after the property of the item's own name. Mate is the mating spur
+    ''' and Pair the spur pair's position, as ProcessCustomProperty takes them.
+    ''' </summary>
+    Private ReadOnly dicAnnotationValues As New Dictionary(Of String, String) From {
+        {"Number_of_Teeth", "{intNumberOfTeeth}"}, {"Mate_Number_of_Teeth", "{MateBevel.intNumberOfTeeth}"},
+        {"Mating_Gear_Teeth", "{Mate.intNumberOfTeeth}"}, {"Number_of_Threads", "{intThreads}"},
+        {"Center_Distance", "{Pair.Center_Distance_Actual}"}, {"Diametral_Pitch", "{Pitch_Diametral}"},
+        {"Module", "{Modular}"}, {"Modular", "{Module_}"}, {"Circular_Pitch", "{Pitch_Circular}"},
+        {"Spline_Pitch", "{dblDiametralPitch}/{dblStubPitch}"}, {"Pitch_Diameter", "{Diameter_Pitch}"},
+        {"Pitch_Diameter_Gear", "{Diameter_Pitch_Gear}"}, {"Pitch_Diameter_Worm", "{Diameter_Pitch_Worm}"},
+        {"Base_Diameter", "{Diameter_Base}"}, {"Form_Diameter", "{Diameter_True_Involute_Form}"},
+        {"Major_Diameter", "{Diameter_Major}|{Diameter_Major_Minimum} - {Diameter_Major_Maximum}"},
+        {"Minor_Diameter", "{Diameter_Minor}|{Diameter_Minor_Minimum} - {Diameter_Minor_Maximum}"},
+        {"Tooth_Thickness_Effective", "{Tooth_Thickness_Effective_Minimum} - {Tooth_Thickness_Effective_Maximum}"},
+        {"Tooth_Thickness_Actual", "{Tooth_Thickness_Actual_Minimum} - {Tooth_Thickness_Actual_Maximum}"},
+        {"Space_Width_Effective", "{Space_Width_Effective_Minimum} - {Space_Width_Effective_Maximum}"},
+        {"Space_Width_Actual", "{Space_Width_Actual_Minimum} - {Space_Width_Actual_Maximum}"},
+        {"Measurement_Over_Pins", "{Measurement_Over_Under_Pin_Minimum} - {Measurement_Over_Under_Pin}|{Measurement_Over_Pins_Act_Min} - {Measurement_Over_Pins_Act_Max}"},
+        {"Measurement_Between_Pins", "{Measurement_Between_Pins_Act_Min} - {Measurement_Between_Pins_Act_Max}"},
+        {"Over_3_Pins", "{Worm_Measurement_Over_3_Pins}"}, {"Face_Width_Gear", "{Face_Width}"},
+        {"Quality_Class", "{AGMA_Class}"}, {"AGMA_Quality_Class", "{AGMA_Class}"}, {"Hand_of_Spiral", "{Spiral_Direction}"},
+        {"Pitch_Angle", "{Angle_Pitch}"}, {"Face_Angle", "{Angle_Face}"}, {"Root_Angle", "{Angle_Root}"},
+        {"Shaft_Angle", "{Angles_Sum_of_Pitch}"}, {"Pitch_Curve_Length", "{Pitch_Length_of_Curve}"},
+        {"Major_Pitch_Radius", "{Major_Radius}"}, {"Minor_Pitch_Radius", "{Minor_Radius}"}}
+
+    ''' <summary>The value of an annotation item of the component (see dicAnnotationValues), Nothing when it has none.</summary>
+    Private Function AnnotationValue(ByVal objComponent As Object, ByVal strItem As String) As String
+        Dim strTemplates As String = "{" & strItem & "}"
+        If dicAnnotationValues.ContainsKey(strItem) Then strTemplates &= "|" & dicAnnotationValues(strItem)
+        For Each strTemplate In strTemplates.Split("|"c)
+            Dim blnFound As Boolean = True
+            Dim strValue As String = Text.RegularExpressions.Regex.Replace(strTemplate, "\{([\w.]+)\}",
+                Function(m)
+                    Dim obj As Object = objComponent
+                    For Each strName In m.Groups(1).Value.Split("."c)
+                        If strName = "Mate" Then
+                            obj = If(objComponent Is objSpurGear2, objSpurGear1, objSpurGear2)
+                        ElseIf strName = "Pair" Then
+                            obj = objAPSpurGear2
+                        Else
+                            Dim q = If(obj Is Nothing, Nothing, obj.GetType.GetProperties.FirstOrDefault(Function(p) String.Equals(p.Name, strName, StringComparison.OrdinalIgnoreCase) AndAlso p.GetIndexParameters.Length = 0))
+                            If q Is Nothing Then blnFound = False : Return ""
+                            obj = q.GetValue(obj, Nothing)
+                        End If
+                    Next
+                    Return Convert.ToString(obj)
+                End Function)
+            If blnFound Then Return strValue
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>
     ''' Inserts the values chosen in the component's annotation into the active CAD document: as one
-    ''' note (blnAsText), else as a two-column table. Each true flag of the annotation names the
-    ''' component's property of that name. Helix rows are left out unless blnHelical; blnLegacy puts
+    ''' note (blnAsText), else as a two-column table. Each true flag of the annotation is a row with
+    ''' the component's value of that item. Helix rows are left out unless blnHelical; blnLegacy puts
     ''' each row in its own note, as legacy drawings held them.
     ''' </summary>
     Public Sub InsertAnnotations(ByVal blnAsText As Boolean, ByVal objComponent As Object, ByVal blnHelical As Boolean, ByVal blnLegacy As Boolean)
@@ -689,9 +743,9 @@ Partial Module CadRoutines
         For Each p In objAnno.GetType.GetProperties
             If p.PropertyType IsNot GetType(Boolean) OrElse Not CBool(p.GetValue(objAnno, Nothing)) Then Continue For
             If Not blnHelical AndAlso p.Name.StartsWith("Helix") Then Continue For
-            Dim q = objComponent.GetType.GetProperty(p.Name)
-            If q Is Nothing Then Continue For
-            colRows.Add({p.Name.Replace("_", " "), CStr(q.GetValue(objComponent, Nothing))})
+            Dim strValue As String = AnnotationValue(objComponent, p.Name)
+            If strValue Is Nothing Then Continue For
+            colRows.Add({p.Name.Replace("_", " "), strValue})
         Next
         If colRows.Count = 0 Then Return
         If blnLegacy Then

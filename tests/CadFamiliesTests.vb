@@ -172,4 +172,30 @@ Public Class CadFamiliesTests
         Assert.Contains("Cut ""TeethCutExtrude"" sketch=TeethCutSketch", strList)
         Assert.Contains("MirrorPattern ""Mirror2"" seeds=Mirror1 plane=Right Plane", strList)
     End Sub
+    <Fact>
+    Public Sub AnnotationTableHoldsEveryTickedItemWithItsValue()
+        DefaultSpurPair()
+        Pick(cboGearTraxTabs, "Spur_Helical")
+        Dim objPart = StartNewPart(GetCAD(), "in")
+        Dim btnPanel = Find(Of SideButtonKC)(f.colActive, "SpurCAD")
+        ClickOn(btnPanel)
+        Try
+            ' The Annotate tab is the second of the panel's two tabs; Insert as Table puts the gear's
+            ' (SpurGear2's) ticked items in the open part: all 19 but the 2 helix ones.
+            Dim e As New MouseEventArgs(MouseButtons.Left, 1, mySpurTabCAD.Left - 32 + mySpurTabCAD.Width * 3 \ 4, mySpurTabCAD.Top + 5, 0)
+            Raise(f.PIX, "OnMouseDown", e)
+            Raise(f.PIX, "OnMouseUp", e)
+            ClickOn(Find(Of ButtonTxtKC)(colExpandedCollection, "btnSpurInsertasTable"))
+        Finally
+            ClickOn(btnPanel)
+        End Try
+        SaveCadPart(objPart, m_strDir & "Annotated")
+        Dim lstLines = File.ReadAllLines(m_strDir & "Annotated" & strPartExtension)
+        Assert.Contains("  Table ""Table1"" rows=17", lstLines)
+        ' 28 teeth, 10 diametral pitch, 28 / 10 = 2.8 in pitch diameter, the pinion's 18 teeth and
+        ' (18 + 28) / 20 = 2.3 in apart.
+        For Each strRow In {"Number of Teeth | 28", "Diametral Pitch | 10.0000", "Pitch Diameter | 2.8000 in", "Mating Gear Teeth | 18", "Center Distance | 2.3000 in"}
+            Assert.Contains("    | " & strRow, lstLines)
+        Next
+    End Sub
 End Class
