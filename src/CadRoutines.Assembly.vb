@@ -231,29 +231,34 @@ Partial Module CadRoutines
     ''' Draws the tooth of the component at objAP into the sketch open in the active CAD part
     ''' (intSketch 1.. picks a crowned spur's loft section when blnCrowned). With blnProperties the
     ''' part gets a configuration named after the component holding its custom properties. Returns
-    ''' 0 when drawn, 1 no open sketch, 2 no part document, 3 not a spur gear, 4 the configuration
-    ''' already exists, 5 CAD not running.
+    ''' 0 when drawn, 1 no open sketch, 2 no part document, 3 the component has no tooth sketch, 4
+    ''' the configuration already exists, 5 CAD not running, 91 the licence check refused.
     ''' </summary>
     Public Function CreateToothEntitiesOnly(ByVal objAP As AssyPosition, ByVal intSketch As Short, ByVal strName As String, ByVal blnCrowned As Boolean, ByVal blnProperties As Boolean) As Short
         If Not frmRegistration.OK_to_Run Then Return 91
+        Return DrawToothEntities(objAP, intSketch, strName, blnCrowned, blnProperties)
+    End Function
+
+    ''' <summary>CreateToothEntitiesOnly once the licence check has passed: the component's own tooth sketch (PartCAD's SketchExtrudeTooth).</summary>
+    Public Function DrawToothEntities(ByVal objAP As AssyPosition, ByVal intSketch As Short, ByVal strName As String, ByVal blnCrowned As Boolean, ByVal blnProperties As Boolean) As Short
         Dim objCad = GetCAD()
         If objCad Is Nothing Then Return 5
         Dim objPart = TryCast(objCad.ActiveDoc, SldWorks.PartDoc)
         If objPart Is Nothing Then Return 2
         Dim objSketch As Object = objPart.SketchManager.ActiveSketch
         If objSketch Is Nothing Then Return 1
-        If Not TypeOf objAP.objComponent Is Spur Then Return 3
-        Dim objSpur As Spur = CType(objAP.objComponent, Spur)
-        Dim pFeat As PartFeaturesALL = objSpur.PartCAD(objAP, False)
+        Dim objComp As Object = objAP.objComponent
+        Dim pFeat As PartFeaturesALL = objComp.PartCAD(objAP, False)
         Dim colEntities As Collection = pFeat.SketchExtrudeTooth.SketchCI.Entities
         If blnCrowned AndAlso pFeat.SketchLoftTooth.Sketch(intSketch - 1) IsNot Nothing Then colEntities = pFeat.SketchLoftTooth.Sketch(intSketch - 1).Entities
         If colEntities Is Nothing AndAlso pFeat.HelicalGearTooth.SketchCI.Entities IsNot Nothing Then colEntities = pFeat.HelicalGearTooth.SketchCI.Entities
-        If blnProperties AndAlso objPart.ConfigurationManager.Configurations.Any(Function(c) c.Name = objSpur.strName) Then Return 4
-        DrawSketch(objPart, colEntities, PartFeaturesALL.PlanesCI.ActiveSketch, objSketch, Nothing, If(strName = "", objSketch.Name, strName), Nothing, CadScale(objSpur, CadUnits.ciM), 0, False)
+        If colEntities Is Nothing Then Return 3
+        If blnProperties AndAlso objPart.ConfigurationManager.Configurations.Any(Function(c) c.Name = objComp.strName) Then Return 4
+        DrawSketch(objPart, colEntities, PartFeaturesALL.PlanesCI.ActiveSketch, objSketch, Nothing, If(strName = "", objSketch.Name, strName), Nothing, CadScale(objComp, CadUnits.ciM), 0, False)
         If blnProperties Then
-            swConfig = objPart.ConfigurationManager.AddConfiguration(objSpur.strName, "Created by GearTrax", objSpur.strName & ".a", 0, "Default", "Tooth sketch of " & objSpur.strName)
+            swConfig = objPart.ConfigurationManager.AddConfiguration(objComp.strName, "Created by GearTrax", objComp.strName & ".a", 0, "Default", "Tooth sketch of " & objComp.strName)
             objCustPropMgr = objPart.ConfigurationManager.ActiveConfiguration.CustomPropertyManager
-            ProcessCustomProperty(objSpur, objPart, "", "", "New")
+            ProcessCustomProperty(objComp, objPart, "", "", "New")
         End If
         Return 0
     End Function

@@ -198,4 +198,20 @@ Public Class CadFamiliesTests
             Assert.Contains("    | " & strRow, lstLines)
         Next
     End Sub
+    <Fact>
+    Public Sub SprocketAndSplineToothEntitiesAreDrawnInTheOpenSketch()
+        ' Create > Sprocket tooth entities and External/Internal tooth entities, behind the licence
+        ' check: each draws its own tooth sketch into the sketch open in the part.
+        objSprocket01.intNumberofTeeth = 27
+        For Each ap In {objAPSprocket01, objAPSplineEXT, objAPSplineINT}
+            Pick(cboGearTraxTabs, If(ap Is objAPSprocket01, "Sprockets", "Splines"))
+            Dim objPart = StartNewPart(GetCAD(), "in")
+            InsertNewSketch(objPart, PartFeaturesALL.PlanesCI.Front, Nothing)
+            Assert.Equal(0S, DrawToothEntities(ap, 0, "", False, True))
+            SaveCadPart(objPart, m_strDir & ap.objComponent.strName)
+            Dim strList As String = File.ReadAllText(m_strDir & ap.objComponent.strName & strPartExtension)
+            Assert.Matches("Sketch ""Sketch1"" plane=Front Plane segments=[1-9]", strList)
+            Assert.Contains("Number of Teeth = " & ap.objComponent.intNumberOfTeeth, strList)
+        Next
+    End Sub
 End Class
