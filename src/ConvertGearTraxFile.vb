@@ -44,7 +44,7 @@ Public Module ConvertGearTraxFile
             Case "normal diametral pitch" : If dbl > 0 Then s.dblNormalPitch = dbl
             Case "modular pitch" : If dbl > 0 Then s.dblModule = dbl
             Case "normal modular pitch" : If dbl > 0 Then s.dblNormalModule = dbl
-            Case "pressure angle" : If dbl > 0 Then s.dblPressureAngle = dbl
+            Case "pressure angle" : If dbl > 0 Then SetPressureAngle(s, dbl)
             Case "normal pressure angle" : If dbl > 0 Then s.dblNormalPressureAngle = dbl
             Case "helical angle" : s.dblHelicalAngle = dbl
             Case "hand of helix" : s.Helix_Direction = If(strValue.ToLower.StartsWith("left"), HelixDirection.Left_Hand, HelixDirection.Right_Hand)
@@ -52,6 +52,14 @@ Public Module ConvertGearTraxFile
             Case "back lash", "backlash" : s.dblBacklash = dbl
             Case "topping adjustment" : s.dblToppingAdjustment = dbl
         End Select
+    End Sub
+
+    ''' <summary>Sets the pressure angle read; where the gear's standard fixes another angle, the gear takes custom coefficients, which keep it.</summary>
+    Public Sub SetPressureAngle(ByVal s As Spur, ByVal dbl As Double)
+        s.dblPressureAngle = dbl
+        If Math.Abs(s.dblPressureAngle - dbl) < 0.0001 Then Exit Sub
+        s.Gear_Standard = Spur.Standards.Custom_Coefficients
+        s.dblPressureAngle = dbl
     End Sub
 
 End Module

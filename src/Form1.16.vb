@@ -325,6 +325,7 @@ Partial Public Class Form1
 
     Private Sub mnuOpenLegacyBySWPart_Click(sender As Object, e As EventArgs) Handles mnuOpenLegacyBySWPart.Click
         LinkLegacyGTX(False) ' Open requires False
+        ReassignComponentsToControlsKC() : ResetValuesAll() ' the screen shows the linked pair, as after Convert legacy file
         ' this causes the *, save, etc to be updated on the tab
         Call UpdateTABs()
     End Sub

@@ -6,7 +6,7 @@
 Public Class frmCADSketchSpline
     Inherits System.Windows.Forms.Form
 
-    Private WithEvents txtPoints As New TextBox With {.Multiline = True, .ScrollBars = ScrollBars.Vertical, .Left = 10, .Top = 30, .Width = 300, .Height = 220}
+    Private WithEvents txtPoints As New TextBox With {.Multiline = True, .AcceptsReturn = True, .ScrollBars = ScrollBars.Vertical, .Left = 10, .Top = 30, .Width = 300, .Height = 220}
     Private lblPoints As New Label With {.Text = "X Y points, one pair a line:", .Left = 10, .Top = 8, .Width = 300}
     Private cboPlane As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Left = 10, .Top = 260, .Width = 90}
     Private cboUnits As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Left = 110, .Top = 260, .Width = 60}
@@ -60,7 +60,9 @@ Public Class frmCADSketchSpline
             objPart = Nothing
         End Try
         If objPart Is Nothing Then
-            MessageBox.Show("Open a part in " & Default1.objOptions.CAD_Version.ToString & " first.", "GearTrax", MessageBoxButtons.OK)
+            ' The setting Last_Session is the CAD system last run, named as the create dialog names it.
+            Dim strCAD As String = If(objOptions.CAD_Version = Options.SWVersion.Last_Session, "SOLIDWORKS", Replace(objOptions.CAD_Version.ToString, "_", " "))
+            MessageBox.Show("Open a part in " & strCAD & " first.", "GearTrax", MessageBoxButtons.OK)
             Exit Sub
         End If
         Dim mySpline As New SplineCI

@@ -46,6 +46,8 @@ Partial Public Class frmCadEditModelsGTX
         myAPbevel02.strComponentName = myBevelEdit02.strName
         ' The second bevel mates to the first position's strName, not to its component name.
         myAPbevel02.strMate = myAPbevel01.strName
+        ' The program's assembly and position, which closing the form puts back.
+        myHoldEditAssy = objAssemblyGearTeq : myAPHold = objActivePosition
         ' Linking comes after the names are set so that CAD sees the current component names.
         LinkToCAD()
     End Sub

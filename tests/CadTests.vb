@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Windows.Forms
 Imports System.Text.RegularExpressions
 
 ''' <summary>
@@ -83,5 +84,68 @@ Public Class CadTests
         Finally
             objSpurAssy.strFullAssyName = strOld
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub EditModelShowsThePartsGearAndUpdateAllWritesItBack()
+        ' A legacy part keeps its data as file properties: a 19-tooth pinion, 20 diametral pitch, 25°.
+        Dim objCad = GetCAD()
+        Dim objLegacy = StartNewPart(objCad, "in")
+        objLegacy.CustomInfo("Pinion Number of Teeth") = "19"
+        objLegacy.CustomInfo("Diametral Pitch") = "20"
+        objLegacy.CustomInfo("Pressure Angle") = "25"
+        ' A part the program built (18 teeth, 10 diametral pitch) keeps them in its configuration.
+        Assert.True(CreatePartInCad(objSpurGear1, objAPSpurGear1, m_strDir & "SpurGear1" & strPartExtension, 0))
+        Dim frm = GearTrax.My.MyProject.Forms.frmCadEditModelsGTX
+        Answering(Sub() frm.ShowDialog(), CType(
+            Sub(w As Form)
+                Assert.Equal({"18", "10.0000"}, {frm.txtSpurNumberofTeeth.Text, frm.txtSpurDPn.Text})
+                objCad.ActivateDoc2(objLegacy.GetTitle(), True, 0)
+                frm.btnSpurLink.PerformClick()
+                Assert.Equal({"19", "20.0000"}, {frm.txtSpurNumberofTeeth.Text, frm.txtSpurDPn.Text})
+                frm.btnUpdateAll.PerformClick()
+                frm.btnClose.PerformClick()
+            End Sub, Action(Of Form)))
+        ' Closed, the program's own assembly is the current one again.
+        Assert.False(frm.Visible)
+        Assert.Same(objSpurAssy, objAssemblyGearTeq)
+        ' The gear read, 25° kept, goes back with its module 25.4 / 20 = 1.27.
+        Assert.Equal({"25", "1.27"}, {objLegacy.CustomInfo("Pressure Angle"), objLegacy.CustomInfo("Modular Pitch")})
+    End Sub
+
+    <Fact>
+    Public Sub OpenLegacyByCadPartPutsTheLinkedPairOnTheScreen()
+        Dim f = StartedForm1()
+        Dim objOld As Spur = objSpurGear1
+        Dim objLegacy = StartNewPart(GetCAD(), "in")
+        objLegacy.CustomInfo("Pinion Number of Teeth") = "19"
+        objLegacy.CustomInfo("Gear Number of Teeth") = "20"
+        objLegacy.CustomInfo("Diametral Pitch") = "20"
+        objLegacy.CustomInfo("Pressure Angle") = "25"
+        Assert.Empty(Answering(Sub() f.mnuOpenLegacyBySWPart.PerformClick()))
+        Assert.Equal({19, 20}, {objSpurGear1.intNumberOfTeeth, objSpurGear2.intNumberOfTeeth})
+        Assert.Equal(25.0, objSpurGear1.dblPressureAngle, 4)
+        ' The spur screen's controls show and edit the linked pair: the pinion's pitch diameter is
+        ' 19 / 20 = 0.95 in, at 25°.
+        Dim lstSpur = colControlsSpur.Cast(Of Object).OfType(Of TextBoxKC).ToList
+        Assert.DoesNotContain(lstSpur, Function(c) c.Components.Cast(Of Object).Contains(objOld))
+        Assert.Contains(lstSpur, Function(c) c.PropertyName = "Diameter_Pitch" AndAlso c.Components(1) Is objSpurGear1 AndAlso c.Text = "0.9500 in")
+        Assert.Contains(lstSpur, Function(c) c.PropertyName = "Pressure_Angle" AndAlso c.Text = "25.0000°")
+    End Sub
+
+    <Fact>
+    Public Sub DrawSplineTakesReturnAsANewLineAndNamesTheCadSystem()
+        Dim f = StartedForm1()
+        SldWorks.SldWorks.Reset()
+        Dim shown = Answering(Sub() f.mnuToolsCADToolsDrawSpline.PerformClick(), CType(
+            Sub(w As Form)
+                ' Return in the points box (the key as the window gets it) stays there as a new line.
+                Dim txtPoints = w.Controls.OfType(Of TextBox).First(Function(t) t.Multiline)
+                txtPoints.Text = "0 0" & vbCrLf & "1 1"
+                Assert.Empty(Answering(Sub() txtPoints.PreProcessMessage(Message.Create(txtPoints.Handle, &H100, New IntPtr(Keys.Return), IntPtr.Zero))))
+                ' With no part open, Draw names the CAD system of the default setting.
+                Assert.Equal({"Open a part in SOLIDWORKS first."}, Answering(Sub() w.Controls.OfType(Of Button).First(Function(b) b.Text = "Draw").PerformClick()))
+            End Sub, Action(Of Form)))
+        Assert.Equal({"Draw spline"}, shown)
     End Sub
 End Class
