@@ -172,6 +172,7 @@ Public Class CadFamiliesTests
         Assert.Contains("Cut ""TeethCutExtrude"" sketch=TeethCutSketch", strList)
         Assert.Contains("MirrorPattern ""Mirror2"" seeds=Mirror1 plane=Right Plane", strList)
     End Sub
+
     <Fact>
     Public Sub AnnotationTableHoldsEveryTickedItemWithItsValue()
         DefaultSpurPair()
@@ -198,6 +199,7 @@ Public Class CadFamiliesTests
             Assert.Contains("    | " & strRow, lstLines)
         Next
     End Sub
+
     <Fact>
     Public Sub SprocketAndSplineToothEntitiesAreDrawnInTheOpenSketch()
         ' Create > Sprocket tooth entities and External/Internal tooth entities, behind the licence
