@@ -11,6 +11,7 @@ Public Class MenuTests
 
     Private ReadOnly f As Form1
     Private ReadOnly strDir As String
+    Private ReadOnly m_objOptions As Options
 
     Public Sub New()
         DefaultSpurPair()
@@ -20,11 +21,14 @@ Public Class MenuTests
         Default1.objActivePosition = DefaultGTX.objAPSpurGear1
         ' The start's precision (another test may leave Low, which makes the exports ask first).
         objOptions.Involute_Precision = Options.InvolutePrecision.High
+        ' The options that the screens are bound to; a test that reads the options file anew puts them back.
+        m_objOptions = objOptions
         strDir = Path.Combine(Path.GetTempPath(), "MenuTests-" & Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(strDir)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        objOptions = m_objOptions
         Directory.Delete(strDir, True)
     End Sub
 
