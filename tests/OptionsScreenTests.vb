@@ -18,8 +18,6 @@ Public Class OptionsScreenTests
     Public Sub New()
         f = StartedForm1()
         Directory.CreateDirectory(m_strDir)
-        ' Mono's file dialog opens on the Desktop folder and refuses to work without it.
-        Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Desktop))
         m_objStyle = objOptions.Style
         f.mnuToolsGeneralOptions.PerformClick()
     End Sub

@@ -21,6 +21,8 @@ Friend Module TestProgram
                 File.Copy(strFile, Path.Combine(strLanguages, Path.GetFileName(strFile)))
             Next
         End If
+        ' Mono's file dialog opens on the Desktop folder and stops on a message box without it.
+        Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Desktop))
         If Not f.Visible Then f.Show()
         ' A refused licence check turns the CAD functions off (EnableGearTrax(False)); at start they are on.
         blnCAD_Functions_Disabled = False
