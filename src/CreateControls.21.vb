@@ -26,6 +26,7 @@ Partial Module CreateControls
         mySPL.Width = 240
         mySPL.Height = 200
         mySPL.intHighLimit = 30
+        mySPL.ImageIndex = objPlanetarySetup.intFigure
 
         ' The next row starts below the 200-high picture, plus one row spacing and 10 more.
         columnY += mySPL.Height

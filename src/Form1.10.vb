@@ -34,6 +34,7 @@ Partial Public Class Form1
                 End If
             End If
         End With
+        objPlanetarySetup.intFigure = myPI.ImageIndex
 
 #Enable Warning IDE0054 ' Use compound assignment
 

@@ -39,8 +39,8 @@ Imports System.ComponentModel
     Private m_dblHubProjection(2) As Double
     Private m_dblHubChamfer(2) As Double
     Private m_Keyway As BoreKeyway = BoreKeyway.None
-    Private m_dblKeyWidth As Double
-    Private m_dblKeyDepth As Double
+    Protected m_dblKeyWidth As Double
+    Protected m_dblKeyDepth As Double
     Private m_BushingSide As BushingSide = BushingSide.Side_1
     Private m_BushingStyle As Bushing.MountingStyle = Bushing.MountingStyle.None
 

@@ -225,7 +225,7 @@ Partial Public Class Spur
             Next
         End If
         dblBore(Me) *= f
-        dblBoreChamfer *= f
+        dblBoreChamfer *= f : m_dblKeyWidth *= f : m_dblKeyDepth *= f
         For i As Short = 1 To 2
             dblHubDiameterSide(i) *= f
             dblHubProjectionSide(i) *= f

@@ -244,7 +244,7 @@ Public Class SpurSizing
         m_dblRootRadius = S.dblMinorDiameter / S.Inch / 2
 
         ' Lewis form factor (per diametral pitch) and Dolan-Broghamer stress correction.
-        m_dblY = sFn ^ 2 * Cos(aFen) / (6 * hFe * Cos(an)) / mn
+        m_dblY = sFn ^ 2 * Cos(an) / (6 * hFe * Cos(aFen)) / mn
         Dim dblHc As Double = 0.34 - 0.458366 * an, dblLc As Double = 0.316 - 0.458366 * an, dblMc As Double = 0.29 + 0.458366 * an
         m_dblKf = dblHc + (sFn / m_dbloF) ^ dblLc * (sFn / hFe) ^ dblMc
 

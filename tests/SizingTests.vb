@@ -100,4 +100,14 @@ Public Class SizingTests
         Assert.Equal({"1.000", "1.000"}, {Box("CV", True), Box("CV", False)})
     End Sub
 
+    <Fact>
+    Public Sub TipLoadedJTakesTheNormalOverLoadAngleCosine()
+        ' 21/47 teeth, 10 diametral pitch, load at the tip: AGMA 908 Y = sF² cos φn / (6 hF cos φL) P
+        ' (the cosines the other way round give 0.2163 / 0.2581, about 14 % low).
+        objSpurGear1.Number_of_teeth = "21" : objSpurGear2.Number_of_teeth = "47"
+        ShowTab(2)
+        ClickOn(btnSpurSizingRefresh)
+        Assert.Equal({"0.2504", "0.2764"}, {Box("J_GeometryFactorBending", True), Box("J_GeometryFactorBending", False)})
+    End Sub
+
 End Class

@@ -151,6 +151,49 @@ Public Class SpurTests
         Assert.Equal(0.5, objSpurGear1.dblBore, 9)
     End Sub
 
+    <Fact>
+    Public Sub UnitsSwitchConvertsTheNonStandardKeyway()
+        Dim f = StartedForm1()
+        ClickOn(f, btnHubSpur)
+        Dim cboKeyway = Bound(Of ComboBoxKC)(colExpandedCollection, "Keyway", objSpurGear1)
+        Pick(f, cboKeyway, HubBore.BoreKeyway.Non_Standard.ToString)
+        TypeInto(f, txtSpurKeyseatWidthp, "0.0938")
+        TypeInto(f, txtSpurKeyseatDepthp, "0.1875")
+        Dim cboUnits = Bound(Of ComboBoxKC)(f.colActive, "Units")
+        ' 0.0938 x 0.1875 in = 2.38252 x 4.7625 mm, and back.
+        Pick(f, cboUnits, "Metric")
+        Assert.Equal({"2.3825 mm", "4.7625 mm"}, {txtSpurKeyseatWidthp.Text, txtSpurKeyseatDepthp.Text})
+        Pick(f, cboUnits, "Inches")
+        Assert.Equal({"0.0938 in", "0.1875 in"}, {txtSpurKeyseatWidthp.Text, txtSpurKeyseatDepthp.Text})
+        Pick(f, cboKeyway, HubBore.BoreKeyway.None.ToString)
+        ClickOn(f, btnHubSpur)
+    End Sub
+
+    ''' <summary>The planet panel's figure arrows pick the figure whose ratio and Auto Adjust rule the panel uses.</summary>
+    <Fact>
+    Public Sub PlanetFigureArrowsSetTheFigure()
+        Dim f = StartedForm1()
+        ClickOn(f, btnPlanetSpur)
+        Dim pic = colExpandedCollection.OfType(Of PictureIndexerKC).Single
+        Dim txtRatio = Bound(Of TextBoxKC)(colExpandedCollection, "Ratio")
+        TypeInto(f, nudSun, "26")
+        Assert.Equal(5S, pic.ImageIndex)
+        ' Four steps right: 6, 7, 8, 9. Figure 9: 1 + Sun/Ring = 1 + 26/74 = 1.351.
+        For i = 1 To 4
+            ClickAt(f, pic.Left + pic.Width - 5, pic.Top + pic.Height \ 2)
+        Next
+        Assert.Equal("1:1.351", txtRatio.Text)
+        ' Its Auto Adjust Ring = Sun + 2 Planet 1 = 30 + 62 = 92: 1 + 30/92 = 1.326.
+        TypeInto(f, nudSun, "30")
+        Assert.Equal(92, objPlanetarySetup.sngRing)
+        Assert.Equal("1:1.326", txtRatio.Text)
+        For i = 1 To 4
+            ClickAt(f, pic.Left + 5, pic.Top + pic.Height \ 2)
+        Next
+        TypeInto(f, nudSun, "26")
+        ClickOn(f, btnPlanetSpur)
+    End Sub
+
     ''' <summary>
     ''' Rack and Pinion picked on the spur screen: the graphics window draws the rack with its teeth.
     ''' A line across the teeth, along the rack, meets two flanks a tooth.
