@@ -455,6 +455,8 @@ Partial Module DefaultGTX
 		End If
 		Dim o2 As AnnotationBevel
 		o2 = frmGearTrax.GetDefaultAnnotation(objBevel01.Annotation)
+		' Without a saved default the pair still shares one: the grid shows Bevel02's, Insert writes Bevel01's.
+		If o2 Is Nothing Then o2 = objBevel01.Annotation
 		If Not o2 Is Nothing Then
 			objBevel01.Annotation = o2
 			objBevel02.Annotation = o2

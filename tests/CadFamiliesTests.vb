@@ -204,6 +204,30 @@ Public Class CadFamiliesTests
     End Sub
 
     <Fact>
+    Public Sub BevelAnnotationTableLeavesOutTheItemsUntickedInTheGrid()
+        Pick(cboGearTraxTabs, "Bevel_Gears")
+        Dim objPart = StartNewPart(GetCAD(), "in")
+        Dim btnPanel = Find(Of SideButtonKC)(f.colActive, "BevelCAD")
+        ClickOn(btnPanel)
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, myBevelTabCAD.Left - 32 + myBevelTabCAD.Width * 3 \ 4, myBevelTabCAD.Top + 5, 0)
+        Raise(f.PIX, "OnMouseDown", e)
+        Raise(f.PIX, "OnMouseUp", e)
+        Dim prop = System.ComponentModel.TypeDescriptor.GetProperties(f.grdData.SelectedObject)("Pitch_Diameter")
+        Try
+            ' Pitch Diameter unticked in the annotation grid, then Insert as Table.
+            prop.SetValue(f.grdData.SelectedObject, False)
+            ClickOn(Find(Of ButtonTxtKC)(colExpandedCollection, "btnBevelInsertasTable"))
+        Finally
+            prop.SetValue(f.grdData.SelectedObject, True)
+            ClickOn(btnPanel)
+        End Try
+        SaveCadPart(objPart, m_strDir & "Annotated")
+        Dim lstLines = File.ReadAllLines(m_strDir & "Annotated" & strPartExtension)
+        Assert.Contains(lstLines, Function(l) l.StartsWith("    | Pitch Angle | "))
+        Assert.DoesNotContain(lstLines, Function(l) l.StartsWith("    | Pitch Diameter | "))
+    End Sub
+
+    <Fact>
     Public Sub SprocketAndSplineToothEntitiesAreDrawnInTheOpenSketch()
         ' Create > Sprocket tooth entities and External/Internal tooth entities, behind the licence
         ' check: each draws its own tooth sketch into the sketch open in the part.

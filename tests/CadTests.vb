@@ -114,6 +114,56 @@ Public Class CadTests
     End Sub
 
     <Fact>
+    Public Sub EditModelUpdateAllWritesTheRevisedColumnIntoThePart()
+        ' A pinion made by the program: 23 teeth, normal diametral pitch 8, helix 12°; and a bevel.
+        objSpurGear1.Number_of_teeth = 23 : objSpurGear1.Helix_Angle = "12" : objSpurGear1.Pitch_Diametral_Normal = "8"
+        Assert.True(CreatePartInCad(objBevel01, objAPBevel01, m_strDir & "Bevel01" & strPartExtension, 0))
+        Dim objBevelPart = GetCAD().IActiveDoc2
+        Assert.True(CreatePartInCad(objSpurGear1, objAPSpurGear1, m_strDir & "SpurGear1" & strPartExtension, 0))
+        Dim objSpurPart = GetCAD().IActiveDoc2
+        Dim frm = GearTrax.My.MyProject.Forms.frmCadEditModelsGTX
+        Dim arrLinked() As String = Nothing
+        Answering(Sub() frm.ShowDialog(), CType(
+            Sub(w As Form)
+                ' Link fills the Revised column too; 39 teeth, DP 10 and 5° are typed there.
+                arrLinked = {frm.nudSpurNumberofTeethRevised.Text, frm.txtSpurDPnRevised.Text, frm.txtSpurHelicalAngleRevised.Text}
+                frm.nudSpurNumberofTeethRevised.Text = "39" : frm.txtSpurDPnRevised.Text = "10" : frm.txtSpurHelicalAngleRevised.Text = "5"
+                frm.btnUpdateAll.PerformClick()
+                ' The bevel tab, linked to the bevel part: 30 teeth on 45, diametral pitch 6.
+                GetCAD().ActivateDoc2(objBevelPart.GetTitle(), True, 0)
+                frm.btnSpurLink.PerformClick()
+                frm.tabEdit.SelectedIndex = 1
+                frm.nudBevelTeethMeRevised.Text = "30" : frm.nudBevelTeethMateRevised.Text = "45" : frm.txtBevelDiametralPitchRevised.Text = "6"
+                frm.btnUpdateAll.PerformClick()
+                frm.btnClose.PerformClick()
+            End Sub, Action(Of Form)))
+        DefaultSpurPair()
+        Assert.Equal({"23", "8.0000", "12.0000°"}, arrLinked)
+        Assert.Equal({"39", "10", "5"}, {objSpurPart.CustomInfo("Pinion Number of Teeth"), objSpurPart.CustomInfo("Normal Diametral Pitch"), objSpurPart.CustomInfo("Helical Angle - Ref")})
+        Dim objProps = objBevelPart.ConfigurationManager.ActiveConfiguration.CustomPropertyManager
+        Assert.Equal({"30", "45", "6.0000"}, {objProps.Get("Number of Teeth"), objProps.Get("mgNumber of Teeth"), objProps.Get("Diametral Pitch")})
+    End Sub
+
+    <Fact>
+    Public Sub EditModelLinkOnAPartWithoutGearDataSaysSoAndKeepsTheLink()
+        Assert.True(CreatePartInCad(objSpurGear1, objAPSpurGear1, m_strDir & "SpurGear1" & strPartExtension, 0))
+        Dim objGearPart = GetCAD().IActiveDoc2
+        Dim objPlain As Object = Nothing, shown As List(Of String) = Nothing
+        Dim frm = GearTrax.My.MyProject.Forms.frmCadEditModelsGTX
+        Answering(Sub() frm.ShowDialog(), CType(
+            Sub(w As Form)
+                objPlain = StartNewPart(GetCAD(), "in")
+                shown = Answering(Sub() frm.btnSpurLink.PerformClick())
+                frm.btnUpdateAll.PerformClick()
+                frm.btnClose.PerformClick()
+            End Sub, Action(Of Form)))
+        Assert.Equal({"The active CAD part carries no gear data to revise."}, shown)
+        Assert.Equal(CStr(objGearPart.GetTitle()), frm.txtSpurActivePart.Text)
+        ' Update All wrote the linked 18-tooth pinion into its own part, nothing into the plain one.
+        Assert.Equal({"18", ""}, {objGearPart.CustomInfo("Pinion Number of Teeth"), objPlain.CustomInfo("Pinion Number of Teeth")})
+    End Sub
+
+    <Fact>
     Public Sub OpenLegacyByCadPartPutsTheLinkedPairOnTheScreen()
         Dim f = StartedForm1()
         Dim objOld As Spur = objSpurGear1
