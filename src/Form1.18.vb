@@ -209,11 +209,11 @@ Partial Public Class Form1
             With myObject
                 Dim myString As String
                 Dim strName As String
-                strName = CType(objActiveComponent.strName, String)
+                strName = CType(.strName, String)
                 If .strPath = "File Not Saved" Then
                     myString = My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\" & strName & ".txt"
                 Else
-                    myString = objActiveComponent.strpath & "\" & strName & ".txt"
+                    myString = .strPath & "\" & strName & ".txt"
 
                 End If
 

@@ -5,8 +5,8 @@ Partial Public Class Form1
     ''' <summary>
     ''' Tools > Create a data sheet: every value the property grid shows for the component at myAP,
     ''' beside its mate's (the component of the parent position) where it has one, written as an
-    ''' Excel sheet, a padded text table or CSV. Text and CSV go beside the saved assembly (beside
-    ''' the program while it is not saved) and open in Notepad.
+    ''' Excel sheet, a padded text table or CSV. Text and CSV go beside the saved assembly (in My
+    ''' Documents while it is not saved) and open in Notepad.
     ''' </summary>
     Public Sub CreateDataFile(ByVal myFileType As DataFileType, ByVal myAP As AssyPosition)
         Dim colComps As New List(Of Object)
@@ -34,7 +34,7 @@ Partial Public Class Form1
                 For Each objC In colComps
                     Dim strValue As String = ""
                     Try
-                        Dim objValue As Object = TypeDescriptor.GetProperties(objC)(pd.Name).GetValue(objC)
+                        Dim objValue As Object = TypeDescriptor.GetProperties(objC, New Attribute() {BrowsableAttribute.Yes})(pd.Name).GetValue(objC)
                         If objValue IsNot Nothing Then strValue = Replace(objValue.ToString, "_", " ")
                     Catch ex As Exception
                     End Try
@@ -68,7 +68,7 @@ Partial Public Class Form1
             Dim strName As String = objAssemblyGearTeq.strSimpleAssyName
             If strName = "" Then strName = CStr(CallByName(myAP.objComponent, "strName", CallType.Get))
             Dim strFile As String = objAssemblyGearTeq.strAssyPath
-            If strFile = "" Then strFile = Application.StartupPath & "\"
+            If strFile = "" Then strFile = My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\"
             strFile &= strName & If(myFileType = DataFileType.CSV, ".csv", ".txt")
 
             Dim sb As New Text.StringBuilder

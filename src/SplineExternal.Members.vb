@@ -10,7 +10,6 @@ Partial Public Class SplineExternal
     Private m_Annotation As New AnnotationSplineExternal
     Private m_ToleranceClass As enumTolerance_Class = enumTolerance_Class.Class_5
     Private m_ToleranceClassJIS As enumTolerance_ClassJIS = enumTolerance_ClassJIS.Class_5
-    Private m_FitClass As enmSplineFitClass = enmSplineFitClass.H_h
     Private m_FitClassJIS As enmSplineFitClassJIS = enmSplineFitClassJIS.H_h
     Private m_Deviation As enmTolerance_Position = enmTolerance_Position.h
     Private m_Manufacturing As ManufacturingMethod = ManufacturingMethod.Hobbing
@@ -67,11 +66,10 @@ Partial Public Class SplineExternal
     <Category("c Tolerances"), PropertyOrder(3), Description("Fit class: h has no tooth thickness allowance, f, e and d take more off.")>
     Public Property Spline_Fit_Class() As enmSplineFitClass
         Get
-            Return m_FitClass
+            Return intClassFitANSI
         End Get
         Set(ByVal value As enmSplineFitClass)
-            m_FitClass = value
-            intClassFitANSI = If(value = enmSplineFitClass.n_a, 7, CInt(value))
+            intClassFitANSI = value
         End Set
     End Property
 

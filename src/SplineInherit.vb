@@ -59,7 +59,7 @@ Imports GearTrax.OrderedPropertyGrid
     Private m_dblDiameterNominalSAE As Double = 1
     Private m_intFit As enumFit = enumFit.Sloppy
     Private m_intClassANSI As Int32 = 5
-    Private m_intClassFitANSI As Int32 = 7
+    Private m_intClassFitANSI As SplineExternal.enmSplineFitClass = SplineExternal.enmSplineFitClass.H_h
     Private m_intClassToleranceJIS As Int32 = 5
     Private m_dblFilletRadius As Double
     Private m_strToleranceGrade As String = "9H"
@@ -182,12 +182,12 @@ Imports GearTrax.OrderedPropertyGrid
         End Set
     End Property
 
-    ''' <summary>Fit class as its enmSplineFitClass value: 7 = h (no allowance), 6 = f, 5 = e, 4 = d.</summary>
-    <Browsable(False)> Public Property intClassFitANSI() As Int32
+    ''' <summary>Fit class, 7 = h (no allowance), 6 = f, 5 = e, 4 = d; the external spline's Spline_Fit_Class.</summary>
+    <Browsable(False)> Public Property intClassFitANSI() As SplineExternal.enmSplineFitClass
         Get
             Return m_intClassFitANSI
         End Get
-        Set(ByVal value As Int32)
+        Set(ByVal value As SplineExternal.enmSplineFitClass)
             m_intClassFitANSI = value
             Recalculate = True
         End Set
@@ -376,7 +376,7 @@ Imports GearTrax.OrderedPropertyGrid
         Return 0.004 * d + 2.1
     End Function
 
-    ''' <summary>IT grade tolerance in mm for a size in mm (IT7 = 16 i, IT8 = 25 i, IT9 = 40 i, IT10 = 64 i, IT11 = 100 i, IT12 = 160 i).</summary>
+    ''' <summary>IT grade tolerance in mm for a size in mm after ISO 286 (IT7 = 16 i, IT8 = 25 i, IT9 = 40 i, IT10 = 64 i, IT11 = 100 i, IT12 = 160 i).</summary>
     Protected Shared Function ITTolerance(ByVal d As Double, ByVal intGrade As Int32) As Double
         Dim dblK As Double
         Select Case intGrade
@@ -388,6 +388,10 @@ Imports GearTrax.OrderedPropertyGrid
             Case 12 : dblK = 160
             Case Else : dblK = 250
         End Select
+        ' ISO 286 takes i at the geometric mean of the size step that holds d (up to 3 mm: 1 and 3).
+        Dim arSteps() As Double = {0, 3, 6, 10, 18, 30, 50, 80, 120, 180, 250, 315, 400, 500, 630, 800, 1000, 1250, 1600, 2000, 2500, 3150}
+        Dim n As Int32 = Array.FindIndex(arSteps, Function(x) x >= d)
+        If n > 0 Then d = Math.Sqrt(Math.Max(arSteps(n - 1), 1) * arSteps(n))
         Return dblK * ToleranceUnit(d) * 0.001
     End Function
 

@@ -9,12 +9,13 @@ Partial Public Class Spur
 
     ''' <summary>
     ''' Points of one tooth space profile as flat x, y pairs, from Formulas.CreateToothArray;
-    ''' blnMinTT takes the minimum tooth thickness.
+    ''' blnMinTT takes the minimum tooth thickness; blnForExport ends the outline at the outside
+    ''' diameter, where the CAD cut's runs on past it.
     ''' </summary>
-    <Browsable(False)> Public ReadOnly Property myDB(Optional ByVal blnPrecise As Boolean = False, Optional ByVal blnMinTT As Boolean = False) As Double()
+    <Browsable(False)> Public ReadOnly Property myDB(Optional ByVal blnPrecise As Boolean = False, Optional ByVal blnMinTT As Boolean = False, Optional ByVal blnForExport As Boolean = False) As Double()
         Get
             Dim db() As Double = Nothing
-            Formulas.CreateToothArray(Me, db, blnPrecise, 0.0!, 0, blnMinTT, False, False)
+            Formulas.CreateToothArray(Me, db, blnPrecise, 0.0!, 0, blnMinTT, False, blnForExport)
             Return db
         End Get
     End Property

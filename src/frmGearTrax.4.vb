@@ -111,7 +111,7 @@ Partial Public Class frmGearTrax
       If TypeOf (myType) Is Spur Then
          Dim mySpur As Spur = myType
          ReDim myDB(mySpur.myDB.Length - 1)
-         myDB = mySpur.myDB
+         myDB = mySpur.myDB(False, False, True)
          ' The assignment makes myDB refer to the object's own array, so writing to myDB here
          ' would change the stored profile.
          ReDim arrOutputFile(((mySpur.myDB.Length / 2)), 2)

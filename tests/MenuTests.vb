@@ -140,6 +140,26 @@ Public Class MenuTests
     End Sub
 
     <Fact>
+    Public Sub UnsavedSpurDataSheetAndPinionXYZGoToMyDocuments()
+        Dim strDocs = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
+        Default1.objAssemblyGearTeq.strFullAssyName = ""
+        Dim strFile = Path.Combine(strDocs, DefaultGTX.objSpurGear2.strName & ".txt")
+        File.Delete(strFile)
+        f.mnuCreateTextFile.PerformClick()
+        Assert.StartsWith("DATA SHEET", File.ReadAllText(strFile))
+        File.Delete(strFile)
+        ' The crowned pinion's XYZ file, the gear active (as after a family switch): named after the pinion.
+        Default1.objActiveComponent = DefaultGTX.objSpurGear2
+        DefaultGTX.objSpurGear1.dblCrowningDrop = 0.001
+        strFile = Path.Combine(strDocs, DefaultGTX.objSpurGear1.strName & ".txt")
+        File.Delete(strFile)
+        Answering(Sub() f.mnuToolsCreateXYZSurfaceFileText.PerformClick(), DialogResult.Yes)
+        DefaultGTX.objSpurGear1.dblCrowningDrop = 0
+        Assert.StartsWith("Sketch 1", File.ReadAllText(strFile))
+        File.Delete(strFile)
+    End Sub
+
+    <Fact>
     Public Sub SpurDxfHoldsTheToothOutline()
         ' PRO > Create DXF file, begun behind the menu's check.
         Dim strFile = Path.Combine(strDir, "Pinion.dxf")
@@ -153,6 +173,8 @@ Public Class MenuTests
             Select(Function(q) q.Phi - Math.Tan(Math.Acos(rb / q.R)) + Math.Acos(rb / q.R)).ToList
         Assert.True(c.Count > 20)
         Assert.InRange(c.Max - c.Min, 0, 0.002)
+        ' Root to outside diameter: the outermost points lie on it.
+        Assert.Equal(DefaultGTX.objSpurGear1.dblMajorDiameter / 2, pts.Max(Function(p) Math.Sqrt(p(0) ^ 2 + p(1) ^ 2)), 4)
     End Sub
 
     <Fact>

@@ -129,11 +129,13 @@ Public Class SplineScreenTests
 
     <Fact>
     Public Sub MajorDiameterFitIsH7h7()
+        TypeInto(Bound(Of TextBoxKC)("Modular"), "3")
+        TypeInto(Bound(Of NumericUpDownBoxKC)("Number_of_teeth"), "16")
         Pick(Bound(Of ComboBoxKC)("Root_and_Fit"), "Flat_Root_Major_Diameter_Fit")
         ClickOn(Bound(Of SideButtonKC)("SplineEXTDiameterMajor"))
-        ' IT7 at 42 mm: 16 i = 16 (0.45 x 42^(1/3) + 0.001 x 42) = 26 um.
-        Assert.Equal("42.026 mm", Bound(Of TextBoxKC)("Diameter_Major_Maximum", objSplineINT).Text)
-        Assert.Equal("41.974 mm", Bound(Of TextBoxKC)("Diameter_Major_Minimum", objSplineEXT).Text)
+        ' IT7 at Do = 51 mm, i at the mean of its 50-80 mm step: 16 (0.45 x 63.25^(1/3) + 0.001 x 63.25) = 29.7 um.
+        Assert.Equal("51.030 mm", Bound(Of TextBoxKC)("Diameter_Major_Maximum", objSplineINT).Text)
+        Assert.Equal("50.970 mm", Bound(Of TextBoxKC)("Diameter_Major_Minimum", objSplineEXT).Text)
     End Sub
 
     <Fact>
@@ -157,15 +159,31 @@ Public Class SplineScreenTests
         Assert.False(objSplineINT.Annotation.Base_Diameter)
     End Sub
 
-    <Fact>
-    Public Sub DataSheetListsTheInternalSplinesOwnRows()
+    ''' <summary>Tools > Create a data sheet (text) of the saved pair: its lines.</summary>
+    Private Function DataSheet() As String()
         Dim strDir = IO.Path.Combine(IO.Path.GetTempPath(), "sheet_" & Guid.NewGuid.ToString("N"))
         IO.Directory.CreateDirectory(strDir)
         objAssemblyGearTeq.strFullAssyName = IO.Path.Combine(strDir, "Splines.gtx")
         f.mnuCreateTextFile.PerformClick()
-        Dim arLines = IO.File.ReadAllLines(IO.Path.Combine(strDir, "Splines.txt"))
+        DataSheet = IO.File.ReadAllLines(IO.Path.Combine(strDir, "Splines.txt"))
         IO.Directory.Delete(strDir, True)
+    End Function
+
+    <Fact>
+    Public Sub DataSheetListsTheInternalSplinesOwnRows()
+        Dim arLines = DataSheet()
         Assert.Matches("\|Space Width Basic\s*\|\s*\|3\.142 mm\s*\|$", arLines.Single(Function(s) s.Contains("|Space Width Basic ")))
         Assert.Contains(arLines, Function(s) s.Contains("|Measurement Between Pins Act Max "))
+    End Sub
+
+    <Fact>
+    Public Sub FitClassPickShowsInComboDesignationAndDataSheet()
+        Pick(cboFitClassEXT, "H_d")
+        Assert.Equal("H_d", cboFitClassEXT.Text)
+        Assert.EndsWith("FIT 5d", objSplineEXT.Designation)
+        ' Columns: external, internal. The external's sector ring is no sector plug row of its own.
+        Dim arLines = DataSheet()
+        Assert.Matches("\|H d\s*\|H h\s*\|$", arLines.Single(Function(s) s.Contains("|Spline Fit Class  ")))
+        Assert.Matches("\|\s*\|\d+\.\d+ mm\s*\|$", arLines.Single(Function(s) s.Contains("|Measurement Over Pins NotGo Sector Plug ")))
     End Sub
 End Class
