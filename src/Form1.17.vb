@@ -395,6 +395,8 @@ Partial Public Class Form1
         UpdateTABs()
 
         objOptions.Tether_Graphics_Form = objOptions.Tether_Graphics_Form
+        ' Untethered, the graphics window starts where the untether button leaves it, below this one.
+        frmGearTrax.Top = Me.Top + Me.Height + 20
         Tether(objOptions.Tether_Graphics_Form)
         chkTetherGraphicsForm.Checked = objOptions.Tether_Graphics_Form
         mnuPROShowMinimumToothThicknessChecked = objOptions.blnShowMinimumToothThickness

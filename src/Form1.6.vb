@@ -165,6 +165,8 @@ Partial Public Class Form1
 		ElseIf e.KeyChar = Chr(27) Then
 			Text1.Visible = False
 			Text1.Enabled = False
+			Text1.Text = myTextAtStart
+			PIX.Focus()
 		End If
 	End Sub
 	Private Sub Text1_LostFocus(sender As Object, e As EventArgs) Handles Text1.LostFocus

@@ -181,10 +181,10 @@ Partial Public Class frmGearTrax
     ''' <summary>
     ''' Sets zoom and origin of the current tab so that everything drawn fills nine tenths of the
     ''' drawing below the toolbar. A first guess counts each part as a circle of its outside (or
-    ''' pitch) diameter about its position (positions are in the part's units, turned into inches
-    ''' by its Inch) and shows it at a third of that, leaving room for what reaches past the
-    ''' circles; then the drawing is painted off screen, and the box of pixels that the parts
-    ''' change is what is fitted.
+    ''' pitch) diameter, a rack's length, about its position (positions are in the part's units,
+    ''' turned into inches by its Inch) and shows it at a third of that, leaving room for what
+    ''' reaches past the circles; then the drawing is painted off screen, and the box of pixels
+    ''' that the parts change is what is fitted.
     ''' </summary>
     Public Sub subZoomToFit()
         Dim Indx As Short = ViewIndex()
@@ -253,9 +253,10 @@ Partial Public Class frmGearTrax
 
     ''' <summary>
     ''' Half the largest diameter a part shows: outside diameter where it has one, else pitch
-    ''' diameter, else one unit.
+    ''' diameter, else one unit; for a rack, half its length.
     ''' </summary>
     Private Function PartRadius(ByVal objC As Object) As Double
+        If TypeOf objC Is Spur AndAlso objC.External_Internal_Rack = Spur.ExternalInternalRack.Rack Then Return objC.intNumberOfTeeth * objC.dblCirclePitch / 2
         For Each strProp As String In {"OD", "dblBlankOD", "dblPulleyOD", "dblOutsideDiameter", "dblMajorDiameter", "dblPitchDiameter"}
             Dim prop As Reflection.PropertyInfo = objC.GetType.GetProperty(strProp, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
             If prop IsNot Nothing AndAlso prop.GetIndexParameters.Length = 0 Then

@@ -209,4 +209,39 @@ Public Class ControlsTests
             f.List1.SelectedIndex = f.List1.Items.Cast(Of Object).ToList.FindIndex(Function(o) o.ToString = "Spur_Helical")
         End Try
     End Sub
+
+    <Fact>
+    Public Sub EscapedEditIsWrittenNowhere()
+        Dim f = StartedForm1()
+        ' Escape in the pitch box, then a click that opens the pinion's tooth count (closed with Return).
+        Dim nud = Bound(Of NumericUpDownBoxKC)(f, "Number_of_teeth", objSpurGear1)
+        ClickOn(f, Bound(Of TextBoxKC)(f, "Pitch_Diametral"))
+        f.Text1.Text = "7"
+        Raise(f.Text1, "OnKeyPress", New KeyPressEventArgs(ChrW(27)))
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, nud.Left + 3, nud.Top + nud.Height \ 2, 0)
+        Raise(f.PIX, "OnMouseDown", e)
+        Raise(f.PIX, "OnMouseUp", e)
+        Raise(f.Text1, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+        Assert.Equal("18", objSpurGear1.Number_of_teeth)
+        Assert.Equal(10.0, objSpurGear1.dblDiametralPitch, 9)
+        ' Escape in General options' Max Number of Teeth, then Save Language.
+        f.mnuToolsGeneralOptions.PerformClick()
+        Dim txt = Bound(Of TextBoxKC)(f, "Max_Number_of_Teeth")
+        Dim btn = f.colActive.OfType(Of ButtonTxtKC).First(Function(c) c.PropertyName = "Save_Language")
+        Dim strTeeth = objOptions.Max_Number_of_Teeth, strSave = btn.Text1
+        ClickOn(f, txt)
+        f.Text1.Text = "777"
+        Raise(f.Text1, "OnKeyPress", New KeyPressEventArgs(ChrW(27)))
+        Try
+            Answering(Sub() ClickOn(f, btn))
+            Assert.Equal(strTeeth, objOptions.Max_Number_of_Teeth)
+            Assert.Equal(strSave, btn.Text1)
+            Assert.Equal(strSave, objOptions.Language.Save_Language)
+        Finally
+            objOptions.Language.Save_Language = strSave
+            btn.Text1 = strSave
+            ClickOn(f, cboGearTraxTabs)
+            f.List1.SelectedIndex = f.List1.Items.Cast(Of Object).ToList.FindIndex(Function(o) o.ToString = "Spur_Helical")
+        End Try
+    End Sub
 End Class

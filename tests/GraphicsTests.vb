@@ -127,6 +127,32 @@ Public Class GraphicsTests
         Next
     End Sub
 
+    ''' <summary>
+    ''' Rack and Pinion picked in the spur screen's mode box: Zoom to fit shows the 28-tooth rack,
+    ''' far longer than a gear, whole with its pinion.
+    ''' </summary>
+    <Fact>
+    Public Sub ZoomToFitShowsTheWholeRack()
+        Dim f = StartedForm1()
+        Dim pick = Sub(strMode As String)
+                       Dim e As New MouseEventArgs(MouseButtons.Left, 1, cboSpurGearMode.Left + cboSpurGearMode.Width \ 2, cboSpurGearMode.Top + cboSpurGearMode.Height \ 2, 0)
+                       GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.PIX, {e})
+                       GetType(Control).GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.PIX, {e})
+                       f.List1.SelectedIndex = f.List1.Items.Cast(Of Object).ToList.FindIndex(Function(o) o.ToString = strMode)
+                   End Sub
+        pick("Rack_and_Pinion")
+        Try
+            Tool(ToolBarButtonsKC.Front)
+            Tool(ToolBarButtonsKC.Zoom_to_Fit)
+            ' Fitted to at most 0.9 of the drawing below the toolbar: a rack cut off at its edge fills more.
+            Dim r = DrawnBox()
+            Assert.True(Whole(r), r.ToString)
+            Assert.InRange(Math.Max(r.Width / gfx.picScreen.Width, r.Height / (gfx.picScreen.Height - myToolBars.Top - myToolBars.Height)), 0.5, 0.91)
+        Finally
+            pick("External_Set")
+        End Try
+    End Sub
+
     <Fact>
     Public Sub PanDragMovesTheDrawing()
         Tool(ToolBarButtonsKC.Front)
