@@ -35,6 +35,8 @@ Partial Public Class Form1
             End If
         End With
         objPlanetarySetup.intFigure = myPI.ImageIndex
+        ' The Auto Adjust gear is solved by the new figure's rule, as a tooth count change does.
+        objPlanetarySetup.Sun_ValueChanged()
 
 #Enable Warning IDE0054 ' Use compound assignment
 

@@ -32,9 +32,11 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' Starts a resize when the left button goes down on the right or bottom edge, or a move of
-    ''' the form when it goes down on the title band away from any control.
+    ''' the form when it goes down on the title band away from any control. An edit left open in
+    ''' Text1 is first ended into its own box, before the click picks another.
     ''' </summary>
     Private Sub PIX_MouseDown(sender As Object, e As MouseEventArgs) Handles PIX.MouseDown
+        If Text1.Visible Then PIX.Focus()
         MouseIsDown = True
         sngMouseDownX = e.X
         sngMouseDownY = e.Y

@@ -44,7 +44,8 @@ Partial Public Module Formulas
         Dim dOuter As Double = NumberOf(objGear, "dblMajorDiameter", D + 2 * D / N)
         Dim dInner As Double = NumberOf(objGear, "dblMinorDiameter", D - 2.5 * D / N)
         Dim rf As Double = NumberOf(objGear, "dblFilletRadius", 0)
-        Dim intPoints As Integer = IIf(blnPrecise Or blnForDXF, 40, 15)
+        ' The Involute Precision option scales the involute's points: High as given, Low a third, each step a third more.
+        Dim intPoints As Integer = IIf(blnPrecise Or blnForDXF, 40, 15) * (objOptions.Involute_Precision + 1) \ 3
         dblDB = InvoluteSpace(N, phi, D, s, Max(dOuter, dInner) / 2, Min(dOuter, dInner) / 2, rf, blnInternal, dblToothDrop, intPoints, Not blnForDisplay)
         If sngRotation <> 0 Then
             For i As Integer = 0 To dblDB.Length - 2 Step 2

@@ -244,4 +244,17 @@ Public Class ControlsTests
             f.List1.SelectedIndex = f.List1.Items.Cast(Of Object).ToList.FindIndex(Function(o) o.ToString = "Spur_Helical")
         End Try
     End Sub
+
+    <Fact>
+    Public Sub EditLeftOpenGoesIntoItsOwnBox()
+        Dim f = StartedForm1()
+        ' 25 typed into the pinion's tooth count and left open; then a click on the gear's up arrow.
+        ClickOn(f, Bound(Of NumericUpDownBoxKC)(f, "Number_of_teeth", objSpurGear1))
+        f.Text1.Text = "25"
+        Dim nud = Bound(Of NumericUpDownBoxKC)(f, "Number_of_teeth", objSpurGear2)
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, nud.Left + nud.Width - 3, nud.Top + 3, 0)
+        Raise(f.PIX, "OnMouseDown", e)
+        Raise(f.PIX, "OnMouseUp", e)
+        Assert.Equal({25, 29}, {objSpurGear1.intNumberOfTeeth, objSpurGear2.intNumberOfTeeth})
+    End Sub
 End Class

@@ -178,6 +178,26 @@ Public Class MenuTests
     End Sub
 
     <Fact>
+    Public Sub SpurXYFileHasFewerInvolutePointsAtLowPrecision()
+        ' PRO > Create XY text file, begun behind the menu's check: Yes picks the pinion and goes on past the Low warning.
+        Dim strFile = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), DefaultGTX.objSpurGear1.strName & ".txt")
+        Dim rb = DefaultGTX.objSpurGear1.dblBaseDiameter / 2, n As New List(Of Integer)
+        For Each p In {Options.InvolutePrecision.Low, Options.InvolutePrecision.Very_High}
+            objOptions.Involute_Precision = p
+            Answering(Sub() GearTrax.My.MyProject.Forms.frmGearTrax.CreateInvoluteXYFile(FileType.Text), DialogResult.Yes, DialogResult.Yes)
+            Dim pts = File.ReadAllLines(strFile).Select(Function(l) l.Split({" "c}, StringSplitOptions.RemoveEmptyEntries).Select(AddressOf Double.Parse).ToArray).ToList
+            ' On the involute above the base circle: |angle| - inv(pressure angle at the radius) stays the same.
+            Dim c = pts.Select(Function(q) New With {.R = Math.Sqrt(q(0) ^ 2 + q(1) ^ 2), .Phi = Math.Abs(Math.Atan2(q(1), q(0)))}).Where(Function(q) q.R > rb * 1.001).
+                Select(Function(q) q.Phi - Math.Tan(Math.Acos(rb / q.R)) + Math.Acos(rb / q.R)).ToList
+            Assert.InRange(c.Max - c.Min, 0, 0.002)
+            n.Add(c.Count)
+        Next
+        objOptions.Involute_Precision = Options.InvolutePrecision.High
+        File.Delete(strFile)
+        Assert.InRange(n(0), 2, n(1) - 10)
+    End Sub
+
+    <Fact>
     Public Sub RecentFilesShowAfterRestart()
         Dim strFile = Path.Combine(strDir, "Recent.gtx")
         Answering(Sub() f.mnuFileSaveAsAssembly.PerformClick(), strFile)

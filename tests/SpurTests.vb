@@ -178,11 +178,12 @@ Public Class SpurTests
         Dim txtRatio = Bound(Of TextBoxKC)(colExpandedCollection, "Ratio")
         TypeInto(f, nudSun, "26")
         Assert.Equal(5S, pic.ImageIndex)
-        ' Four steps right: 6, 7, 8, 9. Figure 9: 1 + Sun/Ring = 1 + 26/74 = 1.351.
+        ' Four steps right: 6, 7, 8, 9. Figure 9's Auto Adjust Ring = Sun + 2 Planet 1 = 26 + 62 = 88 at
+        ' once: 1 + Sun/Ring = 1 + 26/88 = 1.295.
         For i = 1 To 4
             ClickAt(f, pic.Left + pic.Width - 5, pic.Top + pic.Height \ 2)
         Next
-        Assert.Equal("1:1.351", txtRatio.Text)
+        Assert.Equal("1:1.295", txtRatio.Text)
         ' Its Auto Adjust Ring = Sun + 2 Planet 1 = 30 + 62 = 92: 1 + 30/92 = 1.326.
         TypeInto(f, nudSun, "30")
         Assert.Equal(92, objPlanetarySetup.sngRing)
