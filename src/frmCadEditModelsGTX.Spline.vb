@@ -1,7 +1,7 @@
 ''' <summary>
 ''' The revised limit boxes of the spline tabs. Each takes a length (numbers only), is marked while
-''' it differs from the current value beside it, and on leaving writes the value to the spline
-''' being revised, which then keeps entered limits (no tolerance class) and is recalculated.
+''' it differs from the current value beside it, and on leaving writes a value that differs to the
+''' spline being revised, which then keeps entered limits (no tolerance class) and is recalculated.
 ''' </summary>
 Partial Public Class frmCadEditModelsGTX
     Private Sub txtSplineEXTRevised_KeyPress(sender As Object, e As KeyPressEventArgs) Handles _
@@ -48,6 +48,7 @@ Partial Public Class frmCadEditModelsGTX
         Dim txtRevised As TextBox = CType(sender, TextBox)
         If txtRevised.Text.Trim = "" Then Exit Sub
         Dim dblValue As Double = Val(txtRevised.Text.Replace(",", "."))
+        If dblValue = Val(CurrentBox(txtRevised).Text) Then Exit Sub
         With mySplineEXT
             ' Entered limits hold only without a tolerance class; the limits computed so far are kept.
             Select Case .Standard
@@ -116,6 +117,7 @@ Partial Public Class frmCadEditModelsGTX
         Dim txtRevised As TextBox = CType(sender, TextBox)
         If txtRevised.Text.Trim = "" Then Exit Sub
         Dim dblValue As Double = Val(txtRevised.Text.Replace(",", "."))
+        If dblValue = Val(CurrentBox(txtRevised).Text) Then Exit Sub
         With mySplineINT
             ' Entered limits hold only without a tolerance class; the limits computed so far are kept.
             Select Case .Standard

@@ -103,45 +103,86 @@ Public Class CadTests
                 objCad.ActivateDoc2(objLegacy.GetTitle(), True, 0)
                 frm.btnSpurLink.PerformClick()
                 Assert.Equal({"19", "20.0000"}, {frm.txtSpurNumberofTeeth.Text, frm.txtSpurDPn.Text})
+                frm.cboSpurHandofHelixRevised.SelectedItem = "Left_Hand"
                 frm.btnUpdateAll.PerformClick()
                 frm.btnClose.PerformClick()
             End Sub, Action(Of Form)))
         ' Closed, the program's own assembly is the current one again.
         Assert.False(frm.Visible)
         Assert.Same(objSpurAssy, objAssemblyGearTeq)
-        ' The gear read, 25° kept, goes back with its module 25.4 / 20 = 1.27.
-        Assert.Equal({"25", "1.27"}, {objLegacy.CustomInfo("Pressure Angle"), objLegacy.CustomInfo("Modular Pitch")})
+        ' The gear read, 25° kept, goes back with its module 25.4 / 20 = 1.27 and the hand picked from the list.
+        Assert.Equal({"25", "1.27", "Left Hand"}, {objLegacy.CustomInfo("Pressure Angle"), objLegacy.CustomInfo("Modular Pitch"), objLegacy.CustomInfo("Hand of Helix")})
     End Sub
 
     <Fact>
-    Public Sub EditModelUpdateAllWritesTheRevisedColumnIntoThePart()
-        ' A pinion made by the program: 23 teeth, normal diametral pitch 8, helix 12°; and a bevel.
-        objSpurGear1.Number_of_teeth = 23 : objSpurGear1.Helix_Angle = "12" : objSpurGear1.Pitch_Diametral_Normal = "8"
-        Assert.True(CreatePartInCad(objBevel01, objAPBevel01, m_strDir & "Bevel01" & strPartExtension, 0))
-        Dim objBevelPart = GetCAD().IActiveDoc2
+    Public Sub EditModelUpdateAllWritesTheRevisedTeethIntoASpurPartAndKeepsTheRest()
+        ' A left-handed helical pinion made by the program: 27 teeth, normal diametral pitch 6, 18°, face 1.25 in.
+        objSpurGear1.Number_of_teeth = 27 : objSpurGear1.Pitch_Diametral_Normal = "6" : objSpurGear1.Helix_Angle = "18"
+        objSpurGear1.Helix_Direction = HelixDirection.Left_Hand : objSpurGear1.Face_Width = "1.25"
         Assert.True(CreatePartInCad(objSpurGear1, objAPSpurGear1, m_strDir & "SpurGear1" & strPartExtension, 0))
-        Dim objSpurPart = GetCAD().IActiveDoc2
+        objSpurGear1.Helix_Direction = HelixDirection.Right_Hand : objSpurGear1.Face_Width = "1"
+        Dim objPart = GetCAD().IActiveDoc2
         Dim frm = GearTrax.My.MyProject.Forms.frmCadEditModelsGTX
         Dim arrLinked() As String = Nothing
         Answering(Sub() frm.ShowDialog(), CType(
             Sub(w As Form)
-                ' Link fills the Revised column too; 39 teeth, DP 10 and 5° are typed there.
-                arrLinked = {frm.nudSpurNumberofTeethRevised.Text, frm.txtSpurDPnRevised.Text, frm.txtSpurHelicalAngleRevised.Text}
-                frm.nudSpurNumberofTeethRevised.Text = "39" : frm.txtSpurDPnRevised.Text = "10" : frm.txtSpurHelicalAngleRevised.Text = "5"
-                frm.btnUpdateAll.PerformClick()
-                ' The bevel tab, linked to the bevel part: 30 teeth on 45, diametral pitch 6.
-                GetCAD().ActivateDoc2(objBevelPart.GetTitle(), True, 0)
-                frm.btnSpurLink.PerformClick()
-                frm.tabEdit.SelectedIndex = 1
-                frm.nudBevelTeethMeRevised.Text = "30" : frm.nudBevelTeethMateRevised.Text = "45" : frm.txtBevelDiametralPitchRevised.Text = "6"
+                arrLinked = {frm.txtSpurHandofHelix.Text, frm.txtSpurFaceWidth.Text, frm.txtSpurDPn.Text}
+                frm.nudSpurNumberofTeethRevised.Text = "31"
                 frm.btnUpdateAll.PerformClick()
                 frm.btnClose.PerformClick()
             End Sub, Action(Of Form)))
-        DefaultSpurPair()
-        Assert.Equal({"23", "8.0000", "12.0000°"}, arrLinked)
-        Assert.Equal({"39", "10", "5"}, {objSpurPart.CustomInfo("Pinion Number of Teeth"), objSpurPart.CustomInfo("Normal Diametral Pitch"), objSpurPart.CustomInfo("Helical Angle - Ref")})
-        Dim objProps = objBevelPart.ConfigurationManager.ActiveConfiguration.CustomPropertyManager
-        Assert.Equal({"30", "45", "6.0000"}, {objProps.Get("Number of Teeth"), objProps.Get("mgNumber of Teeth"), objProps.Get("Diametral Pitch")})
+        Assert.Equal({"Left_Hand", "1.2500 in", "6.0000"}, arrLinked)
+        ' One set of values, in the configuration, as the part was made.
+        Dim objProps = objPart.ConfigurationManager.ActiveConfiguration.CustomPropertyManager
+        Assert.Equal({"31", "Left_Hand", "1.2500 in", "6.0000", ""}, {objProps.Get("Number of Teeth"), objProps.Get("Helix Direction"),
+            objProps.Get("Face Width"), objProps.Get("Normal Diametral Pitch"), objPart.CustomInfo("Pinion Number of Teeth")})
+    End Sub
+
+    <Fact>
+    Public Sub EditModelLinkShowsABevelPartInItsTabAndUpdateAllKeepsThePairAndTheName()
+        ' A bevel pair made by the program: 19 on 37 teeth, diametral pitch 5, 25°.
+        Dim arrOld() As Short = {objBevel01.intNumberOfTeeth, objBevel02.intNumberOfTeeth}
+        objBevel01.intNumberOfTeeth = 19 : objBevel02.intNumberOfTeeth = 37 : objBevel01.Diametral_Pitch = "5" : objBevel01.Pressure_Angle = "25"
+        Assert.True(CreatePartInCad(objBevel01, objAPBevel01, m_strDir & "Bevel01" & strPartExtension, 0))
+        objBevel01.intNumberOfTeeth = arrOld(0) : objBevel02.intNumberOfTeeth = arrOld(1) : objBevel01.Diametral_Pitch = "10" : objBevel01.Pressure_Angle = "20"
+        Dim objPart = GetCAD().IActiveDoc2
+        Dim objProps = objPart.ConfigurationManager.ActiveConfiguration.CustomPropertyManager
+        Dim arrKept() As String = {objProps.Get("Name"), objProps.Get("InternalID")}
+        ' Edit model opens on a plain part; Link then takes the bevel part.
+        StartNewPart(GetCAD(), "in")
+        Dim frm = GearTrax.My.MyProject.Forms.frmCadEditModelsGTX
+        Dim arrLinked() As String = Nothing
+        Answering(Sub() frm.ShowDialog(), DialogResult.OK, CType(
+            Sub(w As Form)
+                GetCAD().ActivateDoc2(objPart.GetTitle(), True, 0)
+                frm.btnSpurLink.PerformClick()
+                arrLinked = {frm.tabEdit.SelectedIndex.ToString, frm.txtBevelTeethMe.Text, frm.txtBevelTeethMate.Text, frm.txtBevelDiametralPitch.Text, frm.txtBevelPressureAngle.Text}
+                frm.txtBevelDiametralPitchRevised.Text = "4"
+                frm.btnUpdateAll.PerformClick()
+                frm.btnClose.PerformClick()
+            End Sub, Action(Of Form)))
+        Assert.Equal({"1", "19", "37", "5.0000", "25.0000°"}, arrLinked)
+        Assert.Equal({"19", "37", "4.0000", "25.0000°", arrKept(0), arrKept(1)}, {objProps.Get("Number of Teeth"), objProps.Get("mgNumber of Teeth"),
+            objProps.Get("Diametral Pitch"), objProps.Get("Pressure Angle"), objProps.Get("Name"), objProps.Get("InternalID")})
+    End Sub
+
+    <Fact>
+    Public Sub EditModelUpdateAllWritesTheRevisedTeethIntoASplinePartAndKeepsItsLength()
+        ' An external spline made by the program: 22 teeth, diametral pitch 12, length 1.5 in.
+        Dim arrOld() As String = {objSplineEXT.Number_of_teeth.ToString, objSplineEXT.Pitch_Diametral, objSplineEXT.Face_Width}
+        objSplineEXT.Number_of_teeth = 22 : objSplineEXT.Pitch_Diametral = "12" : objSplineEXT.Face_Width = "1.5"
+        Assert.True(CreatePartInCad(objSplineEXT, objAPSplineEXT, m_strDir & "SplineEXT" & strPartExtension, 0))
+        objSplineEXT.Number_of_teeth = arrOld(0) : objSplineEXT.Pitch_Diametral = arrOld(1) : objSplineEXT.Face_Width = arrOld(2)
+        Dim objPart = GetCAD().IActiveDoc2
+        Dim frm = GearTrax.My.MyProject.Forms.frmCadEditModelsGTX
+        Answering(Sub() frm.ShowDialog(), CType(
+            Sub(w As Form)
+                frm.nudSplineEXTNumberofTeethRevised.Text = "26"
+                frm.btnUpdateAll.PerformClick()
+                frm.btnClose.PerformClick()
+            End Sub, Action(Of Form)))
+        Dim objProps = objPart.ConfigurationManager.ActiveConfiguration.CustomPropertyManager
+        Assert.Equal({"26", "1.5000 in", ""}, {objProps.Get("Number of Teeth"), objProps.Get("Length"), objPart.CustomInfo("Number of Teeth")})
     End Sub
 
     <Fact>
@@ -160,7 +201,8 @@ Public Class CadTests
         Assert.Equal({"The active CAD part carries no gear data to revise."}, shown)
         Assert.Equal(CStr(objGearPart.GetTitle()), frm.txtSpurActivePart.Text)
         ' Update All wrote the linked 18-tooth pinion into its own part, nothing into the plain one.
-        Assert.Equal({"18", ""}, {objGearPart.CustomInfo("Pinion Number of Teeth"), objPlain.CustomInfo("Pinion Number of Teeth")})
+        Assert.Equal({"18", ""}, {objGearPart.ConfigurationManager.ActiveConfiguration.CustomPropertyManager.Get("Number of Teeth"),
+            objPlain.ConfigurationManager.ActiveConfiguration.CustomPropertyManager.Get("Number of Teeth")})
     End Sub
 
     <Fact>
