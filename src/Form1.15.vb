@@ -2244,7 +2244,7 @@ Partial Public Class Form1
                                         cboFitClassINT.Items.Clear()
                                         cboFitClassINT.Items.Add("H")
 
-                                        cboFitClassEXT.PropertyName = "intClassFitJIS"
+                                        cboFitClassEXT.PropertyName = "Spline_Fit_Class_JIS"
                                         cboFitClassEXT.Items.Clear()
                                         For Each strItem In System.Enum.GetValues(GetType(SplineExternal.enmSplineFitClassJIS))
                                             cboFitClassEXT.Items.Add(strItem)
@@ -2383,6 +2383,19 @@ Partial Public Class Form1
 
                                 Dim Value As SplineExternal.enmSplineFitClass
                                 Value = [Enum].Parse(GetType(SplineExternal.enmSplineFitClass), sender.text)
+                                objProperty.SetValue(p, Value)
+                                iList1.Text = Value.ToString
+
+                                DefaultGTX.UpdateTABs()
+                                ResetValues(colActive)
+                                List1.Visible = False
+
+                                Exit Sub
+
+                            Case "Spline_Fit_Class_JIS"
+
+                                Dim Value As SplineExternal.enmSplineFitClassJIS
+                                Value = [Enum].Parse(GetType(SplineExternal.enmSplineFitClassJIS), sender.text)
                                 objProperty.SetValue(p, Value)
                                 iList1.Text = Value.ToString
 

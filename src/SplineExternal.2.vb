@@ -49,10 +49,9 @@ Partial Public Class SplineExternal
                         ' Inch / 25.4 brings it into the length units used by the other thickness
                         ' values.
                         dblAdjustmentAllowance = 2 * dblAddModCoef * dblModule * Tan(dblPressureAngle * (PI / 180)) * Inch / 25.4
-                        ' The reduction table is keyed by pitch diameter in millimetres, so the
-                        ' pitch diameter is divided by Inch / 25.4 first. The difference from the
-                        ' class value is then converted back with Inch / 25.4.
-                        dblReduction = (Me.Item(intClassANSI) - GetToothThicknessReductionModule(dblPitchDiameter * 25.4 / (Inch), intClassFitANSI)) * Inch / 25.4
+                        ' The class's effective variation (lambda, mm), converted with Inch / 25.4;
+                        ' the fit allowance is already out of the maximum effective thickness.
+                        dblReduction = Me.Item(intClassANSI) * Inch / 25.4
                         ' Order of terms: start from the maximum effective thickness, take off the
                         ' reduction, then add back the profile shift adjustment.
                         m_dblMaxActualToothThickness = dblMaxEffectiveToothThickness - dblReduction + dblAdjustmentAllowance

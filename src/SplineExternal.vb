@@ -852,7 +852,7 @@
                         Dim dblToothThicknessReduction As Double
                         'Apply the tooth thickness reduction value
                         'Convert to English units
-                        dblToothThicknessReduction = (Me(intClassANSI) - GetToothThicknessReductionModule(dblPitchDiameter * 25.4 / Inch, intClassFitANSI))
+                        dblToothThicknessReduction = Me(intClassANSI)
                         m_dblMinEffectiveToothThickness = dblMinActualToothThickness + (dblToothThicknessReduction) * Inch / 25.4
                     End If
                 End If
@@ -972,7 +972,7 @@
                 If Tolerance_Class <> enumTolerance_Class.No_Class Then
                     'Apply the tooth thickness reduction value
                     'Convert to English units
-                    Dim dblTotalTolerance As Double = (dblTotalToleranceModule(intClassANSI) * 0.001) - (GetToothThicknessReductionModule(dblPitchDiameter * 25.4 / Inch, intClassFitANSI))
+                    Dim dblTotalTolerance As Double = dblTotalToleranceModule(intClassANSI) * 0.001
                     ' This reads dblMaxEffectiveToothThickness, so the maximum effective thickness
                     ' must not depend on this property or reads will recurse.
                     m_dblMinActualToothThickness = (dblMaxEffectiveToothThickness - (dblTotalTolerance * Inch / 25.4))

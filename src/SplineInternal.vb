@@ -854,7 +854,7 @@ Imports GearTrax.OrderedPropertyGrid
                 Case InternationalStandard.SAE
                     Return "SAE " & intNumberOfTeeth & " SPLINE " & Format(dblDiameterNominalSAE, strDecimals) & LengthUnits
                 Case InternationalStandard.ANSI_Module_B92_2M_1980_R1989, InternationalStandard.JIS_B_1603
-                    Return "INT " & intNumberOfTeeth & "z x " & Format(dblModule, "0.###") & "m x " & Format(dblPressureAngle, "0.#") & "P " & Root_and_Fit.ToString.Replace("_", " ").ToUpper & " " & Tolerance_Class.ToString.Replace("Class_", "") & "H"
+                    Return "INT " & intNumberOfTeeth & "z x " & Format(dblModule, "0.###") & "m x " & Format(dblPressureAngle, "0.#") & "P " & Root_and_Fit.ToString.Replace("_", " ").ToUpper & " " & If(Standard = InternationalStandard.JIS_B_1603, Tolerance_Class_JIS.ToString, Tolerance_Class.ToString).Replace("Class_", "") & "H"
                 Case Else
                     Return "INT " & intNumberOfTeeth & "T " & Format(dblDiametralPitch, "0.##") & "/" & Format(dblStubPitch, "0.##") & "P " & Format(dblPressureAngle, "0.#") & "° " & Root_and_Fit.ToString.Replace("_", " ").ToUpper & " " & Tolerance_Class.ToString.Replace("Class_", "")
             End Select

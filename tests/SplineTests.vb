@@ -186,4 +186,27 @@ Public Class SplineScreenTests
         Assert.Matches("\|H d\s*\|H h\s*\|$", arLines.Single(Function(s) s.Contains("|Spline Fit Class  ")))
         Assert.Matches("\|\s*\|\d+\.\d+ mm\s*\|$", arLines.Single(Function(s) s.Contains("|Measurement Over Pins NotGo Sector Plug ")))
     End Sub
+
+    <Fact>
+    Public Sub JisFitClassPickShowsInComboDesignationAndDataSheet()
+        Pick(Bound(Of ComboBoxKC)("Standard"), "JIS_B_1603")
+        Pick(cboClassEXT, "Class_7")
+        Pick(cboClassINT, "Class_6")
+        Pick(cboFitClassEXT, "H_d")
+        Assert.Equal("H_d", cboFitClassEXT.Text)
+        Assert.EndsWith("FIT 7d", objSplineEXT.Designation)
+        Assert.EndsWith("FIT 6H", objSplineINT.Designation)
+        Assert.Matches("\|H d\s*\|H h\s*\|$", DataSheet().Single(Function(s) s.Contains("|Spline Fit Class JIS ")))
+    End Sub
+
+    <Fact>
+    Public Sub AnsiFitClassAllowanceStaysOffTheActualThickness()
+        Pick(cboFitClassEXT, "H_d")
+        ' D = 40 mm, class 5: lambda = 27.3 um, T + lambda = 67.6 um; fit d: es = 16 x 40^0.44 = 81.1 um.
+        ' Effective max pi - 0.0811 = 3.0605; actual max 3.0605 - 0.0273 = 3.0332, min 3.0605 - 0.0676 = 2.9928;
+        ' effective min = actual min + lambda = 3.0201.
+        With objSplineEXT
+            Assert.Equal({3.0605, 3.0332, 2.9928, 3.0201}, Array.ConvertAll({ .dblMaxEffectiveToothThickness, .dblMaxActualToothThickness, .dblMinActualToothThickness, .dblMinEffectiveToothThickness}, Function(x) Math.Round(x, 4)))
+        End With
+    End Sub
 End Class
