@@ -919,7 +919,7 @@
                         End Select
                     ElseIf Standard = InternationalStandard.ANSI_Module_B92_2M_1980_R1989 Then
                         'ANSI, use maximum tooth thickness minus reduction value in mm.
-                        m_dblMaxEffectiveToothThickness = (Math.PI / 2 * dblModule) - (GetToothThicknessReductionModule(dblPitchDiameter, intClassFitANSI))
+                        m_dblMaxEffectiveToothThickness = (Math.PI / 2 * dblModule) - (GetToothThicknessReductionModule(dblPitchDiameter * 25.4 / Inch, intClassFitANSI))
                         'Convert to English units
                         m_dblMaxEffectiveToothThickness = (m_dblMaxEffectiveToothThickness * Inch / 25.4)
                     End If

@@ -266,11 +266,11 @@ Partial Public Class Sprocket
     End Property
 
     <Category("a Standard"), Description("Defines the number of teeth for this component.")>
-    Public Property Number_of_Teeth() As Short
+    Public Property Number_of_Teeth() As Integer
         Get
             Return m_intNumberOfTeeth
         End Get
-        Set(ByVal value As Short)
+        Set(ByVal value As Integer)
             If value <= Default1.objOptions.intMaxNumTeeth And value > 0 Then
                 If Not blnLocked Then intNumberofTeeth = value
             End If
@@ -278,11 +278,11 @@ Partial Public Class Sprocket
     End Property
 
     <Category("a Standard"), Description("Defines the number of chain strands.")>
-    Public Property Number_of_Strands() As Short
+    Public Property Number_of_Strands() As Integer
         Get
             Return CShort(intNumberOfStrands)
         End Get
-        Set(ByVal value As Short)
+        Set(ByVal value As Integer)
             If value > 0 And Not blnLocked Then intNumberOfStrands = value
         End Set
     End Property

@@ -112,6 +112,26 @@ Public Class ScreensTests
     End Sub
 
     <Fact>
+    Public Sub BevelAndSprocketTeethArrowThenUndoAndRedo()
+        Dim f = StartedForm1()
+        objBevel01.intNumberOfTeeth = 20 : objSprocket01.Number_of_Teeth = 20
+        For Each item In {({FormControls.enmGearTraxTabs.Bevel_Gears, "intNumberOfTeeth", objBevel01}),
+                          ({FormControls.enmGearTraxTabs.Sprockets, "Number_of_Teeth", objSprocket01})}
+            SwitchTo(f, item(0))
+            Dim nud = Bound(Of NumericUpDownBoxKC)(f.colActive, item(1), item(2))
+            ' The up arrow: the right part of the box, upper half. Undo puts 20 back, redo 21.
+            Dim e As New MouseEventArgs(MouseButtons.Left, 1, nud.Left + nud.Width - 2, nud.Top + 2, 0)
+            Raise(f.PIX, "OnMouseDown", e)
+            Raise(f.PIX, "OnMouseUp", e)
+            Assert.Equal(21, CInt(CallByName(item(2), item(1), CallType.Get)))
+            ClickOn(f, btnUndo)
+            Assert.Equal({20, 20}, {CInt(CallByName(item(2), item(1), CallType.Get)), CInt(nud.intValue)})
+            ClickOn(f, btnRedo)
+            Assert.Equal(21, CInt(CallByName(item(2), item(1), CallType.Get)))
+        Next
+    End Sub
+
+    <Fact>
     Public Sub SynchronousBeltScreenTeethEditRecalculatesPitchDiameter()
         Dim f = StartedForm1()
         SwitchTo(f, FormControls.enmGearTraxTabs.Synchronous_Belt_Pulleys)

@@ -209,4 +209,20 @@ Public Class SplineScreenTests
             Assert.Equal({3.0605, 3.0332, 2.9928, 3.0201}, Array.ConvertAll({ .dblMaxEffectiveToothThickness, .dblMaxActualToothThickness, .dblMinActualToothThickness, .dblMinEffectiveToothThickness}, Function(x) Math.Round(x, 4)))
         End With
     End Sub
+
+    <Fact>
+    Public Sub AnsiModuleThicknessRowsInInchesAreTheMillimetresOver25_4()
+        TypeInto(Bound(Of TextBoxKC)("Modular"), "2.5")
+        TypeInto(Bound(Of NumericUpDownBoxKC)("Number_of_teeth"), "24")
+        Pick(cboFitClassEXT, "H_f")
+        ' D = 60 mm, fit f: es = 5.5 x 60^0.41 = 29.5 um; effective max pi x 2.5 / 2 - 0.0295 = 3.8975 mm = 0.15345 in.
+        Dim Rows = Function() {objSplineEXT.dblMaxEffectiveToothThickness, objSplineEXT.dblMaxActualToothThickness, objSplineEXT.dblMinActualToothThickness, objSplineEXT.dblMinEffectiveToothThickness}
+        Dim arMM = Rows()
+        Pick(Bound(Of ComboBoxKC)("Units"), "Inches")
+        Dim arInch = Rows()
+        Assert.Equal(3.8975, arMM(0), 4)
+        For i = 0 To 3
+            Assert.Equal(arMM(i) / 25.4, arInch(i), 9)
+        Next
+    End Sub
 End Class
