@@ -167,6 +167,102 @@ Public Class CadTests
     End Sub
 
     <Fact>
+    Public Sub EditModelUpdateAllKeepsWhatTheSpurPartHeldAndShowsItsNewValues()
+        ' A pinion made by the program: 29 teeth, normal diametral pitch 8, helix 15° left, face 1.5 in,
+        ' backlash 0.004 in, AGMA Q8, bronze, tip radius 0.01 in, topping 0.005 in; its mate 47 teeth, face 1 in.
+        With objSpurGear1
+            .Number_of_teeth = 29 : .Helix_Angle = "15" : .Pitch_Diametral_Normal = "8" : .Helix_Direction = HelixDirection.Left_Hand : .Face_Width = "1.5"
+            .Backlash = "0.004" : .AGMA_Class = Spur.AGMA.AGMA_Q8 : .Material = enmMaterial.Bronze_Ampco18 : .Tooth_Tip_Radius = "0.01" : .Topping_Adjustment = "0.005"
+        End With
+        objSpurGear2.Number_of_teeth = 47
+        Assert.True(CreatePartInCad(objSpurGear1, objAPSpurGear1, m_strDir & "SpurGear1" & strPartExtension, 0))
+        With objSpurGear1
+            .Helix_Direction = HelixDirection.Right_Hand : .Face_Width = "1" : .AGMA_Class = Spur.AGMA.none : .Material = 0 : .Tooth_Tip_Radius = "0" : .Topping_Adjustment = "0"
+        End With
+        ' The program's gear is then set to 53 teeth, face 1.25 in.
+        objSpurGear2.Number_of_teeth = 53 : objSpurGear2.Face_Width = "1.25"
+        Dim objProps = GetCAD().IActiveDoc2.ConfigurationManager.ActiveConfiguration.CustomPropertyManager
+        Dim frm = GearTrax.My.MyProject.Forms.frmCadEditModelsGTX
+        Dim arrShown As New List(Of String)
+        Answering(Sub() frm.ShowDialog(), CType(
+            Sub(w As Form)
+                ' One click on the up arrow counts from the linked 29; three more give 33.
+                frm.nudSpurNumberofTeethRevised.UpButton()
+                arrShown.Add(frm.nudSpurNumberofTeethRevised.Text)
+                For i = 1 To 3 : frm.nudSpurNumberofTeethRevised.UpButton() : Next
+                frm.btnUpdateAll.PerformClick()
+                arrShown.Add(frm.txtSpurNumberofTeeth.Text)
+                ' A hand written and then put back reaches the part.
+                frm.cboSpurHandofHelixRevised.SelectedItem = "Right_Hand"
+                frm.btnUpdateAll.PerformClick()
+                frm.cboSpurHandofHelixRevised.SelectedItem = "Left_Hand"
+                frm.btnUpdateAll.PerformClick()
+                frm.btnClose.PerformClick()
+            End Sub, Action(Of Form)))
+        objSpurGear2.Face_Width = "1"
+        Assert.Equal({"30", "33"}, arrShown)
+        ' Pitch diameter 33 / (8 cos 15°) = 4.2705 in; the rest as the part held it.
+        Assert.Equal({"33", "4.2705 in", "Left_Hand", "AGMA_Q8", "Bronze_Ampco18", "0.0100 in", "0.0050 in", "47", "1.0000 in"},
+            {"Number of Teeth", "Pitch Diameter", "Helix Direction", "AGMA Quality Class", "Material", "Tooth Tip Radius", "Topping Adjustment", "mgNumber of Teeth", "mgFace Width"}.Select(Function(k) objProps.Get(k)))
+    End Sub
+
+    <Fact>
+    Public Sub EditModelBevelPairKeepsItsShaftAngleAndTheMatesValues()
+        ' A 20 on 20 bevel pair at a 75° shaft angle, the pinion cast iron; its mate's web 0.25 in.
+        objAPBevel02.dblSumofPitchAngles = 75 : objBevel01.Material = enmMaterial.Cast_Iron
+        Assert.True(CreatePartInCad(objBevel01, objAPBevel01, m_strDir & "Bevel75" & strPartExtension, 0))
+        objAPBevel02.dblSumofPitchAngles = 90 : objBevel01.Material = 0
+        Dim objProps = GetCAD().IActiveDoc2.ConfigurationManager.ActiveConfiguration.CustomPropertyManager
+        Dim strThickness As String = objProps.Get("Tooth Thickness")
+        Dim frm = GearTrax.My.MyProject.Forms.frmCadEditModelsGTX
+        Dim strLinked As String = Nothing
+        Answering(Sub() frm.ShowDialog(), CType(
+            Sub(w As Form)
+                strLinked = frm.txtBevelToothThickness.Text
+                frm.nudBevelTeethMateRevised.UpButton()
+                frm.btnUpdateAll.PerformClick()
+                frm.btnClose.PerformClick()
+            End Sub, Action(Of Form)))
+        Assert.Equal(strThickness, strLinked)
+        Assert.Equal({"75.0000°", "21", "0.2500 in", "Cast_Iron"}, {"Shaft Angle", "mgNumber of Teeth", "mgWeb Thickness", "Material"}.Select(Function(k) objProps.Get(k)))
+    End Sub
+
+    <Fact>
+    Public Sub EditModelSplineTabsLinkALegacySplineAndOfferTheDINGrades()
+        ' A legacy external spline keeps its data as file properties: fillet root, 18 teeth, module
+        ' 1.5875 (diametral pitch 16), 30°, length 1.25 in.
+        Dim objLegacy = StartNewPart(GetCAD(), "in")
+        For Each kv In {"Type of Fit=1", "Number of Teeth=18", "Module=1.5875", "Pressure Angle=30", "External Spline Length=1.25"}
+            objLegacy.CustomInfo(kv.Split("="c)(0)) = kv.Split("="c)(1)
+        Next
+        ' A DIN 5480 external spline made by the program.
+        objSplineEXT.Standard = SplineInherit.InternationalStandard.DIN_5480
+        Assert.True(CreatePartInCad(objSplineEXT, objAPSplineEXT, m_strDir & "SplineEXT" & strPartExtension, 0))
+        objSplineEXT.Standard = SplineInherit.InternationalStandard.ANSI_Diametral_B92_1_1996
+        Dim objDIN = GetCAD().IActiveDoc2
+        Dim frm = GearTrax.My.MyProject.Forms.frmCadEditModelsGTX
+        Dim arrGrades() As Object = Nothing, arrLinked() As String = Nothing
+        Answering(Sub() frm.ShowDialog(), CType(
+            Sub(w As Form)
+                arrGrades = frm.cboSplineEXTTolClassOrGradeRevised.Items.Cast(Of Object).ToArray
+                frm.cboSplineEXTTolClassOrGradeRevised.SelectedItem = "7"
+                frm.btnUpdateAll.PerformClick()
+                GetCAD().ActivateDoc2(objLegacy.GetTitle(), True, 0)
+                Assert.Empty(Answering(Sub() frm.btnSpurLink.PerformClick()))
+                arrLinked = {frm.tabEdit.SelectedIndex.ToString, frm.txtSplineEXTNumberofTeeth.Text, frm.txtSplineEXTDiametralPitch.Text, frm.txtSplineEXTLength.Text}
+                frm.nudSplineEXTNumberofTeethRevised.UpButton()
+                frm.btnUpdateAll.PerformClick()
+                frm.btnClose.PerformClick()
+            End Sub, Action(Of Form)))
+        ' The main screen's DIN grades 4 to 12.
+        Assert.Equal({"4", "5", "6", "7", "8", "9", "10", "11", "12"}, arrGrades)
+        Assert.Equal("7", objDIN.ConfigurationManager.ActiveConfiguration.CustomPropertyManager.Get("Tolerance Grade"))
+        Assert.Equal({"2", "18", "16.0000", "1.2500 in"}, arrLinked)
+        ' 19 teeth at diametral pitch 16: pitch diameter 1.1875 in.
+        Assert.Equal({"19", "1.2500 in", "1.1875 in", "1"}, {"Number of Teeth", "External Spline Length", "Pitch Diameter (Ref)", "Type of Fit"}.Select(Function(k) objLegacy.CustomInfo(k)))
+    End Sub
+
+    <Fact>
     Public Sub EditModelUpdateAllWritesTheRevisedTeethIntoASplinePartAndKeepsItsLength()
         ' An external spline made by the program: 22 teeth, diametral pitch 12, length 1.5 in.
         Dim arrOld() As String = {objSplineEXT.Number_of_teeth.ToString, objSplineEXT.Pitch_Diametral, objSplineEXT.Face_Width}
