@@ -209,6 +209,7 @@ Public Class CadTests
     <Fact>
     Public Sub EditModelBevelPairKeepsItsShaftAngleAndTheMatesValues()
         ' A 20 on 20 bevel pair at a 75° shaft angle, the pinion cast iron; its mate's web 0.25 in.
+        objBevel01.intNumberOfTeeth = 20 : objBevel02.intNumberOfTeeth = 20
         objAPBevel02.dblSumofPitchAngles = 75 : objBevel01.Material = enmMaterial.Cast_Iron
         Assert.True(CreatePartInCad(objBevel01, objAPBevel01, m_strDir & "Bevel75" & strPartExtension, 0))
         objAPBevel02.dblSumofPitchAngles = 90 : objBevel01.Material = 0
