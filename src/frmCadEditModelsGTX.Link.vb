@@ -31,6 +31,9 @@ Partial Public Class frmCadEditModelsGTX
         End If
         blnLegacy = blnNoProductType
         intLinkedTab = Math.Max(0, Array.IndexOf({"Spur/Helical", "Bevel", "SplineExternal", "SplineInternal"}, strType))
+        ' A legacy spline is read into a new spline, as a new window holds it: in the diametral standard its keys were written in.
+        If blnLegacy AndAlso intLinkedTab = 2 Then mySplineEXT = New SplineExternal("mySplineEXT")
+        If blnLegacy AndAlso intLinkedTab = 3 Then mySplineINT = New SplineInternal("mySplineINT")
         Dim objGear As Object = GearOfTab(intLinkedTab)
         If strType = "" Then
             mySpurRevising.intNumberOfTeeth = intTeeth
@@ -107,7 +110,7 @@ Partial Public Class frmCadEditModelsGTX
 
     ''' <summary>
     ''' Sets a property of the tab's gear from text; a number of 0 and a name its list lacks are left out
-    ''' ("Left Hand" is Left_Hand, a number its value). A bevel's shaft angle is the pair's.
+    ''' ("Left Hand" is Left_Hand, a number one of its values). A bevel's shaft angle is the pair's.
     ''' </summary>
     Private Sub SetGearValue(ByVal objGear As Object, ByVal strProperty As String, ByVal strValue As String)
         Dim obj As Object = Nothing
@@ -116,7 +119,7 @@ Partial Public Class frmCadEditModelsGTX
             pi.SetValue(obj, strValue)
         ElseIf pi.PropertyType.IsEnum Then
             strValue = strValue.Replace(" ", "_")
-            If [Enum].GetNames(pi.PropertyType).Contains(strValue) OrElse IsNumeric(strValue) Then pi.SetValue(obj, [Enum].Parse(pi.PropertyType, strValue))
+            If [Enum].GetNames(pi.PropertyType).Contains(strValue) OrElse [Enum].GetValues(pi.PropertyType).Cast(Of Object).Any(Function(v) Convert.ToInt64(v).ToString = strValue) Then pi.SetValue(obj, [Enum].Parse(pi.PropertyType, strValue))
         ElseIf Val(strValue) > 0 Then
             pi.SetValue(obj, Convert.ChangeType(Val(strValue), pi.PropertyType))
         End If
@@ -156,12 +159,12 @@ Partial Public Class frmCadEditModelsGTX
             "Addendum Modification Coefficient=Coefficient_Addendum_Modification", "mgAddendum Modification Coefficient=MateBevel.Coefficient_Addendum_Modification"}},
         {"SplineExternal", {"Standard", "Root and Fit", "Type of Fit=Root_and_Fit", "Number of Teeth", "Module=Modular", "Diametral Pitch=Pitch_Diametral",
             "External Spline Length=Face_Width", "Pressure Angle", "Length=Face_Width",
-            "Tolerance Class", "Spline Fit Class JIS", "Spline Fit Class", "Tolerance Grade", "Deviation", "Tolerance Class JIS", "Manufacturing Method DIN",
+            "Tolerance Class", "Spline Fit Class JIS", "Spline Fit Class", "Quality Class=Spline_Fit_Class", "Tolerance Grade", "Deviation", "Tolerance Class JIS", "Manufacturing Method DIN",
             "Diameter Major Maximum", "Diameter Major Minimum", "Diameter Minor Maximum", "Diameter Minor Minimum", "Tooth Thickness Actual Maximum",
             "Tooth Thickness Actual Minimum", "Tooth Thickness Effective Maximum", "Tooth Thickness Effective Minimum"}},
         {"SplineInternal", {"Standard", "Root and Fit", "Type of Fit=Root_and_Fit", "Number of Teeth", "Module=Modular", "Diametral Pitch=Pitch_Diametral",
             "Internal Spline Length=Face_Width", "Spline OD=Blank_Diameter", "Pressure Angle", "Length=Face_Width",
-            "Tolerance Class", "Spline Fit Class JIS", "Spline Fit Class", "Tolerance Grade", "Deviation", "Tolerance Class JIS", "Manufacturing Method DIN",
+            "Tolerance Class", "Spline Fit Class JIS", "Spline Fit Class", "Quality Class=Spline_Fit_Class", "Tolerance Grade", "Deviation", "Tolerance Class JIS", "Manufacturing Method DIN",
             "Blank Diameter", "Diameter Major Maximum", "Diameter Major Minimum", "Diameter Minor Maximum", "Diameter Minor Minimum",
             "Space Width Actual Maximum", "Space Width Actual Minimum", "Space Width Effective Maximum", "Space Width Effective Minimum"}}}
 

@@ -215,41 +215,56 @@ Public Class CadTests
         objAPBevel02.dblSumofPitchAngles = 90 : objBevel01.Material = 0
         Dim objProps = GetCAD().IActiveDoc2.ConfigurationManager.ActiveConfiguration.CustomPropertyManager
         Dim strThickness As String = objProps.Get("Tooth Thickness")
+        Dim arrKept() As String = {objProps.Get("Bevel Type"), objProps.Get("Hand of Spiral, Pinion")}
         Dim frm = GearTrax.My.MyProject.Forms.frmCadEditModelsGTX
         Dim strLinked As String = Nothing
         Answering(Sub() frm.ShowDialog(), CType(
             Sub(w As Form)
                 strLinked = frm.txtBevelToothThickness.Text
                 frm.nudBevelTeethMateRevised.UpButton()
+                ' Typed numbers that are no value of the type and hand lists are left out.
+                frm.cboBevelTypeRevised.Text = "1.5" : frm.cboBevelHandofSpiralRevised.Text = "9"
                 frm.btnUpdateAll.PerformClick()
                 frm.btnClose.PerformClick()
             End Sub, Action(Of Form)))
         Assert.Equal(strThickness, strLinked)
-        Assert.Equal({"75.0000°", "21", "0.2500 in", "Cast_Iron"}, {"Shaft Angle", "mgNumber of Teeth", "mgWeb Thickness", "Material"}.Select(Function(k) objProps.Get(k)))
+        Assert.Equal({"75.0000°", "21", "0.2500 in", "Cast_Iron"}.Concat(arrKept), {"Shaft Angle", "mgNumber of Teeth", "mgWeb Thickness", "Material", "Bevel Type", "Hand of Spiral, Pinion"}.Select(Function(k) objProps.Get(k)))
     End Sub
 
     <Fact>
     Public Sub EditModelSplineTabsLinkALegacySplineAndOfferTheDINGrades()
         ' A legacy external spline keeps its data as file properties: fillet root, 18 teeth, module
-        ' 1.5875 (diametral pitch 16), 30°, length 1.25 in.
+        ' 1.5875 (diametral pitch 16), 30°, length 1.25 in, fit class e.
         Dim objLegacy = StartNewPart(GetCAD(), "in")
-        For Each kv In {"Type of Fit=1", "Number of Teeth=18", "Module=1.5875", "Pressure Angle=30", "External Spline Length=1.25"}
+        For Each kv In {"Type of Fit=1", "Number of Teeth=18", "Module=1.5875", "Pressure Angle=30", "External Spline Length=1.25", "Quality Class=5"}
             objLegacy.CustomInfo(kv.Split("="c)(0)) = kv.Split("="c)(1)
         Next
-        ' A DIN 5480 external spline made by the program.
+        ' An ANSI and a DIN 5480 external spline made by the program.
+        Assert.True(CreatePartInCad(objSplineEXT, objAPSplineEXT, m_strDir & "SplineANSI" & strPartExtension, 0))
+        Dim objANSI = GetCAD().IActiveDoc2
         objSplineEXT.Standard = SplineInherit.InternationalStandard.DIN_5480
         Assert.True(CreatePartInCad(objSplineEXT, objAPSplineEXT, m_strDir & "SplineEXT" & strPartExtension, 0))
         objSplineEXT.Standard = SplineInherit.InternationalStandard.ANSI_Diametral_B92_1_1996
         Dim objDIN = GetCAD().IActiveDoc2
         Dim frm = GearTrax.My.MyProject.Forms.frmCadEditModelsGTX
-        Dim arrGrades() As Object = Nothing, arrLinked() As String = Nothing
+        Dim arrGrades() As Object = Nothing, arrLinked() As String = Nothing, arrKeys As New List(Of String)
+        ' Links a part, then the legacy part, and keeps the legacy part's keys after Update All with nothing revised.
+        Dim LinkAfter = Sub(objPart As Object)
+                            For Each strTitle In {objPart.GetTitle(), objLegacy.GetTitle()}
+                                GetCAD().ActivateDoc2(strTitle, True, 0)
+                                Assert.Empty(Answering(Sub() frm.btnSpurLink.PerformClick()))
+                            Next
+                            frm.btnUpdateAll.PerformClick()
+                            arrKeys.Add(String.Join(";", CType(objLegacy.GetCustomInfoNames2(""), Object()).Select(Function(k) k & "=" & objLegacy.CustomInfo(k))))
+                        End Sub
         Answering(Sub() frm.ShowDialog(), CType(
             Sub(w As Form)
                 arrGrades = frm.cboSplineEXTTolClassOrGradeRevised.Items.Cast(Of Object).ToArray
                 frm.cboSplineEXTTolClassOrGradeRevised.SelectedItem = "7"
                 frm.btnUpdateAll.PerformClick()
-                GetCAD().ActivateDoc2(objLegacy.GetTitle(), True, 0)
-                Assert.Empty(Answering(Sub() frm.btnSpurLink.PerformClick()))
+                LinkAfter(objDIN)
+                LinkAfter(objANSI)
+                LinkAfter(objDIN)
                 arrLinked = {frm.tabEdit.SelectedIndex.ToString, frm.txtSplineEXTNumberofTeeth.Text, frm.txtSplineEXTDiametralPitch.Text, frm.txtSplineEXTLength.Text}
                 frm.nudSplineEXTNumberofTeethRevised.UpButton()
                 frm.btnUpdateAll.PerformClick()
@@ -259,6 +274,7 @@ Public Class CadTests
         Assert.Equal({"4", "5", "6", "7", "8", "9", "10", "11", "12"}, arrGrades)
         Assert.Equal("7", objDIN.ConfigurationManager.ActiveConfiguration.CustomPropertyManager.Get("Tolerance Grade"))
         Assert.Equal({"2", "18", "16.0000", "1.2500 in"}, arrLinked)
+        Assert.Equal({arrKeys(0), arrKeys(0)}, arrKeys.Skip(1))
         ' 19 teeth at diametral pitch 16: pitch diameter 1.1875 in.
         Assert.Equal({"19", "1.2500 in", "1.1875 in", "1"}, {"Number of Teeth", "External Spline Length", "Pitch Diameter (Ref)", "Type of Fit"}.Select(Function(k) objLegacy.CustomInfo(k)))
     End Sub
