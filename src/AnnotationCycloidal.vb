@@ -130,7 +130,7 @@ Public Class AnnotationCycloidal
         If Eccentric_Radius Then strData += CadCase("Eccentric Radius:".PadRight(shtLength)) + strHeader + """Eccentric Radius""" + vbCrLf
         If Number_of_Lobes Then strData += CadCase("Lobes:".PadRight(shtLength)) + strHeader + """Lobes""" + vbCrLf
         If Pin_Diameter Then strData += CadCase("Pin Diameter:".PadRight(shtLength)) + strHeader + """Pin Diameter""" + vbCrLf
-        If Pitch_Diameter Then strData += ("Pitch Diameter:".PadRight(shtLength)) + strHeader + """Pitch Diameter""" + vbCrLf
+        If Pitch_Diameter Then strData += CadCase("Pitch Diameter:".PadRight(shtLength)) + strHeader + """Pitch Diameter""" + vbCrLf
         If r1 Then strData += CadCase("r1:".PadRight(shtLength)) + strHeader + """r1""" + vbCrLf
         If r2 Then strData += CadCase("r2:".PadRight(shtLength)) + strHeader + """r2""" + vbCrLf
         If Thickness Then strData += CadCase("Thickness:".PadRight(shtLength)) + strHeader + """Thickness""" + vbCrLf
