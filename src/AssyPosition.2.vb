@@ -540,7 +540,7 @@ Partial Public Class AssyPosition
                 x = value
                 y = Me.dblYdelta
                 sngAdjustment = 0.0
-                If x < 0 And y > 0 Then
+                If x < 0 And y >= 0 Then
                     sngAdjustment = 180
 
                 ElseIf x < 0 And y < 0 Then
@@ -569,9 +569,13 @@ Partial Public Class AssyPosition
                     objSprocket1 = TryCast(objComponent, Sprocket)
                 End If
 
-                ' An offset of 0 sets the angle to 0 instead of dividing y by 0, whatever y
-                ' is.
-                If value = 0 Then
+                ' An offset of 0 sets the angle to 90 or 270 by the sign of y, or 0 when y
+                ' is 0, instead of dividing y by 0.
+                If value = 0 And y > 0 Then
+                    Me.sngMateAngle = 90.0
+                ElseIf value = 0 And y < 0 Then
+                    Me.sngMateAngle = 270.0
+                ElseIf value = 0 Then
                     Me.sngMateAngle = 0.0
                 Else
                     ' Math.Atan only returns -90 to 90 degrees, so sngAdjustment moves the
