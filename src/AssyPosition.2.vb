@@ -596,9 +596,9 @@ Partial Public Class AssyPosition
                     '-------------------------------------------------------------------------
                     ' Handle the spur gear to spur gear case.  Mate along the radius.
                     '-------------------------------------------------------------------------
-                    sngY = Me.dblY
-                    ' Unlike the belt branch, this uses dblY rather than dblYdelta and leaves
-                    ' sngMateAngle unchanged. Example: value 6 and dblY 8 store a spur centre
+                    sngY = Me.dblYdelta
+                    ' Like the belt branch, this pairs the value with dblYdelta, but it leaves
+                    ' sngMateAngle unchanged. Example: value 6 and dblYdelta 8 store a spur centre
                     ' distance of 10. Any other component on a gear mate stores nothing, and
                     ' its X comes from the parent in the getter.
                     If TypeOf objComponent Is Spur Then

@@ -189,12 +189,16 @@ Partial Public Class AssyPosition
                     ' -90.
                     sngMateAngle = Math.Atan(y / x) / (Math.PI / 180) + fltCorrectAngle
                 Else
-                    ' A zero Y always gives angle 0, even when x is negative.
-                    sngMateAngle = 0
+                    ' A zero Y gives angle 180 when x is negative, otherwise 0.
+                    If x < 0 Then
+                        sngMateAngle = 180
+                    Else
+                        sngMateAngle = 0
+                    End If
                 End If
 
             ElseIf Me.intMateType = MateType.Gear Then
-                Dim x As Double = Me.dblX
+                Dim x As Double = Me.dblXdelta
                 If TypeOf Me.objComponent Is Spur Then
                     ' For a Gear mate on a non-Spur component the value is discarded.
                     Me.dblCenterDistanceSpur = Math.Sqrt((value ^ 2) + (x ^ 2))
@@ -216,7 +220,12 @@ Partial Public Class AssyPosition
             End If
         End Get
         Set(ByVal value As Double)
-            Me.dblY = value
+            Dim objParentAssyPosition As AssyPosition = Me.objParentAssyPosition
+            If objParentAssyPosition IsNot Nothing AndAlso Me.intMateType <> MateType.Belt_or_Chain AndAlso Me.intMateType <> MateType.Gear Then
+                Me.dblY = value + objParentAssyPosition.dblY
+            Else
+                Me.dblY = value
+            End If
 
         End Set
     End Property
