@@ -141,7 +141,7 @@ Partial Public Class AssyPosition
         Get
             ' When locked, the extension is derived from the locked distance, not read from
             ' m_dblCenterDistanceExtension.
-            If CType(colSpurExpCenterDist(2), CheckBoxKC).Checked Then
+            If colSpurExpCenterDist.Count > 1 AndAlso CType(colSpurExpCenterDist(2), CheckBoxKC).Checked Then
                 dblCenterDistanceExtension = m_dblCenterDistanceLocked - dblCenterDistanceSpur
 
             Else
@@ -173,7 +173,7 @@ Partial Public Class AssyPosition
             ' When locked, the absolute distance is stored. Otherwise only the offset from the
             ' calculated distance is kept, so the offset follows later changes to either gear.
             ' Calculated 3.000 and set 3.010 store 0.010.
-            If CType(colSpurExpCenterDist(2), CheckBoxKC).Checked Then
+            If colSpurExpCenterDist.Count > 1 AndAlso CType(colSpurExpCenterDist(2), CheckBoxKC).Checked Then
                 'Locked
                 m_dblCenterDistanceLocked = value
             Else
@@ -424,11 +424,8 @@ Partial Public Class AssyPosition
                     Dim dblinbetween As Double = 0
                     Dim dblalpha As Double = Cos(dblPressureAngle)
 
-                    ' The order matters: the internal case replaces the cosine with the angle
-                    ' itself, and the helical case below then overrides both.
-                    If objGear.External_Internal_Rack = Spur.ExternalInternalRack.Internal Or objMateGear.External_Internal_Rack = Spur.ExternalInternalRack.Internal Then dblalpha = dblPressureAngle
-
-                    If objGear.dblHelicalAngle > 0.001 Then dblalpha = Cos(Atan(dblPressureAngle) * Cos(objGear.dblHelicalAngle * Math.PI / 180)) / (Cos(objGear.dblHelicalAngle * Math.PI / 180) ^ 2)
+                    ' An internal pair keeps this cosine; the helical case below overrides it.
+                    If objGear.dblHelicalAngle > 0.001 Then dblalpha = Cos(Atan(Tan(dblPressureAngle) * Cos(objGear.dblHelicalAngle * Math.PI / 180))) / (Cos(objGear.dblHelicalAngle * Math.PI / 180) ^ 2)
                     If objGear.External_Internal_Rack = Spur.ExternalInternalRack.Internal Then
                         ' (ratio ± 1)·(√((Do/D)² − cos²φ) − sin φ). Do 2.2, D 2, φ 20° give
                         ' 0.2298; with sngGearRatio 2 that is ×3 = 0.689. If Do/D is below cos φ,
