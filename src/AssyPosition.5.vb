@@ -31,7 +31,7 @@ Partial Public Class AssyPosition
     <Browsable(False)>
     Public ReadOnly Property Start_of_Active_Profile_Gear() As String
         Get
-            Return Format((dblSAPDiameter(0)), DefaultGTX.objSpurGear1.strDecimals & DefaultGTX.objSpurGear1.LengthUnits)
+            Return Format((dblSAPDiameter(0)), DefaultGTX.objSpurGear2.strDecimals & DefaultGTX.objSpurGear2.LengthUnits)
         End Get
     End Property
 
@@ -328,7 +328,7 @@ Partial Public Class AssyPosition
                         ' tip's distance from its tangency point at the same scale. sqrt((x − b)²
                         ' + Db²) turns the remainder back into a diameter on this gear.
                         Dim dblx As Double = 2 * dblCenterDistanceActual * Math.Sin(dblWorkingPressureAngle(Me, objParentAssyPosition) * (Math.PI / 180))
-                        Dim dblb As Double = System.Math.Sqrt((objSpurParent.dblMajorDiameter / objSpurParent.Inch * objSpurParent.Inch) ^ 2 - (objSpurParent.dblBaseDiameter / objSpurParent.Inch * objSpurParent.Inch) ^ 2)
+                        Dim dblb As Double = System.Math.Sqrt((objSpurParent.dblMajorDiameter / objSpurParent.Inch * objSpurMe.Inch) ^ 2 - (objSpurParent.dblBaseDiameter / objSpurParent.Inch * objSpurMe.Inch) ^ 2)
                         Dim dblcsqr As Double = objSpurMe.dblBaseDiameter ^ 2
                         Return System.Math.Sqrt((dblx - dblb) ^ 2 + dblcsqr)
                     Else
@@ -394,6 +394,7 @@ Partial Public Class AssyPosition
 
                 Catch ex As Exception
                     m_dblApproachLength = 0
+                    m_dblRecessLength = 0
                 End Try
 
                 If DefaultGTX.objSpurGear2.External_Internal_Rack = Spur.ExternalInternalRack.Internal _
@@ -776,7 +777,7 @@ Partial Public Class AssyPosition
         Get
             Dim dblP1 As Double, dblP2 As Double, dblP3 As Double, dblE2 As Double, dblF3 As Double, dblG1 As Double, dblH2 As Double
             If TypeOf objComponent Is Spur Then
-                Return Format((dblLPSTC(False, dblP1, dblP2, dblP3, dblE2, dblF3, dblG1, dblH2)), DefaultGTX.objSpurGear1.strDecimals & DefaultGTX.objSpurGear1.LengthUnits)
+                Return Format((dblLPSTC(False, dblP1, dblP2, dblP3, dblE2, dblF3, dblG1, dblH2)), DefaultGTX.objSpurGear2.strDecimals & DefaultGTX.objSpurGear2.LengthUnits)
             Else
                 Return "n/a"
             End If
