@@ -215,6 +215,7 @@ Partial Public Class AssyPosition
                     ' With the checkbox at index 2 ticked, the entered value is taken straight as
                     ' the actual distance, with no range test and no dialog.
                     If CType(colSpurExpCenterDist(2), CheckBoxKC).Checked = True Then
+                        If dblCenterDistanceActual <> dblValue Then IsDirty = True
                         dblCenterDistanceActual = dblValue
                     Else
                         DefaultGTX.objSpurGear2.blnUpdatingCenterDistance = True
@@ -280,7 +281,7 @@ Partial Public Class AssyPosition
                                     AddMod - DefaultGTX.objSpurGear2.dblAddModCoef
                             End If
                         ElseIf blnResult = res.rbAddModPinionOnly.Checked Then
-                            DefaultGTX.objSpurGear1.dblAddModCoef = _AddModDiff - DefaultGTX.objSpurGear2.dblAddModCoef
+                            DefaultGTX.objSpurGear1.dblAddModCoef = _AddModDiff + DefaultGTX.objSpurGear1.dblAddModCoef - DefaultGTX.objSpurGear2.dblAddModCoef
                         ElseIf blnResult = res.rbAddModGearOnly.Checked Then
                             DefaultGTX.objSpurGear2.dblAddModCoef = _AddModDiff
                         ElseIf blnResult = res.rbCDE.Checked Then
@@ -293,6 +294,7 @@ Partial Public Class AssyPosition
                             End If
                         End If
                         res.Close()
+                        res.Dispose()
 
                     End If
                 End If
@@ -651,7 +653,7 @@ Partial Public Class AssyPosition
 
             If b Then
                 Dim objSpur As Spur = CType(objComponent, Spur)
-                If (m_dblCenterDistanceExtension <> d) Then
+                If (dblCenterDistanceExtensionBacklash <> d) Then
                     IsDirty = True
                 End If
                 ' This inverts the getter: 0.00728 at 20 degrees gives an extension of 0.01. The
@@ -701,6 +703,7 @@ Partial Public Class AssyPosition
                 ' at the pitch diameter, which then becomes an extension as in the backlash
                 ' setter.
                 offset = Tan(d / 120 * d2r) * objSpur.dblPitchDiameter
+                If dblCenterDistanceExtension <> offset / Tan(objSpur.dblPressureAngle * d2r) / 2 Then IsDirty = True
                 dblCenterDistanceExtension = offset / Tan(objSpur.dblPressureAngle * d2r) / 2
             End If
         End Set
