@@ -114,8 +114,8 @@ Partial Public Class AssyPosition
 
                         End If
 
-                        dblSpurTotal = dblInvAlpha + ((objSelectedSpur.dblDiametralPitch * (dblSpur1Tooth + dblSpur2Tooth) - (Math.PI)) / (objComponent2.intNumberOfTeeth))
-                        dblSpur2PitchDiameter = objComponent2.intNumberOfTeeth / (2 * objComponent2.dblDiametralPitch)
+                        dblSpurTotal = dblInvAlpha + ((objSelectedSpur.dblDiametralPitch * (dblSpur1Tooth + dblSpur2Tooth) - (Math.PI)) / (objSelectedSpur.intNumberOfTeeth))
+                        dblSpur2PitchDiameter = objSelectedSpur.intNumberOfTeeth / (2 * objSelectedSpur.dblDiametralPitch)
                         dblSpur2Pitch = Formulas.Involute(dblSpurTotal)
                         dblSpurTotal = Math.Cos(objComponent2.dblPressureAngle * 0.017453292519943295) / Math.Cos(dblSpur2Pitch) * dblSpur2PitchDiameter * objSelectedSpur.Inch
 
