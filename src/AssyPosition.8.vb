@@ -299,15 +299,15 @@ Partial Public Class AssyPosition
                         ' This keeps a zero centre distance out of the ArcSin argument, where it
                         ' would be the divisor.
                         If dblCenterDistanceChain = 0 Then
-                            dblArcStraddling = objSpr.dblPitchDiameter * System.Math.PI
+                            dblLength = objSpr.dblPitchDiameter * System.Math.PI
                         Else
                             dblArcStraddling = Formulas.ArcSin((sngPitchRadius1 - sngPitchRadius2) / dblCenterDistanceChain)
+                            ' The chain wraps (pi + 2a)/(2 pi) of the larger sprocket's pitch line
+                            ' and (pi - 2a)/(2 pi) of the smaller one's, with a in radians. Two
+                            ' straight spans of C·cos(a) are added. With a = 0, two 20-tooth
+                            ' sprockets at 0.5 pitch and C = 10 give 5 + 5 + 20 = 30.
+                            dblLength = (Math.PI + 2 * dblArcStraddling) / (2 * Math.PI) * intNumberofTeeth1 * objSpr.dblChainPitch + (Math.PI - 2 * dblArcStraddling) / (2 * Math.PI) * intNumberofTeeth2 * objSpr.dblChainPitch + 2 * dblCenterDistanceChain * Math.Cos(dblArcStraddling)
                         End If
-                        ' The chain wraps (180 + 2a)/360 of the larger sprocket's pitch line and
-                        ' (180 - 2a)/360 of the smaller one's. Two straight spans of C·cos(a) are
-                        ' added. With a = 0, two 20-tooth sprockets at 0.5 pitch and C = 10 give 5
-                        ' + 5 + 20 = 30.
-                        dblLength = (180 + 2 * dblArcStraddling) / 360 * intNumberofTeeth1 * objSpr.dblChainPitch + (180 - 2 * dblArcStraddling) / 360 * intNumberofTeeth2 * objSpr.dblChainPitch + 2 * dblCenterDistanceChain * Math.Cos(dblArcStraddling)
                     Else
                         dblLength = 0
                     End If
