@@ -631,8 +631,8 @@ Partial Public Class AssyPosition
         ' Return the X difference between this component X position and the parent X position.
         '-----------------------------------------------------------------------------------------------
         Get
-            ' With no parent the delta is the absolute X. The setter hands the value to dblX
-            ' unchanged, and dblX's setter decides by mate type how it is stored.
+            ' With no parent the delta is the absolute X. The setter adds the parent's X for
+            ' mates other than belt and gear, whose dblX setter takes the value as an offset.
             Dim objAssyPosition As AssyPosition
 
             objAssyPosition = Me.objParentAssyPosition
@@ -644,7 +644,12 @@ Partial Public Class AssyPosition
 
         End Get
         Set(ByVal value As Double)
-            Me.dblX = value
+            Dim objParentAssyPosition As AssyPosition = Me.objParentAssyPosition
+            If objParentAssyPosition IsNot Nothing AndAlso Me.intMateType <> MateType.Belt_or_Chain AndAlso Me.intMateType <> MateType.Gear Then
+                Me.dblX = value + objParentAssyPosition.dblX
+            Else
+                Me.dblX = value
+            End If
         End Set
     End Property
 

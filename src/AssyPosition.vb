@@ -427,8 +427,9 @@ Partial Public Class AssyPosition
         End Get
         Set(ByVal value As String)
             ' Blocks circular meshing. The walk starts at the chosen position and climbs its
-            ' parents. Within the first seven positions of that chain, finding one whose mate is
-            ' already this position leaves blnAllowed False, and the change is dropped.
+            ' parents. Within the first eight positions of that chain, finding one whose mate is
+            ' already this position, or a chain longer than eight, leaves blnAllowed False, and
+            ' the change is dropped.
             Dim str As String = strName
             Dim blnAllowed As Boolean = False
 
@@ -464,6 +465,7 @@ Partial Public Class AssyPosition
                                                                                 blnAllowed = True
                                                                             End If
                                                                         End If
+                                                                    Else
                                                                         blnAllowed = True
                                                                     End If
                                                                 End If
@@ -558,7 +560,7 @@ Partial Public Class AssyPosition
             If Me.objComponent IsNot Nothing Then
                 Return Me.objComponent.strDecimals
             Else
-                Return "in"
+                Return "0.0000"
             End If
         End Get
     End Property
@@ -663,18 +665,18 @@ Partial Public Class AssyPosition
         If ap IsNot Nothing Then Return ap
 
         ' With no parent, this searches for a spline of the opposite kind whose parent holds this
-        ' same component, matched by component name. Such a position with no parent throws on the
-        ' lookup below.
+        ' same component, matched by component name. Such a position with no parent is skipped by
+        ' the lookup below.
         If TypeOf objComponent Is SplineExternal Then
             For Each ap In objAssemblyGearTeq.colAssyPositions
                 If TypeOf ap.objComponent Is SplineInternal Then
-                    If ap.objParentAssyPosition.objComponent.strName = objComponent.strName Then Return ap
+                    If ap.objParentAssyPosition IsNot Nothing AndAlso ap.objParentAssyPosition.objComponent.strName = objComponent.strName Then Return ap
                 End If
             Next
         ElseIf TypeOf objComponent Is SplineInternal Then
             For Each ap In objAssemblyGearTeq.colAssyPositions
                 If TypeOf ap.objComponent Is SplineExternal Then
-                    If ap.objParentAssyPosition.objComponent.strName = objComponent.strName Then Return ap
+                    If ap.objParentAssyPosition IsNot Nothing AndAlso ap.objParentAssyPosition.objComponent.strName = objComponent.strName Then Return ap
                 End If
             Next
         End If
@@ -735,7 +737,7 @@ Partial Public Class AssyPosition
             ' Text that fails to parse leaves the value unchanged. Unlike RPM, the delta setters
             ' do not mark the position dirty.
             ExtractLinearValue(value, db1, 4, LengthUnits, blnSuccess)
-            If (blnSuccess = True) Then dblX = db1
+            If (blnSuccess = True) Then dblXdelta = db1
         End Set
     End Property
 
