@@ -139,7 +139,14 @@ Imports System.ComponentModel
             ' an A section without deep groove, Xpulley is 0.125 inch, so an OD of 5.25 inch gives
             ' a 5.0 inch pitch diameter. Xpulley depends on the section and the deep-groove flag,
             ' so set those before the OD.
-            If blnOK Then dblPitchDiameter = CDbl(sngTemp) - Xpulley * 2#
+            ' Poly-V sections invert dblPulleyOD by adding twice DIN7867_DepthStart.
+            If blnOK Then
+                If Belt_Section < BeltType.H_PolyV_Pulley Then
+                    dblPitchDiameter = CDbl(sngTemp) - Xpulley * 2#
+                Else
+                    dblPitchDiameter = CDbl(sngTemp) + DIN7867_DepthStart * 2#
+                End If
+            End If
         End Set
     End Property
     <Browsable(False)> Public Property strNotes() As String
@@ -1237,6 +1244,8 @@ Imports System.ComponentModel
             Next i
         Next
         PenArc.Dispose()
+        PenLine.Dispose()
+        PenVee.Dispose()
     End Sub
 #End Region
 #Region "Part Modeling"
@@ -1331,8 +1340,8 @@ Imports System.ComponentModel
 
             If Not m_colRevolveEntities Is Nothing Then
                 intCount = CShort(m_colRevolveEntities.Count)
-                For i = 0 To intCount
-                    m_colRevolveEntities.Remove(0)
+                For i = 1 To intCount
+                    m_colRevolveEntities.Remove(1)
                 Next i
             End If
             ' Same bottom width as Dpoly in DrawPulleyVBelt; a change to one formula must be made
@@ -1477,7 +1486,7 @@ Imports System.ComponentModel
             tmpLine.Xe = dblMidPlane
             tmpLine.Ye = 0.0#
             tmpLine.Restraint(0) = EntitiesCI.Restraints.Horizontal
-            tmpLine.Restraint(0) = EntitiesCI.Restraints.Fixed
+            tmpLine.Restraint(1) = EntitiesCI.Restraints.Fixed
             Return tmpColl
         End Get
         Set(ByVal colValue As Collection)
@@ -1497,8 +1506,8 @@ Imports System.ComponentModel
 
             If Not m_colRevolveEntities Is Nothing Then
                 intCount = CShort(m_colRevolveEntities.Count)
-                For i = 0 To intCount
-                    m_colRevolveEntities.Remove(0)
+                For i = 1 To intCount
+                    m_colRevolveEntities.Remove(1)
                 Next i
             End If
             dblWidth = Wpulley
@@ -1646,8 +1655,8 @@ Imports System.ComponentModel
 
             If Not m_colRevolveEntities Is Nothing Then
                 intCount = CShort(m_colRevolveEntities.Count)
-                For i = 0 To intCount
-                    m_colRevolveEntities.Remove(0)
+                For i = 1 To intCount
+                    m_colRevolveEntities.Remove(1)
                 Next i
             End If
             dblWidth = Wpulley
@@ -1773,8 +1782,8 @@ Imports System.ComponentModel
 
             If Not m_colRevolveEntities Is Nothing Then
                 intCount = CShort(m_colRevolveEntities.Count)
-                For i = 0 To intCount
-                    m_colRevolveEntities.Remove(0)
+                For i = 1 To intCount
+                    m_colRevolveEntities.Remove(1)
                 Next i
             End If
             dblWidth = Wpulley

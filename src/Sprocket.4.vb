@@ -393,8 +393,8 @@ Partial Public Class Sprocket
             Dim myLine As LineCI
 
             If Not m_colRevolveEntities Is Nothing Then
-                For i = 0 To m_colRevolveEntities.Count
-                    m_colRevolveEntities.Remove(0)
+                For i = 1 To m_colRevolveEntities.Count
+                    m_colRevolveEntities.Remove(1)
                 Next
             End If
 
@@ -591,8 +591,8 @@ Partial Public Class Sprocket
             Dim SiInch As Double = Inch
 
             If Not m_colRevolveEntities Is Nothing Then
-                For i As Short = 0 To m_colRevolveEntities.Count
-                    m_colRevolveEntities.Remove(0)
+                For i As Short = 1 To m_colRevolveEntities.Count
+                    m_colRevolveEntities.Remove(1)
                 Next
             End If
 
