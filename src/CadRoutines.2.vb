@@ -496,12 +496,12 @@ Partial Module CadRoutines
                     If pFeat1.Pattern.PatternType = EntitiesCI.PatternType.Circular Then
                         Try
                             ' Joined-part circular patterns pass True and the scaled pattern
-                            ' radius. A failure here is ignored without a message.
+                            ' radius. A failure here shows a message.
                             CadRoutines.PatternCircularCI(objCAD, Part1, vExtrudeFeatColl(1).Name, vExtrudeFeatColl, vAxis.Name, vAxis, pFeat1.Pattern.TeethToPattern, pFeat1.Pattern.TeethToPatternGoNoGoSector, pFeat1.Pattern.RepeatIncrement, pFeat1.Pattern.Name, True, pFeat1.Pattern.dblPatternRadius * ScaleFactor)
                         Catch ex As Exception
-
+                            MessageBox.Show("The circular pattern could not be created.", "GearTrax", MessageBoxButtons.OK)
                         End Try
-                    ElseIf pFeat.Pattern.PatternType = EntitiesCI.PatternType.Linear Then
+                    ElseIf pFeat1.Pattern.PatternType = EntitiesCI.PatternType.Linear Then
                         CadRoutines.PatternLinearCI(objCAD, Part1, vExtrudeFeatColl(1).Name, vExtrudeFeatColl, vAxis.Name, vAxis, pFeat1.Pattern.TeethToPattern, pFeat1.Pattern.RepeatIncrement * 0.0254#, pFeat1.Pattern.Name)
                     End If
                 End If
@@ -564,8 +564,8 @@ Partial Module CadRoutines
                     CadRoutines.PatternCircularCI(objCAD, Part1, vExtrudeFeatColl(1).Name, vExtrudeFeatColl, vAxis.Name, vAxis, pFeat1.Pattern.TeethToPattern, pFeat1.Pattern.TeethToPatternGoNoGoSector, pFeat1.Pattern.RepeatIncrement, pFeat1.Pattern.Name, True, 0.1)
                 End If
 
-                If pFeat.AuxiliarySketch.SketchCI.Entities IsNot Nothing Then
-                    Feat1 = CadRoutines.DrawSketch(Part1, pFeat1.AuxiliarySketch.SketchCI.Entities, pFeat1.AuxiliarySketch.SketchCI.Plane, Nothing, Nothing, pFeat1.AuxiliarySketch.SketchCI.SketchName, Nothing, ScaleFactor, 0, False)
+                If pFeat1.AuxiliarySketch.SketchCI.Entities IsNot Nothing Then
+                    Feat1 = CadRoutines.DrawSketch(Part1, pFeat1.AuxiliarySketch.SketchCI.Entities, pFeat1.AuxiliarySketch.SketchCI.Plane, Nothing, Nothing, pFeat1.AuxiliarySketch.SketchCI.SketchName, Nothing, ScaleFactor1, 0, False)
                     CadRoutines.DeactivateSketch(Part1)
                 End If
 
