@@ -22,7 +22,7 @@ Partial Module CadRoutines
     Public Function RetStrCustomInfo(ByVal blnFromFile As Boolean, ByVal InfoName As String, ByVal objCadPart As Object) As String
         If blnFromFile = False Then
             Try : Return CStr(objCadPart.CustomInfo(InfoName)) : Catch fail As Exception : Return "" : End Try
-        Else : Return 0
+        Else : Return ""
         End If
     End Function
 #End Region
