@@ -289,7 +289,9 @@ Public Class CheckBoxKC
                 Using myBrush As New SolidBrush(objOptions.Style.Color_Mouse_Over)
                     GFX.FillPolygon(myBrush, pnts)
                 End Using
-                GFX.FillPolygon(New SolidBrush(objOptions.Style.Color_Mouse_Over), pnts)
+                Using myBrush As New SolidBrush(objOptions.Style.Color_Mouse_Over)
+                    GFX.FillPolygon(myBrush, pnts)
+                End Using
                 Dim FS16 As FontStyle
                 If objOptions.Style.FontLabel.Style = FontStyle.Italic Then
                     FS16 = FontStyle.Bold Or FontStyle.Italic
