@@ -575,7 +575,7 @@ Partial Friend Module CreateControls
             .Components.Add(objBevel02)
             .ForPinionGearBoth = PinionGearBoth.Gear
             .PropertyName = "intNumberOfTeeth"
-            .TabIndex = 3
+            .TabIndex = 4
         End With
         columnY += columnSpacingY
 
