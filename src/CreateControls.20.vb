@@ -731,7 +731,7 @@ Partial Module CreateControls
             .Components.Add(objSpurGear2)
             .ForPinionGearBoth = PinionGearBoth.Gear
             .PropertyName = "Number_of_teeth"
-            .TabIndex = 3
+            .TabIndex = 4
             .Column = 2
         End With
 
