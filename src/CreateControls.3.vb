@@ -456,6 +456,7 @@ Partial Module CreateControls
     ''' space to its right.
     ''' </summary>
     Sub CreateControlsCycloidalExpAnnotate()
+        colCycloidalExpAnnotate.Clear()
 
         ' The same tab strip object is added to both the Annotate and CAD collections, so both
         ' panels show it.
@@ -569,11 +570,13 @@ Partial Module CreateControls
     ''' create button.
     ''' </summary>
     Sub CreateControlsCycloidalExpCAD()
+        colCycloidalExpCAD.Clear()
         colCycloidalExpCAD.Add(myCycloidalTabCAD)
 
         'Tabs
         '=====================================================================================================
         With myCycloidalTabCAD
+            .colTabs.Clear()
             Dim tabCreate As New TabKC
             tabCreate.Name = objOptions.Language.Create
             tabCreate.PropertyName = "Create"
@@ -630,6 +633,7 @@ Partial Module CreateControls
             ' two members, or Items(1) throws ArgumentOutOfRangeException, and reordering the enum
             ' changes the default.
             .Text = .Items(1).ToString
+            .Components.Clear()
             .Components.Add(objCycloidalSet)
             .PropertyName = "Create_Lobes_and_or_Pins"
         End With
