@@ -520,8 +520,7 @@ Partial Module CreateControls
             ' The side button is placed at 450 - 10 = 440, filling the 10 px strip just left of
             ' the internal column on the same row.
             .Width = middleColWidth : .Left = dimensionsBoxLeft - .Width : .Top = columnY : .Height = defaultHeight
-            .Components.Add(objSpurGear2)
-            .ForPinionGearBoth = PinionGearBoth.Gear
+            .Components.Add(objSplineEXT)
             .UniqueName = "SplineEXTDiameterMajor"
             .ArrowInCenter = True : .MouseOverText = "Diameters"
         End With
