@@ -324,6 +324,7 @@ Partial Module CreateControls
     lblColumnSplineTeethWidths.PropertyName = "Space_Width_and_Tooth_Thickness"
     lblColumnSplineTeethWidths.Left = intFormWidthSplineDiameter(1) + (intFormWidthSplineDiameter(2) - intFormWidthSplineDiameter(1)) / 2 - 10
     lblColumnSplineTeethWidths.Top = 40
+    lblColumnSplineTeethWidths.FontSize = 16
     lblColumnSplineTeethWidths.Text_Alignment = TextAlignment.Center
     lblColumnSplineTeethWidths.VisibleEnabledOnExpandedOnly = True
 
@@ -341,6 +342,7 @@ Partial Module CreateControls
       colSplinesExpWidths.Add(lblColumnInternal)
       .Text = objOptions.Language.INTERNAL.ToString() & ":"
       .PropertyName = "INTERNAL"
+      .FontSize = 14
       .Left = internalX + defaultWidth / 2
       .Top = columnY
       .Text_Alignment = TextAlignment.Center
