@@ -248,7 +248,7 @@ Partial Module CreateControls
 
         objLabel = New LabelKC()
         colControlsGearBelt.Add(objLabel)
-        objLabel.Text = objOptions.Language.Flange_Thickness.ToString() & ":"
+        objLabel.Text = objOptions.Language.Whole_Depth.ToString() & ":"
         objLabel.PropertyName = "Whole_Depth"
         objLabel.Left = intValueX2 - intLabelWidth
         objLabel.Top = columnY + 3
@@ -447,6 +447,7 @@ Partial Module CreateControls
 
         ' The same tab strip object used by the CAD panel is added here too, so both panels show
         ' the Create and Annotate tabs.
+        colGearBeltExpAnnotate.Clear()
         colGearBeltExpAnnotate.Add(myGearBeltTabCAD)
 
         'add property grid for insert table
@@ -556,8 +557,10 @@ Partial Module CreateControls
 
         ' Tab captions come from the language table, while PropertyName stays a fixed key. That
         ' keeps each tab identifiable whatever the display language is.
+        colGearBeltExpCAD.Clear()
         colGearBeltExpCAD.Add(myGearBeltTabCAD)
         With myGearBeltTabCAD
+            .colTabs.Clear()
 
             Dim objTabForPanel As TabKC
 
