@@ -193,7 +193,7 @@ Partial Module CreateControls
             For Each member In [Enum].GetValues(GetType(Options.enmDecimalPlaces))
                 .Items.Add(member)
             Next
-            .Text = objOptions.Decimal_Places.ToString & ":"
+            .Text = objOptions.Decimal_Places.ToString
             .Components.Add(objOptions)
             .PropertyName = "Decimal_Places"
             .FontStyle = FontStyle.Regular
@@ -221,7 +221,7 @@ Partial Module CreateControls
             For Each member In [Enum].GetValues(GetType(ciUnits))
                 .Items.Add(member)
             Next
-            .Text = objOptions.Default_Units.ToString & ":"
+            .Text = objOptions.Default_Units.ToString
             .Components.Add(objOptions)
             .PropertyName = "Default_Units"
             .FontStyle = FontStyle.Regular
@@ -564,9 +564,9 @@ Partial Module CreateControls
             For Each member In [Enum].GetValues(GetType(Options.SWVersion))
                 .Items.Add(member)
             Next
-            ' Items(1) is a boxed enum member, and it becomes its member name when assigned to
+            ' Items(1) is a boxed enum member, and its ToString gives the member name for
             ' Text. The same two-member rule as the line-weight list applies.
-            .Text = .Items(1)
+            .Text = .Items(1).ToString
             .Components.Add(objOptions)
             .PropertyName = "cboCADVersion"
             .FontStyle = FontStyle.Regular
