@@ -790,9 +790,12 @@ Module CreateModelsGTX
 
                         End If
 
+                        Dim strSavedCadFileLocation As String = m_strCadFileLocation
+                        m_strCadFileLocation = mypath
                         swModelCarrierPlate = ModifyCarrierPlate(swApp, _
                                 objCadAssy, mypath, objC, objPlanetCarrierFirstGearSet, _
                                 objAPH, 0.0254, strcarrierplainname)
+                        m_strCadFileLocation = strSavedCadFileLocation
 
                         If swModelCarrierPlate Is Nothing Then
                             objGearTeq.blnCreatingModel = False
@@ -881,7 +884,7 @@ Module CreateModelsGTX
                         If objCadAdd Is Nothing Then
                             MessageBox.Show(myFile & "  add is nothing")
                         End If
-                        UnfixPartCad(objCadAssy, objC.strName & "_nut-1@" & strAssyName)
+                        UnfixPartCad(objCadAssy, objC.strName & "_worm-1@" & strAssyName)
                     End If
                 ElseIf TypeOf (objC) Is ACMEScrewThreadSet Then
                     ' Add Nut
@@ -894,7 +897,7 @@ Module CreateModelsGTX
                     If objCadAdd Is Nothing Then
                         MessageBox.Show(myFile & "  add is nothing")
                     End If
-                    UnfixPartCad(objCadAssy, objC.strName & "_screw-1@" & strAssyName)
+                    UnfixPartCad(objCadAssy, objC.strName & "_nut-1@" & strAssyName)
                     ' Add Screw
                     myFile = mypath & objC.strName & "_screw" & strPartExtension
                     ' The screw is turned a further π/2 (90°) about Z relative to the nut.
