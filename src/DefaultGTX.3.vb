@@ -31,7 +31,7 @@ Partial Module DefaultGTX
 
     ' A file without "ProductType" on its third line skips conversion but still zooms and returns
     ' True.
-    If InStr(strArray(2), "ProductType") Then
+    If strArray.Length > 2 AndAlso InStr(strArray(2), "ProductType") Then
       If InStr(strArray(2), "Spur/Helical") Then 'Could also be a rack or meshed set
         Dim colSpurs As Collection = ConvertGearTraxFile.OpenLegacyGearTraxSpur(strArray, FileNameString)
         ' Collection indexes start at 1.
@@ -56,6 +56,7 @@ Partial Module DefaultGTX
         UpdateTABs()
       Else
         MessageBox.Show("Only spur gear files can be converted.", "GearTrax", MessageBoxButtons.OK)
+        blnOpeningFile = False
         Return False
       End If
     End If
