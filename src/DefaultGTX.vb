@@ -163,9 +163,10 @@ Partial Module DefaultGTX
         Try
             ' FileMode.Create replaces any existing options file, so whatever was saved before is
             ' lost once this opens.
-            Dim fs As New FileStream(strFile, FileMode.Create)
-            sf.Serialize(fs, objOptions)
-            fs.Close()
+            Using fs As New FileStream(strFile, FileMode.Create)
+                sf.Serialize(fs, objOptions)
+                fs.Close()
+            End Using
         Catch ex As Exception
             ' Any failure, such as a missing folder or denied access, is only shown to the user.
             ' The caller carries on unaware that nothing was saved.
