@@ -172,6 +172,8 @@ Public Class Elliptical
         DrawRoutines.DrawSpline2D(G, p2, GetMinorCurve(720, False), StartPoint.X, StartPoint.Y, 0, 0, 0, 0, 0, _
         myAP.dblX, 0, 0, myAP.sngMateCompensateAngle * CSng(1), _
         sngEW, sngNS, Scale / Fctr, 0.25, ptsDummy, False)
+        p.Dispose()
+        p2.Dispose()
 
         DrawRoutines.DrawSpline2D(G, myPen, GetMajorCurve(720, False, 0), StartPoint.X, StartPoint.Y, 0, 0, 0, 0, 0, _
         myAP.dblX, 0, 0, myAP.sngMateCompensateAngle * CSng(1), _
@@ -334,7 +336,7 @@ Public Class Elliptical
         Dim dblCenterLength As Double = dblCirclePitch * intTooth + dblCirclePitch / 2
 
         For ii As Short = 0 To CShort(intPoints - 1)
-            If dblCenterLength >= dblLengthSoFar(ii) + dblCirclePitch / 2 And dblCenterLength <= dblLengthSoFar(CShort(ii + 1)) + dblCirclePitch / 2 Then
+            If dblCenterLength >= dblLengthSoFar(ii) And dblCenterLength <= dblLengthSoFar(CShort(ii + 1)) Then
                 Dim dblLength1 As Double = dblLengthSoFar(ii)
                 Dim dblLength2 As Double = dblLengthSoFar(CShort(ii + 1))
                 Dim dblRatio As Double = (dblCenterLength - dblLength1) / (dblLength2 - dblLength1)
@@ -343,12 +345,15 @@ Public Class Elliptical
                 Try
                     xyAng(iIndex) = X
                     xyAng(iIndex + 1) = Y
+                    ' The normal is taken from the segment itself: the point angles jump by PI and
+                    ' 2·PI where the pitch curve crosses the +y axis, so their mean fails there.
+                    Dim dblNormal As Double = (360 - Formulas.CalculateLineAngle(dblX(ii), dblY(ii), dblX(CShort(ii + 1)), dblY(CShort(ii + 1)))) * (Math.PI / 180) - System.Math.PI / 2
                     ' The last tooth of a single lobe sits at the seam, so its normal is turned by
                     ' PI.
                     If intNumberOfTeeth = intTooth And intLobes = 1 Then
-                        xyAng(iIndex + 2) = (dblAngle(ii) + dblAngle(CShort(ii + 1)) - System.Math.PI) / 2 + System.Math.PI
+                        xyAng(iIndex + 2) = dblNormal + System.Math.PI
                     Else
-                        xyAng(iIndex + 2) = (dblAngle(ii) + dblAngle(CShort(ii + 1)) - System.Math.PI) / 2
+                        xyAng(iIndex + 2) = dblNormal
                     End If
                 Catch ex As Exception
                 End Try
@@ -383,9 +388,9 @@ Public Class Elliptical
         ' returned. CheckForLineCrossingOutsideCurve reads this cache, so the adder of the last
         ' rebuild sets the tip limit used while flanks are generated.
         If Recalc Or dblxy(0) = 0 Then
-            ' The offset is the addendum scaled by the coefficient and widened by adder; 0.2
-            ' pushes the curve 20% further out.
-            dblxy = CalcOffsets(iPoints, dblAddendum * dblCoefficientAddendum * (1 + adder))
+            ' The offset is the addendum, which already includes the coefficient, widened by
+            ' adder; 0.2 pushes the curve 20% further out.
+            dblxy = CalcOffsets(iPoints, dblAddendum * (1 + adder))
         End If
 
         Return dblxy
@@ -1811,6 +1816,11 @@ Public Class Elliptical
                 Dim LeadSpline() As Double = GetSplineTrailing(ii, 0.25)
                 Dim TrailSpline() As Double = GetSplineLeading(ii + 1, 0.25)
 
+                If LeadSpline Is Nothing Then
+                    GetMajorCurve(m_intPointsMMcurves, True, 0)
+                    Return Nothing
+                End If
+
                 JoinSplines(LeadSpline, TrailSpline)
 
                 colEntities.Add(New SplineCI)
@@ -1872,7 +1882,10 @@ Public Class Elliptical
             eSpline.intSplineNumber = intCounter
 
             ' Without a last flank no closed profile can be built.
-            If eSpline.DB Is Nothing Then Return Nothing
+            If eSpline.DB Is Nothing Then
+                GetMajorCurve(m_intPointsMMcurves, True, 0)
+                Return Nothing
+            End If
 
             'for the first curve
             'First draw the start point to origin points and back to to find point that intersect
@@ -2033,6 +2046,10 @@ Public Class Elliptical
                 Dim TrailSpline() As Double = GetSplineLeading(ii + 1, 0.25)
                 If LeadSpline IsNot Nothing And TrailSpline IsNot Nothing Then
                     JoinSplines(LeadSpline, TrailSpline)
+                End If
+                If LeadSpline Is Nothing Then
+                    GetMajorCurve(m_intPointsMMcurves, True, 0)
+                    Return Nothing
                 End If
                 colTeethEntities2lobes.Add(New SplineCI)
                 intCounter += 1
