@@ -162,6 +162,7 @@ Partial Public Class Form1
             Try
                 Process.Start(strFileName)
             Catch ex As Exception
+                MessageBox.Show("The " & strFileName & " could not be opened. " & ex.Message, "GearTrax", MessageBoxButtons.OK)
             End Try
         Else
             MessageBox.Show("The " & strFileName & " could not be located.", "GearTrax", MessageBoxButtons.OK)
@@ -204,6 +205,7 @@ Partial Public Class Form1
                 ' Copy the window image into the image in memory (SRCCOPY).
                 GDI32.BitBlt(dc2, 0, 0, Me.Width, Me.Height, dc1, 0, 0, &HCC0020)
                 ' Clone the captured image.
+                If m_Image IsNot Nothing Then m_Image.Dispose()
                 m_Image = CType(tempBit.Clone, Bitmap)
                 ' Release the device contexts.
                 f.ReleaseHdc(dc1)
@@ -211,6 +213,7 @@ Partial Public Class Form1
                 ' Dispose of the objects.
                 f.Dispose()
                 g.Dispose()
+                tempBit.Dispose()
             End Using
         End Using
 
