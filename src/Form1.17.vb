@@ -146,12 +146,12 @@ Partial Public Class Form1
             DefaultGTX.objSpurGear1 = objSpurAssy.colAssyComponents(1)
             DefaultGTX.objSpurGear2 = objSpurAssy.colAssyComponents(2)
             If objSpurAssy.colAssyComponents.Count > 2 Then
-                DefaultGTX.objAPSpurGear2 = objSpurAssy.colAssyPositions(3)
-                DefaultGTX.objSpurGear2 = objSpurAssy.colAssyComponents(3)
+                DefaultGTX.objAPSpurGear3 = objSpurAssy.colAssyPositions(3)
+                DefaultGTX.objSpurGear3 = objSpurAssy.colAssyComponents(3)
             End If
             If objSpurAssy.colAssyComponents.Count > 3 Then
-                DefaultGTX.objAPSpurGear2 = objSpurAssy.colAssyPositions(4)
-                DefaultGTX.objSpurGear2 = objSpurAssy.colAssyComponents(4)
+                DefaultGTX.objAPSpurGear4 = objSpurAssy.colAssyPositions(4)
+                DefaultGTX.objSpurGear4 = objSpurAssy.colAssyComponents(4)
             End If
             SwitchComponentScreen(0)
             SetUpPlanetaryAlso(Default1.objAssemblyGearTeq.Mode_Planet)
