@@ -359,9 +359,9 @@ Partial Public Class frmGearTrax
                 Static SavedTop As Int16
 
                 ' The toggle restores the window only when the height exactly equals the primary
-                ' screen height. On the first double-click the saved values are still 0, so a
-                ' window already at full height would get height 0 and top 0.
-                If Me.Height = Screen.PrimaryScreen.Bounds.Height Then
+                ' screen height and a height has been saved. On the first double-click the saved
+                ' values are still 0, so a window already at full height is saved and stretched.
+                If Me.Height = Screen.PrimaryScreen.Bounds.Height AndAlso SavedHeight > 0 Then
                     Me.Height = SavedHeight
                     Me.Top = SavedTop
                 Else
