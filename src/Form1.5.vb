@@ -753,12 +753,13 @@ Partial Public Class Form1
 
                     End If
 
-                    ' Y1h receives intAeiE without the scaling factor. Y1s is not assigned in this
-                    ' branch, so it keeps whatever value it held before. The external values are
-                    ' negated so they plot below the axis.
-                    tmpChartKC.Y1h = intAeiE
+                    ' Y1h receives intAeiE scaled by the same factor. Y1s has no value in this
+                    ' branch and is set to 0. The external values are negated so they plot below
+                    ' the axis.
+                    tmpChartKC.Y1h = intAeiE * dblAdaptiveScaling
                     tmpChartKC.Y2h = 0
                     tmpChartKC.Y3h = 0
+                    tmpChartKC.Y1s = 0
                     tmpChartKC.Y2s = -intAse * dblAdaptiveScaling
                     tmpChartKC.Y3s = -(intAseE + intAse) * dblAdaptiveScaling
                     tmpChartKC.Y100n = 100 * dblAdaptiveScaling
