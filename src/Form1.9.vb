@@ -256,6 +256,7 @@ Partial Public Class Form1
 							cstd = CType(formatter.Deserialize(stream), CompanyStandards)
 						Catch ex As Exception
 							MessageBox.Show("Invalid file.")
+							stream.Close()
 							Exit Sub
 						End Try
 						stream.Close()
