@@ -410,7 +410,7 @@ Partial Public Class GearBelt
                             dblPulleyWidth = 13.779527559055119 * Inch
                         Case Else
                             Belt_Width = "115mm Belt Width"
-                            dblPulleyWidth = 4.52755905511811 * Inch
+                            dblPulleyWidth = 4.724409448818898 * Inch
                     End Select
                     If Flange_Creation = FlangeCreation.No_Flange Then
                         dblPulleyWidth = dblPulleyWidth
