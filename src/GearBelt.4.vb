@@ -344,7 +344,7 @@ Partial Public Class GearBelt
             ' Every offset is negative, so dblBlankOD always comes out smaller than the pitch
             ' diameter. There is no Return statement: the value assigned to dblPitchToOD in the
             ' chosen case is what the getter returns, so each case must assign it. Pitches with no
-            ' case, including the T 20 DIN 7721 types and GT 20mm, get −0.02 in.
+            ' case, such as GT 20mm, get −0.02 in.
             Select Case Belt_Pitch
                 Case BeltPitch.MXL_Pitch_0_080in
                     dblPitchToOD = -0.01968545 * Inch
@@ -442,6 +442,8 @@ Partial Public Class GearBelt
                     dblPitchToOD = -0.03937 * Inch
                 Case BeltPitch.T_10_Form_SE_DIN_7721, BeltPitch.T_10_Form_N_DIN_7721
                     dblPitchToOD = -0.073228346 * Inch
+                Case BeltPitch.T_20_Form_SE_DIN_7721, BeltPitch.T_20_Form_N_DIN_7721
+                    dblPitchToOD = -3 / 25.4 * Inch
 
                 Case BeltPitch.Gates_PowerGrip_GT_2mm 'Measured these off of the solid model to match our profiles
                     dblPitchToOD = -0.0201666 * Inch
