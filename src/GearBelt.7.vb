@@ -658,7 +658,7 @@ Partial Public Class GearBelt : Inherits HubBore
                         objLine.DimY(1) = objLine.Xs * 4
                     Else
                         Dim dblTempX As Double = -dblD(1, 0), dblTempY As Double = dblD(1, 1)
-                        RotatePointDBL(dblTempX, dblTempY, 0, 0, (-360 / intNumberOfTeeth))
+                        RotatePointDBL(dblTempX, dblTempY, 0, 0, (360 / intNumberOfTeeth))
                         colToothEntities.Add(New ArcByCSECI)
                         objArc = colToothEntities.Item(colToothEntities.Count)
                         objArc.Xs = dblD(1, 0)
@@ -667,7 +667,7 @@ Partial Public Class GearBelt : Inherits HubBore
                         objArc.Ye = dblTempY
                         objArc.Xc = 0
                         objArc.Yc = 0
-                        objArc.Direction = 1
+                        objArc.Direction = -1
                     End If
 
                 Else
@@ -803,14 +803,14 @@ Partial Public Class GearBelt : Inherits HubBore
                         objLine.Ye = dblP(3, 1)
                         objLine.Restraint(0) = EntitiesCI.Restraints.Fixed
                     Else
-                        ' The closing arc for DXF starts at point 1. It ends at point 1 mirrored
-                        ' and turned by -360 / N degrees.
-                        Dim dblX As Double = -dblP(1, 0), dblY As Double = dblP(1, 1)
+                        ' The closing arc for DXF starts at point 3. It ends at point 7 turned
+                        ' by -360 / N degrees.
+                        Dim dblX As Double = dblP(7, 0), dblY As Double = dblP(7, 1)
                         RotatePointDBL(dblX, dblY, 0, 0, (-360 / intNumberOfTeeth))
                         colToothEntities.Add(New ArcByCSECI)
                         objArc = colToothEntities.Item(colToothEntities.Count)
-                        objArc.Xs = dblP(1, 0)
-                        objArc.Ys = dblP(1, 1)
+                        objArc.Xs = dblP(3, 0)
+                        objArc.Ys = dblP(3, 1)
                         objArc.Xe = dblX
                         objArc.Ye = dblY
                         objArc.Xc = 0
