@@ -761,6 +761,16 @@ Partial Public Class GearBelt
                 Else
                     'ISO_13050-System_H
                     Call Get_ISO_13050_System_H_ToothPoints(Me, dblX_Y)
+                    colZZZ.Add(New SplineCI)
+                    objInvoluteSpline = colZZZ.Item(colZZZ.Count)
+                    objInvoluteSpline.DB = dblX_Y
+                    objInvoluteSpline.Construction = False
+                    objInvoluteSpline.Is2d = True
+                    If Default1.objOptions.Constrain_Involute_Sketch = True Then
+                        objInvoluteSpline.Restraint(0) = EntitiesCI.Restraints.Fixed
+                    Else
+                        objInvoluteSpline.Restraint(0) = EntitiesCI.Restraints.None
+                    End If
                 End If
             End If
 
