@@ -226,8 +226,8 @@
 
                 colCarrierEntities.Add(New ArcByCSECI)
                 objArcByCSE = colCarrierEntities(colCarrierEntities.Count)
-                objArcByCSE.Xs = dblX1
-                objArcByCSE.Ys = dblY1
+                objArcByCSE.Xs = dblX2
+                objArcByCSE.Ys = dblY2
                 objArcByCSE.Xe = dblX2
                 objArcByCSE.Ye = -dblY2
                 objArcByCSE.Xc = 0
@@ -260,8 +260,8 @@
 
                 colCarrierEntities.Add(New ArcByCSECI)
                 objArcByCSE = colCarrierEntities(colCarrierEntities.Count)
-                objArcByCSE.Xs = dblX1
-                objArcByCSE.Ys = dblY1
+                objArcByCSE.Xs = dblX2
+                objArcByCSE.Ys = dblY2
                 objArcByCSE.Xe = -dblX2
                 objArcByCSE.Ye = dblY2
                 objArcByCSE.Xc = 0
@@ -283,7 +283,7 @@
 
                 colCarrierEntities.Add(New LineCI)
                 objLine = colCarrierEntities(colCarrierEntities.Count)
-                objLine.Xs = -dblX2
+                objLine.Xs = -dblX1
                 objLine.Ys = 0
                 objLine.Xe = -dblX2
                 objLine.Ye = -dblY2
