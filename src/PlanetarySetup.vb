@@ -251,7 +251,7 @@ Public Class PlanetarySetup
                     ' 88.258.
                     sngRepeatAngle = Me.sngRing + (Me.sngPlanet2 / Me.sngPlanet1) * Me.sngSun
                 Case 8
-                    sngRepeatAngle = Me.sngRing + (Me.sngPlanet2 / Me.sngPlanet1) * Me.sngSun
+                    sngRepeatAngle = Me.sngRing + (Me.sngPlanet1 / Me.sngPlanet2) * Me.sngSun
                 Case 9, 10, 11, 12
                     sngRepeatAngle = Me.sngSun + Me.sngRing
                 Case 30
@@ -434,11 +434,12 @@ Public Class PlanetarySetup
                             Me.sngRing = Me.sngRingPlus + Me.sngSun + Me.sngPlanet1 + Me.sngPlanet2
                     End Select
                 ElseIf m_intFigure <= Options.PlanetMode.Figure_12.GetHashCode Then
+                    If radPlanet2.Checked = True Then radPlanet1.Checked = True
                     Select Case True
                         Case radSun.Checked
-                            Me.sngSun = Me.sngRing + Me.sngRingPlus - Me.sngPlanet1
+                            Me.sngSun = Me.sngRing + Me.sngRingPlus - Me.sngPlanet1 * 2
                         Case radPlanet1.Checked
-                            Me.sngPlanet1 = Me.sngRing + Me.sngRingPlus - Me.sngSun
+                            Me.sngPlanet1 = (Me.sngRing + Me.sngRingPlus - Me.sngSun) / 2
                         Case radPlanet2.Checked
                             Me.sngPlanet2 = Me.sngRing + Me.sngRingPlus - Me.sngSun
                         Case radRing.Checked
@@ -566,7 +567,7 @@ Public Class PlanetarySetup
                         Case radSun.Checked
                             Me.sngSun = Me.sngRing + Me.sngRingPlus - Me.sngPlanet1 * 2
                         Case radPlanet1.Checked
-                            Me.sngPlanet1 = (Me.sngRing - Me.sngRingPlus - Me.sngSun) / 2
+                            Me.sngPlanet1 = (Me.sngRing + Me.sngRingPlus - Me.sngSun) / 2
                         Case radRing.Checked
                             Me.sngRing = Me.sngRingPlus + Me.sngSun + Me.sngPlanet1 * 2
                     End Select
