@@ -400,7 +400,7 @@ Partial Public Class SplineExternal
             If Standard = SplineInherit.InternationalStandard.SAE Then
                 Dim dblHalfThickness As Double = dblMaxActualToothThickness / 2
                 Dim dblMinorRadius As Double = dblMinorDiameter / 2
-                dblOuterRadius = dblDiameterNominalSAE / 2 + 0.02
+                dblOuterRadius = dblDiameterNominalSAE / 2 + 0.02 * Inch
                 ' The tooth flank is a horizontal line at the half thickness, so its inner end is
                 ' where that line meets the minor circle. Example: minor radius 1.0 and half
                 ' thickness 0.1 give x = Sqrt(1 - 0.01) ≈ 0.995. If the half thickness exceeds the
@@ -629,7 +629,7 @@ Public ReadOnly Property colTIFCutRevolveEntities() As Microsoft.VisualBasic.Col
             aLine.DimY(0) = aLine.Ye * 0.5
 
             aLine.Orientation(1) = EntitiesCI.DimensionOrient.FreeLengthVertical
-            aLine.DimensionName(1) = "BoreSide2"
+            aLine.DimensionName(1) = "BoreHeight"
             aLine.DimX(1) = aLine.Xe * 2.0#
             aLine.DimY(1) = aLine.Ye * 0.5
 
