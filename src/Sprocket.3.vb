@@ -527,9 +527,9 @@ Partial Public Class Sprocket
         Get
 
             If Me.Chain_Number = ChainNumber.ANSI_41__ISO_085_Chain Then
-                F = (0.312 * Inch) * ((0.8 * Math.Cos((18 - (56 / Me.intNumberofTeeth)) * (Math.PI / 180))) + (1.4 * Math.Cos((17 - (64 / Me.intNumberofTeeth)) * (Math.PI / 180))) - 1.3025) - 0.0015
+                F = (0.312 * Inch) * ((0.8 * Math.Cos((18 - (56 / Me.intNumberofTeeth)) * (Math.PI / 180))) + (1.4 * Math.Cos((17 - (64 / Me.intNumberofTeeth)) * (Math.PI / 180))) - 1.3025) - (0.0015 * Inch)
             Else
-                F = (Me.dblRollerDiameter * ((0.8 * Math.Cos((18 - (56 / Me.intNumberofTeeth)) * (Math.PI / 180))) + (1.4 * Math.Cos((17 - (64 / Me.intNumberofTeeth)) * (Math.PI / 180))) - 1.3025)) - 0.0015
+                F = (Me.dblRollerDiameter * ((0.8 * Math.Cos((18 - (56 / Me.intNumberofTeeth)) * (Math.PI / 180))) + (1.4 * Math.Cos((17 - (64 / Me.intNumberofTeeth)) * (Math.PI / 180))) - 1.3025)) - (0.0015 * Inch)
             End If
 
         End Get
@@ -740,6 +740,8 @@ Partial Public Class Sprocket
             DrawRoutines.DrawArc3dByCSE(g, myPen, "Z", Pts(3, 1), -Pts(3, 2), Pts(5, 1), -Pts(5, 2), Pts(4, 1), -Pts(4, 2), x, y, z, sngEW, sngNS, sngC / (Math.PI / 180), S.intNumberofTeeth, Scale, -1)
 
         Next
+        p1.Dispose()
+        p2.Dispose()
 
     End Sub
 
