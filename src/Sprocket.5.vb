@@ -568,7 +568,7 @@ Partial Public Class Sprocket
                 objArcByCSECI.Ys = ((-Y))
                 objArcByCSECI.Xe = X + Me.dbl41Adder
                 objArcByCSECI.Ye = (Y)
-                objArcByCSECI.Xc = 0
+                objArcByCSECI.Xc = Me.dbl41Adder
                 objArcByCSECI.Yc = 0
                 objArcByCSECI.Direction = 1
                 objArcByCSECI.Restraint(0) = EntitiesCI.Restraints.Fixed
