@@ -341,7 +341,7 @@ NullResult:
                         TptT = Formulas.RoundingAGMA2015(ATptT * Math.Pow(Math.Sqrt(2), (intAGMA_Class - 105)) * Inch / 25.4, "in") / 1000
                     End If
                 ElseIf (400 <= dbldT) And (dbldT <= 10000) Then
-                    ATptT = 0.3 * dblNormalModule + 0.12 * dbldT + 4
+                    ATptT = 0.3 * dblNormalModule + 0.12 * Math.Sqrt(dbldT) + 4
                     If LengthUnits = " mm" Then
                         TptT = Formulas.RoundingAGMA2015(ATptT * Math.Pow(Math.Sqrt(2), (intAGMA_Class - 105)), "um")
                     Else
