@@ -183,7 +183,7 @@ Partial Public Class Spur
                                 ' dblHubDiameterSide and dblHubProjectionSide.
                                 Dim objComp, objPart
                                 objComp = Nothing
-                                If myAP IsNot Nothing Then objComp = myAP.objComponent
+                                If myAP IsNot Nothing Then objComp = myAP.objComponentParent
                                 Dim dblZOffSet As Double
                                 ' Only joined parts get a Z offset; when myAP or its component is
                                 ' Nothing, dblZOffSet stays 0. Side 2 shifts positive and Side 1
@@ -203,7 +203,7 @@ Partial Public Class Spur
                                         dblZOffSet = dblMidPlane + objPart.dblMidPlane / objPart.Inch * Inch + dblProjection / objPart.Inch * Inch
                                     Else
                                         Dim dblProjection As Double = 0
-                                        If objPart.dblHubDiameterSide(1) > 0 Then dblProjection = objPart.dblHubProjectionSide(1)
+                                        If objPart.dblHubDiameterSide(2) > 0 Then dblProjection = objPart.dblHubProjectionSide(2)
                                         dblZOffSet = -(dblMidPlane + objPart.dblMidPlane / objPart.Inch * Inch + dblProjection / objPart.Inch * Inch)
                                     End If
                                 End If
@@ -312,8 +312,6 @@ Partial Public Class Spur
                             End If
                         End If
 
-                        ' Unlike the helical path, the straight-tooth path takes the offset from
-                        ' objComponentParent rather than objComponent.
                         Dim objComp As Object
                         objComp = Nothing
                         If myAP IsNot Nothing Then objComp = myAP.objComponentParent
