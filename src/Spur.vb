@@ -486,7 +486,7 @@ Imports System.Math
         Get
             ' Shorter streams are grown to 16 entries. ReDim Preserve keeps the existing values,
             ' and the new slots start at 0, which reads as False.
-            If m_intStream.Count < 14 Then
+            If m_intStream.Count < 15 Then
                 ReDim Preserve m_intStream(15)
             End If
 
@@ -497,7 +497,7 @@ Imports System.Math
             End If
         End Get
         Set(ByVal value As Boolean)
-            If m_intStream.Count < 14 Then
+            If m_intStream.Count < 15 Then
                 ReDim Preserve m_intStream(15)
             End If
 
