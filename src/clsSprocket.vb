@@ -430,7 +430,7 @@ Public Property Double_Pitch_Single_Duty() As Boolean
         If Me.Chain_Pitch Then strAnnotation += CadCase("Chain Pitch:".PadRight(shtLabelLength)) + strHeader + """Chain Pitch""" & Chr(13) + Chr(10)
         If Me.Diameter_Pitch Then strAnnotation += CadCase("Pitch Diameter:".PadRight(shtLabelLength)) + strHeader + """Pitch Diameter""" & Chr(13) + Chr(10)
         If Me.Chain_Number Then strAnnotation += CadCase("Chain Number:".PadRight(shtLabelLength)) + strHeader + """Chain Number""" & Chr(13) + Chr(10)
-        If Me.Roller_Diameter Then strAnnotation += "Diameter Roller:".PadRight(shtLabelLength) + strHeader + """Diameter Roller""" & Chr(13) + Chr(10)
+        If Me.Roller_Diameter Then strAnnotation += CadCase("Diameter Roller:".PadRight(shtLabelLength)) + strHeader + """Diameter Roller""" & Chr(13) + Chr(10)
         If Me.Sprocket_Width Then strAnnotation += CadCase("Sprocket Width:".PadRight(shtLabelLength)) + strHeader + """Sprocket Width""" & Chr(13) + Chr(10)
         If Me.Pointed_Tooth Then strAnnotation += CadCase("Pointed Tooth:".PadRight(shtLabelLength)) + strHeader + """Pointed Tooth""" & Chr(13) + Chr(10)
         If Me.Double_Pitch_Single_Duty Then strAnnotation += CadCase("Double Pitch Single Duty:".PadRight(shtLabelLength)) + strHeader + """Double Pitch Single Duty""" & Chr(13) + Chr(10)
