@@ -39,9 +39,9 @@ Partial Public Class frmCadEditModelsGTX
             objCadPart.CustomInfo("PitchData") = mySpurRevising.Pitch_Diametral
             objCadPart.CustomInfo("ToothProportions") = mySpurRevising.Gear_Standard
 
-            ' The same count is written on both sides of the slash, e.g. 24 teeth to pattern gives
-            ' "Tooth Pattern, 24/24".
-            objCadPart.CustomInfo("ToothPattern") = "Tooth Pattern, " & mySpurRevising.intTeethToPattern.ToString & "/" & mySpurRevising.intTeethToPattern.ToString
+            ' The patterned count is written over the total tooth count, e.g. 24 teeth to pattern
+            ' on a 48-tooth gear gives "Tooth Pattern, 24/48".
+            objCadPart.CustomInfo("ToothPattern") = "Tooth Pattern, " & mySpurRevising.intTeethToPattern.ToString & "/" & mySpurRevising.intNumberOfTeeth.ToString
             objCadPart.CustomInfo("GearFaceWidth") = mySpurRevising.Face_Width
             objCadPart.CustomInfo("InternalOD") = mySpurRevising.Blank_OD_of_Internal_Gear
 
