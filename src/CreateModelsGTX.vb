@@ -1314,9 +1314,9 @@ Module CreateModelsGTX
                                         compName.Replace(" ", "")
                                         compName = "-" & compName & "@"
 
-                                        CadRoutines.AddCadSimpleGearMate(objCadAssy, SunSpur.intNumberOfTeeth, _
-                                                    Ring55Spur.intNumberOfTeeth, objAP.dblZ * scaleCad, SunSpur.strName, compName & strAssyName, _
-                                                        Ring55Spur.strName, compName & strAssyName, False)
+                                        CadRoutines.AddCadSimpleGearMate(objCadAssy, RingSpur.intNumberOfTeeth, _
+                                                    Ring55Spur.intNumberOfTeeth, objAP.dblZ * scaleCad, RingSpur.strName, compName & strAssyName, _
+                                                        Ring55Spur.strName, compName & strAssyName, True)
 
                                     End If
                                 End If

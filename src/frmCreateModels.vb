@@ -254,7 +254,7 @@ Public Class frmCreateModels
                         If blnExists = True Then
                             If strMessageE = "" Then
                                 strMessageE = "The following existing component(s) will be overwritten:" & vbCrLf & _
-                                        objC.strPath & "\" & objC.strname & strPartExtension
+                                        strFilePath & objC.strname & strPartExtension
                             Else
                                 strMessageE = strMessageE & vbCrLf & strFilePath & objC.strname & strPartExtension
                             End If
@@ -547,12 +547,17 @@ Public Class frmCreateModels
                     ' of mode 1.
                     If TypeOf (objComp) Is WormGearSet Then
                         objW = objComp
-                        If objW.Wheel_Cut_Method = WormGearSet.CutMethod.Cavity Then
-                            CadRoutines.CreateAdvanceWormGearRev1(objComp, ap, "", System.Windows.Forms.Application.StartupPath)
-                        Else
-                            blnClosePart = CadRoutines.CreatePartInCad(objComp, ap, strFiles, 1)
+                        blnClosePart = True
+                        If objW.Create_Worm_and_or_Wheel <> WormGearSet.CreateWormWheel.Worm_Only Then
+                            If objW.Wheel_Cut_Method = WormGearSet.CutMethod.Cavity Then
+                                CadRoutines.CreateAdvanceWormGearRev1(objComp, ap, "", System.Windows.Forms.Application.StartupPath)
+                            Else
+                                blnClosePart = CadRoutines.CreatePartInCad(objComp, ap, strFiles, 1)
+                            End If
                         End If
-                        blnClosePart = CadRoutines.CreatePartInCad(objComp, ap, "", 2)
+                        If objW.Create_Worm_and_or_Wheel <> WormGearSet.CreateWormWheel.Wheel_Only Then
+                            If CadRoutines.CreatePartInCad(objComp, ap, "", 2) = False Then blnClosePart = False
+                        End If
                     ElseIf TypeOf (objComp) Is ACMEScrewThreadSet Then
                         blnClosePart = CadRoutines.CreatePartInCad(objComp, ap, "", 10)
                         blnClosePart = CadRoutines.CreatePartInCad(objComp, ap, "", 11)
@@ -664,13 +669,22 @@ Public Class frmCreateModels
                 ' suffix.
                 For Each objAP In objAssemblyGearTeq.colAssyPositions
                     objComp = objAP.objComponent
-                    If Microsoft.VisualBasic.Right(m_strCadFileLocation, 1) <> "\" Then
-                        strOtherFile = m_strCadFileLocation & "\"
+                    If m_strCadFileLocation = "" AndAlso Not objComp Is Nothing Then
+                        If Microsoft.VisualBasic.Right(objComp.strPath, 1) <> "\" Then
+                            strOtherFile = objComp.strPath & "\"
+                        Else
+                            strOtherFile = objComp.strPath
+                        End If
+                        strPath = objAssemblyGearTeq.strAssyPath
                     Else
-                        strOtherFile = m_strCadFileLocation
+                        If Microsoft.VisualBasic.Right(m_strCadFileLocation, 1) <> "\" Then
+                            strOtherFile = m_strCadFileLocation & "\"
+                        Else
+                            strOtherFile = m_strCadFileLocation
+                        End If
+                        strOtherFile = m_strCadFileLocation & "\"
+                        strPath = m_strCadFileLocation
                     End If
-                    strOtherFile = m_strCadFileLocation & "\"
-                    strPath = m_strCadFileLocation
                     If Not objComp Is Nothing Then
                         If TypeOf (objComp) Is ACMEScrewThreadSet Then
                             If DetermineIfFileExists(strOtherFile & "~$" + objComp.strName + "_nut" + strPartExtension) Then
@@ -804,17 +818,20 @@ Public Class frmCreateModels
                                             End If
                                         End If
                                     ElseIf TypeOf (objComp) Is ACMEScrewThreadSet Then
-                                        strFiles = strOtherFile & objComp.strName & "_nut" & strPartExtension
-                                        If CadRoutines.CreatePartInCad(objComp, objAP, strFiles, 10) = False Then
-                                            MessageBox.Show(objComp.strName & "_nut" & strPartExtension & " was not created or saved in CAD.", "GearTrax", MessageBoxButtons.OK)
-                                            objGearTeq.blnCreatingModel = False
-                                            Exit Sub
-                                        End If
-                                        strFiles = strOtherFile & objComp.strName & "_screw" & strPartExtension
-                                        If CadRoutines.CreatePartInCad(objComp, objAP, strFiles, 11) = False Then
-                                            MessageBox.Show(objComp.strName & "_screw" & strPartExtension & " was not created or saved in CAD.", "GearTrax", MessageBoxButtons.OK)
-                                            objGearTeq.blnCreatingModel = False
-                                            Exit Sub
+                                        If S = 2 Then
+                                            strFiles = strOtherFile & objComp.strName & "_nut" & strPartExtension
+                                            If CadRoutines.CreatePartInCad(objComp, objAP, strFiles, 10) = False Then
+                                                MessageBox.Show(objComp.strName & "_nut" & strPartExtension & " was not created or saved in CAD.", "GearTrax", MessageBoxButtons.OK)
+                                                objGearTeq.blnCreatingModel = False
+                                                Exit Sub
+                                            End If
+                                        ElseIf S = 1 Then
+                                            strFiles = strOtherFile & objComp.strName & "_screw" & strPartExtension
+                                            If CadRoutines.CreatePartInCad(objComp, objAP, strFiles, 11) = False Then
+                                                MessageBox.Show(objComp.strName & "_screw" & strPartExtension & " was not created or saved in CAD.", "GearTrax", MessageBoxButtons.OK)
+                                                objGearTeq.blnCreatingModel = False
+                                                Exit Sub
+                                            End If
                                         End If
                                     ElseIf TypeOf (objComp) Is PlanetCarrier Then
                                         'Do nothing.
@@ -1098,7 +1115,7 @@ Public Class frmCreateModels
                                 If vData1 Is Nothing Then
                                     MessageBox.Show(strFiles & "  add is nothing")
                                 End If
-                                CadRoutines.UnfixPartCad(objCadAssy, objComp.strName & "_nut-1@" & strAssyFile)
+                                CadRoutines.UnfixPartCad(objCadAssy, objComp.strName & "_worm-1@" & strAssyFile)
                             End If
                         ElseIf TypeOf (objComp) Is ACMEScrewThreadSet Then
                             strFiles = strOtherFile & objComp.strName & "_nut" & strPartExtension
@@ -1108,7 +1125,7 @@ Public Class frmCreateModels
                             If vData1 Is Nothing Then
                                 MessageBox.Show(strFiles & "  add is nothing")
                             End If
-                            CadRoutines.UnfixPartCad(objCadAssy, objComp.strName & "_screw-1@" & strAssyFile)
+                            CadRoutines.UnfixPartCad(objCadAssy, objComp.strName & "_nut-1@" & strAssyFile)
 
                             strFiles = strOtherFile & objComp.strName & "_screw" & strPartExtension
                             txtMessage.Text = "Adding " & strFiles & " to assembly. "
@@ -1425,7 +1442,7 @@ Public Class frmCreateModels
                                                 strT = intI.ToString
                                                 strT.Replace(" ", "")
                                                 strT = "-" & strT & "@"
-                                                CadRoutines.AddCadSimpleGearMate(objCadAssy, objSun.intNumberOfTeeth, objSpur1.intNumberOfTeeth, ap.dblZ * sngCADScale, objSun.strName, strT & strAssyFile, objSpur1.strName, strT & strAssyFile, False)
+                                                CadRoutines.AddCadSimpleGearMate(objCadAssy, objRing.intNumberOfTeeth, objSpur1.intNumberOfTeeth, ap.dblZ * sngCADScale, objRing.strName, strT & strAssyFile, objSpur1.strName, strT & strAssyFile, True)
                                             End If
                                         End If
                                     End If
