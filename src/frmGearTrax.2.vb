@@ -28,7 +28,7 @@ Partial Public Class frmGearTrax
         'support dragging, unfortunately the graphics looks like the tether line symbol
 
         Dim sbStatusStringX, sbStatusStringY As String
-        Dim penTetherLine As New Pen(Color.Black, 1)
+        Using penTetherLine As New Pen(Color.Black, 1)
 
         If objAssemblyGearTeq.colAssyPositions.Count = 0 Then
             picScreen.Cursor = Cursors.Arrow
@@ -184,7 +184,7 @@ Partial Public Class frmGearTrax
         End If
 
         'rotate view
-        If tlsRotateTheViewCheckState = CheckState.Checked And blnLMouseDown = True Or blnMMouseDown = True Then
+        If tlsRotateTheViewCheckState = CheckState.Checked And (blnLMouseDown = True Or blnMMouseDown = True) Then
             ' Vertical drag changes NS and horizontal drag changes EW, divided by Mouse_Drag_Speed
             ' and rounded to whole units. Example: speed 2 and a 10-pixel upward move add 5 to NS.
             sngNS(scrIndex) = sngNS(scrIndex) + (sngMouseDownY - e.Y) / objOptions.Mouse_Drag_Speed
@@ -307,8 +307,8 @@ Partial Public Class frmGearTrax
             If tlsZoomInOutCheckState = CheckState.Checked And blnLMouseDown = True Then
                 Dim sngOld, sngDown, sngNow As Single
                 sngOld = cI(scrIndex)
-                sngDown = Math.Sqrt(((-objActivePosition.dblX) + sngMouseDownX) ^ 2 + ((-objActivePosition.dblX) + sngMouseDownY) ^ 2)
-                sngNow = Math.Sqrt(((-objActivePosition.dblX) + e.X) ^ 2 + ((-objActivePosition.dblX) + e.Y) ^ 2)
+                sngDown = Math.Sqrt(((-objActivePosition.dblX) + sngMouseDownX) ^ 2 + ((-objActivePosition.dblY) + sngMouseDownY) ^ 2)
+                sngNow = Math.Sqrt(((-objActivePosition.dblX) + e.X) ^ 2 + ((-objActivePosition.dblY) + e.Y) ^ 2)
 
                 'decrease component if mouse is moved down
 
@@ -387,6 +387,7 @@ Partial Public Class frmGearTrax
             grpScreen.Dispose()
 
             ToolTip1.SetToolTip(picScreen, "")
+        End Using
         End Using
     End Sub
 End Class
