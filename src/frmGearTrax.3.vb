@@ -218,8 +218,8 @@ Partial Public Class frmGearTrax
                 If blnFunctionInProgress = False Then
                     blnFunctionInProgress = True
                     Call VCRIndex(My.Forms.Form1.mnuToolsReverseAnimationDirection.Checked)
+                    blnFunctionInProgress = False
                 End If
-                blnFunctionInProgress = False
             Case ToolBarButtonsKC.Play_Reverse
                 If blnFunctionInProgress = False Then
                     blnFunctionInProgress = True
@@ -232,8 +232,8 @@ Partial Public Class frmGearTrax
                     Next
                     ' blnStop is cleared after the loop so the next play is not stopped at once.
                     blnStop = False
+                    blnFunctionInProgress = False
                 End If
-                blnFunctionInProgress = False
             Case ToolBarButtonsKC.Play_Foward
                 If blnFunctionInProgress = False Then
                     blnFunctionInProgress = True
@@ -246,14 +246,14 @@ Partial Public Class frmGearTrax
                         System.Windows.Forms.Application.DoEvents()
                     Next
                     blnStop = False
+                    blnFunctionInProgress = False
                 End If
-                blnFunctionInProgress = False
             Case ToolBarButtonsKC.Step_Forward
                 If blnFunctionInProgress = False Then
                     blnFunctionInProgress = True
                     Call VCRIndex(Not My.Forms.Form1.mnuToolsReverseAnimationDirection.Checked)
+                    blnFunctionInProgress = False
                 End If
-                blnFunctionInProgress = False
         End Select
         If picScreen IsNot Nothing Then picScreen.Refresh()
     End Sub
