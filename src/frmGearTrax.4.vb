@@ -442,17 +442,17 @@ Partial Public Class frmGearTrax
       ' Resize cursors are shown only while the graphics form is not tethered.
       If Not Default1.objOptions.Tether_Graphics_Form Then
          If OverLeftEdgeGFX = True And OverTopEdgeGFX = True Then
-            picScreen.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+            picScreen2.Cursor = System.Windows.Forms.Cursors.SizeNWSE
          ElseIf OverRightEdgeGFX = True And OverTopEdgeGFX = True Then
-            picScreen.Cursor = System.Windows.Forms.Cursors.SizeNESW
+            picScreen2.Cursor = System.Windows.Forms.Cursors.SizeNESW
          ElseIf OverLeftEdgeGFX = True Then
-            picScreen.Cursor = System.Windows.Forms.Cursors.SizeWE
+            picScreen2.Cursor = System.Windows.Forms.Cursors.SizeWE
          ElseIf OverRightEdgeGFX = True Then
-            picScreen.Cursor = System.Windows.Forms.Cursors.SizeWE
+            picScreen2.Cursor = System.Windows.Forms.Cursors.SizeWE
          ElseIf OverTopEdgeGFX = True Then
-            picScreen.Cursor = System.Windows.Forms.Cursors.SizeNS
+            picScreen2.Cursor = System.Windows.Forms.Cursors.SizeNS
          Else
-            picScreen.Cursor = System.Windows.Forms.Cursors.Arrow
+            picScreen2.Cursor = System.Windows.Forms.Cursors.Arrow
          End If
       End If
 
