@@ -234,7 +234,7 @@ Partial Public Class frmSizing
         Get
             With objSpurGear2
                 If .External_Internal_Rack = 0 Then
-                    dbld = 2 * objAPSpurGear2.dblCenterDistanceActual / (dblmg - 1)
+                    dbld = 2 * objAPSpurGear2.dblCenterDistanceActual / (dblmg + 1)
                 Else
                     dbld = 2 * objAPSpurGear2.dblCenterDistanceActual / (dblmg - 1)
                 End If
