@@ -166,16 +166,19 @@ Partial Public Class frmSizing
                 GDI32.BitBlt(srcHDC, 0, 0, Me.Width, Me.Height, dstHDC, 0, 0,
                        TernaryRasterOperations.SRCCOPY)
 
-                ' The clone is what outlives both Using blocks; btnClipboard_Click puts m_Image on
-                ' the clipboard once this returns.
-                m_Image = CType(bmp.Clone(), Bitmap)
                 g.ReleaseHdc(dstHDC)
                 dst.ReleaseHdc(srcHDC)
+
+                ' The clone is what outlives both Using blocks; btnClipboard_Click puts m_Image on
+                ' the clipboard once this returns.
+                If m_Image IsNot Nothing Then m_Image.Dispose()
+                m_Image = CType(bmp.Clone(), Bitmap)
 
                 g.Dispose()
                 dst.Dispose()
 
             End Using
+            bmp.Dispose()
         End Using
 
 
