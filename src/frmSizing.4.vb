@@ -280,7 +280,7 @@ Partial Public Class frmSizing
         ReDim Preserve arData(arData.Length + 3)
 
         arData(arData.Length - 4) = "Load Distribution Factor"
-        arData(arData.Length - 3) = "Ks"
+        arData(arData.Length - 3) = "Km"
         arData(arData.Length - 2) = ChgSgn & Format(DefaultGTX.objSpurGear1.dblKm, "0.00")
         arData(arData.Length - 1) = Format(DefaultGTX.objSpurGear1.dblKm, "0.00")
         ReDim Preserve arData(arData.Length + 3)
@@ -366,9 +366,9 @@ Partial Public Class frmSizing
 
         If FileType = DataFileType.Excel Then
             ' Length is always a multiple of four, so the division is whole. 212 slots give
-            ' "a2:d53" and "a1:d53". ExcelCell2 also covers the header row.
-            ExcelCell1 = "a2:" & "d" & arData.Length / 4
-            ExcelCell2 = "a1:" & "d" & arData.Length / 4
+            ' "a2:d54" and "a1:d54". ExcelCell2 also covers the header row.
+            ExcelCell1 = "a2:" & "d" & (arData.Length / 4 + 1)
+            ExcelCell2 = "a1:" & "d" & (arData.Length / 4 + 1)
 
 
             ' This holds for any table of two or more rows, so the rows built above always pass
@@ -618,8 +618,13 @@ Partial Public Class frmSizing
 
             iFNum = FreeFile() ' Next file number
             ' Output mode replaces any existing file of the same name.
-            FileOpen(iFNum, sFName, OpenMode.Output) ' Creates the file.
-            PrintLine(1, "                        BENDING STRENGTH AND PITTING RESISTANCE")
+            Try
+                FileOpen(iFNum, sFName, OpenMode.Output) ' Creates the file.
+            Catch
+                System.Threading.Thread.CurrentThread.CurrentCulture = oldCI
+                Throw
+            End Try
+            PrintLine(iFNum, "                        BENDING STRENGTH AND PITTING RESISTANCE")
 
             PrintLine(iFNum)
             PrintLine(iFNum, "Name: " & strFileName)
@@ -708,7 +713,12 @@ Partial Public Class frmSizing
                 sFileOutput = DefaultGTX.objSpurAssy.strAssyPath & strFileName & ".csv"
             End If
 
-            FileOpen(1, sFileOutput, OpenMode.Output)
+            Try
+                FileOpen(1, sFileOutput, OpenMode.Output)
+            Catch
+                System.Threading.Thread.CurrentThread.CurrentCulture = oldCI
+                Throw
+            End Try
 
             PrintLine(1, "BENDING STRENGTH AND PITTING RESISTANCE")
             PrintLine(1, "Name: " & strFileName)
