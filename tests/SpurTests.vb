@@ -138,6 +138,26 @@ Public Class SpurTests
     End Sub
 
     <Fact>
+    Public Sub TolerancePanelShowsTheSinglePitchToleranceOfALargeGear()
+        Dim f = StartedForm1()
+        objSpurGear1.Number_of_teeth = "20" : objSpurGear1.Pitch_Diametral = "1"
+        Dim cboUnits = Bound(Of ComboBoxKC)(f.colActive, "Units")
+        Pick(f, cboUnits, "Metric")
+        Dim btn = f.colActive.OfType(Of SideButtonKC).First(Function(b) b.UniqueName = "SpurGearStandard")
+        ClickOn(f, btn)
+        Dim cbo = Bound(Of ComboBoxKC)(colExpandedCollection, "AGMA_Class", objSpurGear1)
+        Try
+            Pick(f, cbo, "2015_A5")
+            ' Module 25.4, 20 teeth: dT = 558.8 − 2 × 25.4 = 508 mm; 0.3 × 25.4 + 0.12 √508 + 4 = 14.32 → 14 µm.
+            Assert.Equal("14.0um", Bound(Of TextBoxKC)(colExpandedCollection, "Single_Pitch_Deviation_Tolerance", objSpurGear1).Text)
+        Finally
+            Pick(f, cbo, "none")
+            ClickOn(f, btn)
+            Pick(f, cboUnits, "Inches")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub UnitsSwitchKeepsTheStoredLengths()
         Dim f = StartedForm1()
         objSpurGear1.Face_Width = "1"
