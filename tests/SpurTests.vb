@@ -208,6 +208,12 @@ Public Class SpurTests
         TypeInto(f, nudSun, "30")
         Assert.Equal(92, objPlanetarySetup.sngRing)
         Assert.Equal("1:1.326", txtRatio.Text)
+        ' Sun picked to adjust, Ring Plus 2: Ring + Ring Plus = Sun + 2 Planet 1 gives Sun = 92 + 2 - 62 = 32.
+        ClickOn(f, radSun)
+        TypeInto(f, nudRingPlus, "2")
+        Assert.Equal(32, objPlanetarySetup.sngSun)
+        TypeInto(f, nudRingPlus, "0")
+        ClickOn(f, radRing)
         For i = 1 To 4
             ClickAt(f, pic.Left + 5, pic.Top + pic.Height \ 2)
         Next
