@@ -48,6 +48,16 @@ Public Class DrivesTests
     End Sub
 
     <Fact>
+    Public Sub T20PulleyOutsideDiameterIsThreeMillimetresUnderThePitch()
+        Dim b As New GearBelt("GearBelt01")
+        b.Belt_Pitch = BeltPitch.T_20_Form_N_DIN_7721
+        b.Number_of_Teeth = 28
+        ' DIN 7721 T20: 2a = 3 mm = 0.1181 in, so OD = 7.0236 - 0.1181 = 6.9055 in.
+        Assert.Equal(7.0236, b.dblPitchDiameter, 4)
+        Assert.StartsWith("6.9055", b.Outside_Diameter)
+    End Sub
+
+    <Fact>
     Public Sub BeltPitchSelectsNoticeThroughTheIndexer()
         ' Reading Diameter_Pitch writes the CAD notice into slot 44, which the graphics window
         ' shows; PolyChain models are for documentation only.
