@@ -89,4 +89,15 @@ Public Class DrivesTests
         Assert.Equal(0.774, p.Wpulley, 6)
         Assert.Equal(8.71, p.dblPulleyOD, 6)
     End Sub
+
+    <Fact>
+    Public Sub PolyVOutsideDiameterEntryGivesThatOutsideDiameter()
+        Dim p As New BeltPulley("Pulley01")
+        p.Belt_Section = BeltPulley.BeltType.K_PolyV_Pulley
+        ' Poly-V K: the pitch diameter lies 2 × 0.0195 in outside the OD, so an OD of 2.961 in is a
+        ' 3.000 in pitch diameter, and the OD reads back as entered.
+        p.Pulley_OD = "2.961"
+        Assert.Equal(3.0, p.dblPitchDiameter, 3)
+        Assert.StartsWith("2.961", p.Pulley_OD)
+    End Sub
 End Class
