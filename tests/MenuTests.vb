@@ -178,6 +178,33 @@ Public Class MenuTests
     End Sub
 
     <Fact>
+    Public Sub GearBeltDxfJoinsTheToothSpacesOverTheTips()
+        ' PRO > Create DXF file on the synchronous belt tab, No for the tooth cut sketch. Each tooth
+        ' space is closed by an arc about the axis on the outside circle, over the tip to the next
+        ' space: shorter than one pitch, never across a space (HTS, HTD notch and HTD multi-arc profiles).
+        Dim b = DefaultGTX.objGearBelt01, enmPitch = b.Belt_Pitch, intTeeth = b.intNumberOfTeeth
+        DefaultGTX.tabGearTraxSelectedIndex = frmGearTrax.enumGearTraxType.GEARBELT
+        Try
+            For Each p In {BeltPitch.HTS_8mm, BeltPitch.HTD_5mm, BeltPitch.HTD_8mm}
+                b.Belt_Pitch = p : b.intNumberOfTeeth = 30
+                Dim strFile = Path.Combine(strDir, p.ToString & ".dxf")
+                Answering(Sub() GearTrax.My.MyProject.Forms.frmGearTrax.subCreateDXF(), DialogResult.No, strFile, DialogResult.No)
+                Dim s = File.ReadAllLines(strFile)
+                Dim arcs = Enumerable.Range(0, s.Length).Where(Function(i) s(i) = "ARC").Select(Function(i) {s(i + 4), s(i + 6), s(i + 8), s(i + 12), s(i + 14)}.Select(AddressOf Double.Parse).ToArray).
+                    Where(Function(a) Math.Abs(a(0)) < 0.000001 AndAlso Math.Abs(a(1)) < 0.000001).ToList
+                Assert.Equal(30, arcs.Count)
+                For Each a In arcs
+                    Assert.Equal(b.dblBlankOD / 2, a(2), 4)
+                    Assert.InRange((a(4) - a(3) + 360) Mod 360, 0.1, 12)
+                Next
+            Next
+        Finally
+            b.Belt_Pitch = enmPitch : b.intNumberOfTeeth = intTeeth
+            DefaultGTX.tabGearTraxSelectedIndex = 0
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub SpurXYFileHasFewerInvolutePointsAtLowPrecision()
         ' PRO > Create XY text file, begun behind the menu's check: Yes picks the pinion and goes on past the Low warning.
         Dim strFile = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), DefaultGTX.objSpurGear1.strName & ".txt")
