@@ -174,6 +174,16 @@ Public Class CadFamiliesTests
         ' The teeth of one quarter are cut, then mirrored about the Top and the Right planes.
         Assert.Contains("Cut ""TeethCutExtrude"" sketch=TeethCutSketch", strList)
         Assert.Contains("MirrorPattern ""Mirror2"" seeds=Mirror1 plane=Right Plane", strList)
+        ' Addendum coefficient 1.25: the outside curve, the base sketch's spline, starts on the major
+        ' outside radius 2 + 1.25 / 9.51091 = 2.13143 in = 0.054138 m.
+        objEllipticalGear.Coefficient_Addendum = "1.25"
+        Try
+            strList = Build(objEllipticalGear, objAPElliptical1, 0)
+        Finally
+            objEllipticalGear.Coefficient_Addendum = "1"
+        End Try
+        Assert.Contains("Major Outside Radius = 2.1314 in", strList)
+        Assert.Contains("Spline1 Spline points=181 (0.054138", strList)
     End Sub
 
     <Fact>
