@@ -19,10 +19,10 @@ Public Class GraphicsTests
         Default1.objActivePosition = DefaultGTX.objAPSpurGear1
     End Sub
 
-    ''' <summary>Raises a protected mouse event of c (OnMouseDown, OnMouseMove, OnMouseUp).</summary>
-    Private Shared Sub Mouse(c As Control, strEvent As String, x As Integer, y As Integer)
+    ''' <summary>Raises a protected mouse event of c (OnMouseDown, OnMouseMove, OnMouseUp) of button b.</summary>
+    Private Shared Sub Mouse(c As Control, strEvent As String, x As Integer, y As Integer, Optional b As MouseButtons = MouseButtons.Left)
         GetType(Control).GetMethod(strEvent, BindingFlags.NonPublic Or BindingFlags.Instance) _
-            .Invoke(c, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
+            .Invoke(c, {New MouseEventArgs(b, 1, x, y, 0)})
     End Sub
 
     ''' <summary>A click on toolbar button b: a mouse-up in the middle of its slot on picScreen2.</summary>
@@ -166,6 +166,18 @@ Public Class GraphicsTests
         Tool(ToolBarButtonsKC.Pan)
         Dim after = DrawnBox()
         Assert.Equal(New Point(before.X + 40, before.Y + 25), after.Location)
+    End Sub
+
+    ''' <summary>With Pan checked the middle button drags the drawing too, and leaves the view unturned.</summary>
+    <Fact>
+    Public Sub PanDragWithTheMiddleButtonMovesTheDrawing()
+        Tool(ToolBarButtonsKC.Pan)
+        Dim x = gfx.sngZeroX(0), y = gfx.sngZeroY(0), ns = gfx.sngNS(0), ew = gfx.sngEW(0)
+        Mouse(gfx.picScreen, "OnMouseDown", 200, 200, MouseButtons.Middle)
+        Mouse(gfx.picScreen, "OnMouseMove", 240, 225, MouseButtons.Middle)
+        Mouse(gfx.picScreen, "OnMouseUp", 240, 225, MouseButtons.Middle)
+        Tool(ToolBarButtonsKC.Pan)
+        Assert.Equal({x + 40, y + 25, ns, ew}, {gfx.sngZeroX(0), gfx.sngZeroY(0), gfx.sngNS(0), gfx.sngEW(0)})
     End Sub
 
     <Fact>
