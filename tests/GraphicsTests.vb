@@ -191,6 +191,30 @@ Public Class GraphicsTests
         Assert.Equal(-0.01122, DefaultGTX.objAPSpurGear2.sngMateCompensateAngle - a2, 5)
     End Sub
 
+    ''' <summary>
+    ''' Play clicked twice more while the animation plays (its loop lets clicks through) starts no
+    ''' second run: the driver doesn't turn in those clicks, and one Pause ends the play.
+    ''' </summary>
+    <Fact>
+    Public Sub PlayClickedWhilePlayingStartsNoSecondRun()
+        Dim sngTurned As Single = -1
+        Dim tmrPause As New Timer With {.Interval = 50}
+        AddHandler tmrPause.Tick, Sub() Tool(ToolBarButtonsKC.Pause)
+        Dim tmrPlay As New Timer With {.Interval = 20}
+        AddHandler tmrPlay.Tick,
+            Sub()
+                tmrPlay.Stop() : tmrPause.Start()
+                Dim a = DefaultGTX.objAPSpurGear1.sngMateCompensateAngle
+                Tool(ToolBarButtonsKC.Play_Foward)
+                Tool(ToolBarButtonsKC.Play_Foward)
+                sngTurned = DefaultGTX.objAPSpurGear1.sngMateCompensateAngle - a
+            End Sub
+        tmrPlay.Start()
+        Tool(ToolBarButtonsKC.Play_Foward)
+        tmrPause.Stop()
+        Assert.Equal(0.0F, sngTurned)
+    End Sub
+
     <Fact>
     Public Sub TopViewShowsThePairEdgeOn()
         Tool(ToolBarButtonsKC.Front)
