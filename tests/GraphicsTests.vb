@@ -180,6 +180,18 @@ Public Class GraphicsTests
         Assert.Equal({x + 40, y + 25, ns, ew}, {gfx.sngZeroX(0), gfx.sngZeroY(0), gfx.sngNS(0), gfx.sngEW(0)})
     End Sub
 
+    ''' <summary>Untethered, the pointer on the toolbar strip at the window's left edge shows the sizing cursor.</summary>
+    <Fact>
+    Public Sub UntetheredToolbarStripShowsTheSizingCursorAtTheEdge()
+        objOptions.Tether_Graphics_Form = False
+        Try
+            Mouse(gfx.picScreen2, "OnMouseMove", 3, 20, MouseButtons.None)
+            Assert.Equal(Cursors.SizeWE, gfx.picScreen2.Cursor)
+        Finally
+            objOptions.Tether_Graphics_Form = True
+        End Try
+    End Sub
+
     <Fact>
     Public Sub AnimationStepTurnsTheDriverAndItsMate()
         Dim a1 = DefaultGTX.objAPSpurGear1.sngMateCompensateAngle
