@@ -286,6 +286,14 @@ Public Class MenuTests
     Public Sub ConvertLegacyFileTakesItsSpurPair()
         Dim strFile = Path.Combine(strDir, "Legacy.gtx")
         Dim objOld As Spur = DefaultGTX.objSpurGear1
+        ' Another product is refused and the open ends (else no screen is updated again); a
+        ' one-line file holds no product and changes nothing.
+        File.WriteAllLines(strFile, {"GearTrax", "Version = 7", "ProductType = Bevel", ""})
+        Assert.Equal({"Open GearTrax File", "Only spur gear files can be converted."}, Answering(Sub() f.mnuFileConvertLegacyGearTrax.PerformClick(), strFile))
+        Assert.False(DefaultGTX.blnOpeningFile)
+        File.WriteAllLines(strFile, {"GearTrax"})
+        Assert.Equal({"Open GearTrax File"}, Answering(Sub() f.mnuFileConvertLegacyGearTrax.PerformClick(), strFile))
+        Assert.Same(objOld, DefaultGTX.objSpurGear1)
         File.WriteAllLines(strFile, {"GearTrax", "Version = 7", "ProductType = Spur/Helical",
             "Number of Teeth - Pinion = 21", "Number of Teeth - Gear = 44", "Diametral Pitch = 12", ""})
         Assert.Equal({"Open GearTrax File"}, Answering(Sub() f.mnuFileConvertLegacyGearTrax.PerformClick(), strFile))
