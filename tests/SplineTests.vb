@@ -144,6 +144,9 @@ Public Class SplineScreenTests
         ClickOn(Bound(Of SideButtonKC)("SplineChart"))
         ' Class 5: T + lambda = 16 i(40) + 64 i(pi) = 68 um; fit e: c_v = 11 x 40^0.41 = 50 um, H: none.
         Assert.Equal({"0", "68", "68", "50"}, {txtAee.Text, txtAeiE.Text, txtAseE.Text, txtAsi.Text})
+        ' The bars and the 100 um lines share one scale: the internal's 68 um bar stands at 0.68 of the line.
+        Dim chart = colExpandedCollection.OfType(Of ChartKC).Single
+        Assert.Equal(0.68, chart.Y1h / chart.Y100n, 3)
     End Sub
 
     <Fact>
