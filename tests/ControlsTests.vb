@@ -120,6 +120,11 @@ Public Class ControlsTests
         Assert.False(objOptions.Tether_Graphics_Form)
         Assert.Contains("Tether_Graphics_Form>false<", File.ReadAllText(strOptions))
         Assert.Equal(f.Top + f.Height + 20, g.Top)
+        ' A double-click on its top edge stretches it to the screen's height: one that high already stays so.
+        g.Top = 0 : g.Height = Screen.PrimaryScreen.Bounds.Height
+        Raise(g.picScreen2, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 100, 3, 0))
+        Raise(g.picScreen2, "OnDoubleClick", EventArgs.Empty)
+        Assert.Equal(Screen.PrimaryScreen.Bounds.Height, g.Height)
 
         ClickOn(f, btnTether)
         Assert.True(objOptions.Tether_Graphics_Form)
