@@ -217,6 +217,8 @@ Public Class SpurTests
         For i = 1 To 4
             ClickAt(f, pic.Left + 5, pic.Top + pic.Height \ 2)
         Next
+        ' Four steps left: back to figure 5.
+        Assert.Equal(5S, pic.ImageIndex)
         TypeInto(f, nudSun, "26")
         ClickOn(f, btnPlanetSpur)
     End Sub
