@@ -540,7 +540,7 @@ Partial Public Class AssyPosition
                 x = value
                 y = Me.dblYdelta
                 sngAdjustment = 0.0
-                If x < 0 And y > 0 Then
+                If x < 0 And y >= 0 Then
                     sngAdjustment = 180
 
                 ElseIf x < 0 And y < 0 Then
@@ -569,9 +569,13 @@ Partial Public Class AssyPosition
                     objSprocket1 = TryCast(objComponent, Sprocket)
                 End If
 
-                ' An offset of 0 sets the angle to 0 instead of dividing y by 0, whatever y
-                ' is.
-                If value = 0 Then
+                ' An offset of 0 sets the angle to 90 or 270 by the sign of y, or 0 when y
+                ' is 0, instead of dividing y by 0.
+                If value = 0 And y > 0 Then
+                    Me.sngMateAngle = 90.0
+                ElseIf value = 0 And y < 0 Then
+                    Me.sngMateAngle = 270.0
+                ElseIf value = 0 Then
                     Me.sngMateAngle = 0.0
                 Else
                     ' Math.Atan only returns -90 to 90 degrees, so sngAdjustment moves the
@@ -592,9 +596,9 @@ Partial Public Class AssyPosition
                     '-------------------------------------------------------------------------
                     ' Handle the spur gear to spur gear case.  Mate along the radius.
                     '-------------------------------------------------------------------------
-                    sngY = Me.dblY
-                    ' Unlike the belt branch, this uses dblY rather than dblYdelta and leaves
-                    ' sngMateAngle unchanged. Example: value 6 and dblY 8 store a spur centre
+                    sngY = Me.dblYdelta
+                    ' Like the belt branch, this pairs the value with dblYdelta, but it leaves
+                    ' sngMateAngle unchanged. Example: value 6 and dblYdelta 8 store a spur centre
                     ' distance of 10. Any other component on a gear mate stores nothing, and
                     ' its X comes from the parent in the getter.
                     If TypeOf objComponent Is Spur Then
@@ -627,8 +631,8 @@ Partial Public Class AssyPosition
         ' Return the X difference between this component X position and the parent X position.
         '-----------------------------------------------------------------------------------------------
         Get
-            ' With no parent the delta is the absolute X. The setter hands the value to dblX
-            ' unchanged, and dblX's setter decides by mate type how it is stored.
+            ' With no parent the delta is the absolute X. The setter adds the parent's X for
+            ' mates other than belt and gear, whose dblX setter takes the value as an offset.
             Dim objAssyPosition As AssyPosition
 
             objAssyPosition = Me.objParentAssyPosition
@@ -640,7 +644,12 @@ Partial Public Class AssyPosition
 
         End Get
         Set(ByVal value As Double)
-            Me.dblX = value
+            Dim objParentAssyPosition As AssyPosition = Me.objParentAssyPosition
+            If objParentAssyPosition IsNot Nothing AndAlso Me.intMateType <> MateType.Belt_or_Chain AndAlso Me.intMateType <> MateType.Gear Then
+                Me.dblX = value + objParentAssyPosition.dblX
+            Else
+                Me.dblX = value
+            End If
         End Set
     End Property
 

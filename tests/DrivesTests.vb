@@ -48,6 +48,16 @@ Public Class DrivesTests
     End Sub
 
     <Fact>
+    Public Sub T20PulleyOutsideDiameterIsThreeMillimetresUnderThePitch()
+        Dim b As New GearBelt("GearBelt01")
+        b.Belt_Pitch = BeltPitch.T_20_Form_N_DIN_7721
+        b.Number_of_Teeth = 28
+        ' DIN 7721 T20: 2a = 3 mm = 0.1181 in, so OD = 7.0236 - 0.1181 = 6.9055 in.
+        Assert.Equal(7.0236, b.dblPitchDiameter, 4)
+        Assert.StartsWith("6.9055", b.Outside_Diameter)
+    End Sub
+
+    <Fact>
     Public Sub BeltPitchSelectsNoticeThroughTheIndexer()
         ' Reading Diameter_Pitch writes the CAD notice into slot 44, which the graphics window
         ' shows; PolyChain models are for documentation only.
@@ -78,5 +88,16 @@ Public Class DrivesTests
         p.Deep_Groove = True
         Assert.Equal(0.774, p.Wpulley, 6)
         Assert.Equal(8.71, p.dblPulleyOD, 6)
+    End Sub
+
+    <Fact>
+    Public Sub PolyVOutsideDiameterEntryGivesThatOutsideDiameter()
+        Dim p As New BeltPulley("Pulley01")
+        p.Belt_Section = BeltPulley.BeltType.K_PolyV_Pulley
+        ' Poly-V K: the pitch diameter lies 2 × 0.0195 in outside the OD, so an OD of 2.961 in is a
+        ' 3.000 in pitch diameter, and the OD reads back as entered.
+        p.Pulley_OD = "2.961"
+        Assert.Equal(3.0, p.dblPitchDiameter, 3)
+        Assert.StartsWith("2.961", p.Pulley_OD)
     End Sub
 End Class

@@ -19,10 +19,10 @@ Public Class GraphicsTests
         Default1.objActivePosition = DefaultGTX.objAPSpurGear1
     End Sub
 
-    ''' <summary>Raises a protected mouse event of c (OnMouseDown, OnMouseMove, OnMouseUp).</summary>
-    Private Shared Sub Mouse(c As Control, strEvent As String, x As Integer, y As Integer)
+    ''' <summary>Raises a protected mouse event of c (OnMouseDown, OnMouseMove, OnMouseUp) of button b.</summary>
+    Private Shared Sub Mouse(c As Control, strEvent As String, x As Integer, y As Integer, Optional b As MouseButtons = MouseButtons.Left)
         GetType(Control).GetMethod(strEvent, BindingFlags.NonPublic Or BindingFlags.Instance) _
-            .Invoke(c, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
+            .Invoke(c, {New MouseEventArgs(b, 1, x, y, 0)})
     End Sub
 
     ''' <summary>A click on toolbar button b: a mouse-up in the middle of its slot on picScreen2.</summary>
@@ -168,6 +168,30 @@ Public Class GraphicsTests
         Assert.Equal(New Point(before.X + 40, before.Y + 25), after.Location)
     End Sub
 
+    ''' <summary>With Pan checked the middle button drags the drawing too, and leaves the view unturned.</summary>
+    <Fact>
+    Public Sub PanDragWithTheMiddleButtonMovesTheDrawing()
+        Tool(ToolBarButtonsKC.Pan)
+        Dim x = gfx.sngZeroX(0), y = gfx.sngZeroY(0), ns = gfx.sngNS(0), ew = gfx.sngEW(0)
+        Mouse(gfx.picScreen, "OnMouseDown", 200, 200, MouseButtons.Middle)
+        Mouse(gfx.picScreen, "OnMouseMove", 240, 225, MouseButtons.Middle)
+        Mouse(gfx.picScreen, "OnMouseUp", 240, 225, MouseButtons.Middle)
+        Tool(ToolBarButtonsKC.Pan)
+        Assert.Equal({x + 40, y + 25, ns, ew}, {gfx.sngZeroX(0), gfx.sngZeroY(0), gfx.sngNS(0), gfx.sngEW(0)})
+    End Sub
+
+    ''' <summary>Untethered, the pointer on the toolbar strip at the window's left edge shows the sizing cursor.</summary>
+    <Fact>
+    Public Sub UntetheredToolbarStripShowsTheSizingCursorAtTheEdge()
+        objOptions.Tether_Graphics_Form = False
+        Try
+            Mouse(gfx.picScreen2, "OnMouseMove", 3, 20, MouseButtons.None)
+            Assert.Equal(Cursors.SizeWE, gfx.picScreen2.Cursor)
+        Finally
+            objOptions.Tether_Graphics_Form = True
+        End Try
+    End Sub
+
     <Fact>
     Public Sub AnimationStepTurnsTheDriverAndItsMate()
         Dim a1 = DefaultGTX.objAPSpurGear1.sngMateCompensateAngle
@@ -177,6 +201,30 @@ Public Class GraphicsTests
         ' pitch diameter ratio: -0.017453 × 18 / 28 = -0.011220 rad.
         Assert.Equal(0.017453, DefaultGTX.objAPSpurGear1.sngMateCompensateAngle - a1, 5)
         Assert.Equal(-0.01122, DefaultGTX.objAPSpurGear2.sngMateCompensateAngle - a2, 5)
+    End Sub
+
+    ''' <summary>
+    ''' Play clicked twice more while the animation plays (its loop lets clicks through) starts no
+    ''' second run: the driver doesn't turn in those clicks, and one Pause ends the play.
+    ''' </summary>
+    <Fact>
+    Public Sub PlayClickedWhilePlayingStartsNoSecondRun()
+        Dim sngTurned As Single = -1
+        Dim tmrPause As New Timer With {.Interval = 50}
+        AddHandler tmrPause.Tick, Sub() Tool(ToolBarButtonsKC.Pause)
+        Dim tmrPlay As New Timer With {.Interval = 20}
+        AddHandler tmrPlay.Tick,
+            Sub()
+                tmrPlay.Stop() : tmrPause.Start()
+                Dim a = DefaultGTX.objAPSpurGear1.sngMateCompensateAngle
+                Tool(ToolBarButtonsKC.Play_Foward)
+                Tool(ToolBarButtonsKC.Play_Foward)
+                sngTurned = DefaultGTX.objAPSpurGear1.sngMateCompensateAngle - a
+            End Sub
+        tmrPlay.Start()
+        Tool(ToolBarButtonsKC.Play_Foward)
+        tmrPause.Stop()
+        Assert.Equal(0.0F, sngTurned)
     End Sub
 
     <Fact>

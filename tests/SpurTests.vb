@@ -138,6 +138,26 @@ Public Class SpurTests
     End Sub
 
     <Fact>
+    Public Sub TolerancePanelShowsTheSinglePitchToleranceOfALargeGear()
+        Dim f = StartedForm1()
+        objSpurGear1.Number_of_teeth = "20" : objSpurGear1.Pitch_Diametral = "1"
+        Dim cboUnits = Bound(Of ComboBoxKC)(f.colActive, "Units")
+        Pick(f, cboUnits, "Metric")
+        Dim btn = f.colActive.OfType(Of SideButtonKC).First(Function(b) b.UniqueName = "SpurGearStandard")
+        ClickOn(f, btn)
+        Dim cbo = Bound(Of ComboBoxKC)(colExpandedCollection, "AGMA_Class", objSpurGear1)
+        Try
+            Pick(f, cbo, "2015_A5")
+            ' Module 25.4, 20 teeth: dT = 558.8 − 2 × 25.4 = 508 mm; 0.3 × 25.4 + 0.12 √508 + 4 = 14.32 → 14 µm.
+            Assert.Equal("14.0um", Bound(Of TextBoxKC)(colExpandedCollection, "Single_Pitch_Deviation_Tolerance", objSpurGear1).Text)
+        Finally
+            Pick(f, cbo, "none")
+            ClickOn(f, btn)
+            Pick(f, cboUnits, "Inches")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub UnitsSwitchKeepsTheStoredLengths()
         Dim f = StartedForm1()
         objSpurGear1.Face_Width = "1"
@@ -188,9 +208,17 @@ Public Class SpurTests
         TypeInto(f, nudSun, "30")
         Assert.Equal(92, objPlanetarySetup.sngRing)
         Assert.Equal("1:1.326", txtRatio.Text)
+        ' Sun picked to adjust, Ring Plus 2: Ring + Ring Plus = Sun + 2 Planet 1 gives Sun = 92 + 2 - 62 = 32.
+        ClickOn(f, radSun)
+        TypeInto(f, nudRingPlus, "2")
+        Assert.Equal(32, objPlanetarySetup.sngSun)
+        TypeInto(f, nudRingPlus, "0")
+        ClickOn(f, radRing)
         For i = 1 To 4
             ClickAt(f, pic.Left + 5, pic.Top + pic.Height \ 2)
         Next
+        ' Four steps left: back to figure 5.
+        Assert.Equal(5S, pic.ImageIndex)
         TypeInto(f, nudSun, "26")
         ClickOn(f, btnPlanetSpur)
     End Sub
