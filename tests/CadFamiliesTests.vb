@@ -176,6 +176,8 @@ Public Class CadFamiliesTests
         Assert.Contains("MirrorPattern ""Mirror2"" seeds=Mirror1 plane=Right Plane", strList)
         ' Addendum coefficient 1.25: the outside curve, the base sketch's spline, starts on the major
         ' outside radius 2 + 1.25 / 9.51091 = 2.13143 in = 0.054138 m.
+        objEllipticalGear.Major_Radius = "2"
+        objEllipticalGear.Minor_Radius = "1"
         objEllipticalGear.Coefficient_Addendum = "1.25"
         Try
             strList = Build(objEllipticalGear, objAPElliptical1, 0)
