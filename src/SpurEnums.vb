@@ -1,5 +1,5 @@
 ''' <summary>
-''' What btnSpurCreateInCAD makes (Form1.4.vb). The screen starts on the second member.
+''' What btnSpurCreateInCAD makes (Form1.CreateInCAD.vb). The screen starts on the second member.
 ''' </summary>
 Public Enum SpurCreateInCAD
     Both_models_and_assembly

@@ -90,7 +90,7 @@ Public Class OptionsTests
         cstd.Items.Add(objOptions.objCS2)
         cstd.Items.Add(objOptions.objCS3)
         Dim strFile As String = Path.Combine(Path.GetTempPath(), "gtx_cs_" & Guid.NewGuid.ToString("N") & ".xml")
-        ' The SoapFormatter of Form1.9.vb (the test project has no reference to its assembly).
+        ' The SoapFormatter of Form1.ButtonMouseUp.vb (the test project has no reference to its assembly).
         Dim formatter As IFormatter = CType(Activator.CreateInstance(Type.GetType("System.Runtime.Serialization.Formatters.Soap.SoapFormatter, " &
             "System.Runtime.Serialization.Formatters.Soap, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a", True),
             Nothing, New StreamingContext(StreamingContextStates.File)), IFormatter)
