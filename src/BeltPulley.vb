@@ -197,7 +197,7 @@ Imports System.ComponentModel
                         If dblPitchDiameter > 7.0 * Inch Then Wpulley = 0.65 * Inch : Exit Property
                     Case BeltType.AB_Combo_Pulley
                         If dblPitchDiameter <= 6.8 * Inch Then Wpulley = 0.612 * Inch : Exit Property
-                        If dblPitchDiameter > 7.0 * Inch Then Wpulley = 0.625 * Inch : Exit Property
+                        If dblPitchDiameter > 6.8 * Inch Then Wpulley = 0.625 * Inch : Exit Property
                     Case BeltType.C_Pulley
                         If dblPitchDiameter <= 7.99 * Inch Then Wpulley = 0.879 * Inch : Exit Property
                         If dblPitchDiameter > 7.99 * Inch And dblPitchDiameter <= 12.0 * Inch Then Wpulley = 0.887 * Inch : Exit Property
@@ -275,7 +275,7 @@ Imports System.ComponentModel
                         If dblPitchDiameter > 7.0 * Inch Then sGrooveAngle = 38.0 : Exit Property
                     Case BeltType.AB_Combo_Pulley
                         If dblPitchDiameter <= 6.8 * Inch Then sGrooveAngle = 34.0 : Exit Property
-                        If dblPitchDiameter > 7.0 * Inch Then sGrooveAngle = 38.0 : Exit Property
+                        If dblPitchDiameter > 6.8 * Inch Then sGrooveAngle = 38.0 : Exit Property
                     Case BeltType.C_Pulley
                         If dblPitchDiameter <= 7.99 * Inch Then sGrooveAngle = 34.0 : Exit Property
                         If dblPitchDiameter > 7.99 * Inch And dblPitchDiameter <= 12.0 * Inch Then sGrooveAngle = 36.0 : Exit Property

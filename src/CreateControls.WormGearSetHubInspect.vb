@@ -632,7 +632,7 @@ Partial Module CreateControls
             .Width = defaultWidth
             .Height = defaultHeight
             .Components.Add(DefaultGTX.objWorm01)
-            .PropertyName = "Pin_Diameter"
+            .PropertyName = "Ball_Diameter"
         End With
 
         columnY += columnSpacingY

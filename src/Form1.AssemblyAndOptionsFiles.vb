@@ -99,6 +99,7 @@ Partial Public Class Form1
 
     Public Sub OpenAssembly(ByVal strPath As String)
         Dim oSerializer As New System.Runtime.Serialization.Formatters.Soap.SoapFormatter(Nothing, New System.Runtime.Serialization.StreamingContext(StreamingContextStates.File))
+        oSerializer.Binder = New SoapTypeBinder
         Dim oFilestream As FileStream = Nothing
         Dim objResult As Object
 

@@ -249,6 +249,7 @@ Partial Public Class Form1
 						'convert in case the .xml file from the previous version is being used
 						Default1.ConvertFile(.FileName)
 						Dim formatter As New SoapFormatter(Nothing, New StreamingContext(StreamingContextStates.File))
+						formatter.Binder = New SoapTypeBinder
 						Dim stream As IO.FileStream = Nothing
 						stream = New IO.FileStream(.FileName, IO.FileMode.Open)
 						Dim cs1 As CompanyStandard

@@ -363,16 +363,16 @@ Partial Public Class Form1
 							MessageBox.Show("The hub projection or mounting distance is invalid for one " _
 																													& "of the gears.", "GearTrax", MessageBoxButtons.OK)
 							Exit Sub
-						' A single-gear option refuses only when that gear's difference is not
-						' exactly crown-to-back.
+						' A single-gear option refuses only when that gear's difference is below
+						' crown-to-back.
 						Case BevelCreateInCAD.Pinion_only
-							If objBevel01.dblMountingDistance - objBevel01.dblHubProjectionSide(1) <> objBevel01.dblCrowntoBack Then
+							If objBevel01.dblMountingDistance - objBevel01.dblHubProjectionSide(1) < objBevel01.dblCrowntoBack Then
 								MessageBox.Show("The hub projection or mounting distance is invalid for the " _
 																														& "pinion.", "GearTrax", MessageBoxButtons.OK)
 								Exit Sub
 							End If
 						Case BevelCreateInCAD.Gear_only
-							If objBevel02.dblMountingDistance - objBevel02.dblHubProjectionSide(1) <> objBevel02.dblCrowntoBack Then
+							If objBevel02.dblMountingDistance - objBevel02.dblHubProjectionSide(1) < objBevel02.dblCrowntoBack Then
 								MessageBox.Show("The hub projection or mounting distance is invalid for the " _
 																														& "gear.", "GearTrax", MessageBoxButtons.OK)
 								Exit Sub

@@ -42,6 +42,7 @@ Partial Public Class Form1
                     Dim myStr As String = myFile.FileName
 
                     Dim objFormatter As New SoapFormatter(Nothing, New StreamingContext(StreamingContextStates.File))
+                    objFormatter.Binder = New SoapTypeBinder
                     Try
                         If (DetermineIfFileExists(myStr)) Then ' New 2014.5.24.1
                             ConvertFile(myStr)
@@ -86,6 +87,7 @@ Partial Public Class Form1
         Dim myFile As String
         myFile = CType(strPath & "Language" & cboLanguages.Text & ".gtxlng", String)
         Dim objFormatter As New SoapFormatter(Nothing, New StreamingContext(StreamingContextStates.File))
+        objFormatter.Binder = New SoapTypeBinder
 
         Try
 
@@ -107,7 +109,7 @@ Partial Public Class Form1
         Dim strPath As String
         If frmGearTrax.FolderBrowserDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
             strPath = frmGearTrax.FolderBrowserDialog1.SelectedPath
-
+            System.IO.Directory.CreateDirectory(strPath & "\Languages")
 
             strPath = CType(strPath & "\Languages\Language" & cboLanguages.Text & ".gtxlng", String)
             Dim objFormatter As New SoapFormatter(Nothing, New StreamingContext(StreamingContextStates.File))

@@ -733,11 +733,11 @@ Partial Public Class GearBelt : Inherits HubBore
                     objArc.Direction = 1
                     objArc.Dimension(0) = EntitiesCI.DimensionOrient.Tangent
                     objArc.DimensionPartner(0) = 1
-                    objArc.Dimension(1) = EntitiesCI.DimensionOrient.Diameter
-                    objArc.DimensionName(1) = "GearBeltToothR1"
-                    objArc.DimensionPartner(1) = 0
-                    objArc.DimX(1) = objArc.Ye / 2
-                    objArc.DimY(1) = objArc.Xe * 2
+                    objArc.Dimension(0) = EntitiesCI.DimensionOrient.Diameter
+                    objArc.DimensionName(0) = "GearBeltToothR1"
+                    objArc.DimensionPartner(0) = 0
+                    objArc.DimX(0) = objArc.Ye / 2
+                    objArc.DimY(0) = objArc.Xe * 2
                     objArc.Dimension(1) = EntitiesCI.DimensionOrient.Horizontal
                     objArc.DimensionName(1) = "R1X"
                     objArc.DimensionPartner(1) = 0

@@ -360,7 +360,7 @@
             partTeq.Units = Inch
             partTeq.PartName = strName
             partTeq.Pattern.Plane = PartFeaturesALL.PlanesCI.Front
-            partTeq.SketchExtrudeBase.SketchCI.Entities = colCarrierBaseEntities(objAssemblyGearTeq.intPlanets, objAssemblyGearTeq.dblPlanetPositions, 0, 0)
+            partTeq.SketchExtrudeBase.SketchCI.Entities = colCarrierBaseEntities(objAssemblyGearTeq.intPlanets, objAssemblyGearTeq.dblPlanetPositions, dblOrbitRadius, objAssemblyGearTeq.apPlanet_1.objComponent.dblPitchDiameter)
             partTeq.SketchExtrudeBase.IsCut = False
             partTeq.SketchExtrudeBase.Depth1 = 0.1 / Inch
             partTeq.SketchExtrudeBase.Depth2 = 0.1 / Inch

@@ -606,8 +606,9 @@ Partial Public Class SplineExternal
     <Browsable(False)>
     Public ReadOnly Property dblMeasurementOverPinsNotGoCompositePlug() As Double
         Get
+            ' The no-go plug takes the minimum effective thickness, as the no-go ring does.
             Return GetOverPinMeasurement(Me.dblPressureAngle, Me.intNumberOfTeeth, Me.dblPitchDiameter,
-                                         Me.dblPinDiameterGoNoGo, Me.dblToothThickness, Me.dblNormalPitch, Me.dblPressureAngle, 0, Me.dblCirclePitch, False, False, 0)
+                                         Me.dblPinDiameterGoNoGo, Me.dblMinEffectiveToothThickness, Me.dblNormalPitch, Me.dblPressureAngle, 0, Me.dblCirclePitch, False, False, 0)
         End Get
     End Property
 

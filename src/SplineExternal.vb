@@ -905,7 +905,7 @@
                                 'AGMA D6-03, equation 18
                                 If intFit = enumFit.Close Then
                                     Dim dblhap1 As Double
-                                    dblhap1 = dblMinEffectiveClearance
+                                    dblhap1 = dblMinEffectiveClearance / Inch
                                     m_dblMaxEffectiveToothThickness = (Math.PI / (2 * dblDiametralPitch) - dblhap1) * Inch
                                 Else
                                     m_dblMaxEffectiveToothThickness = (Math.PI / (2 * dblDiametralPitch)) * Inch

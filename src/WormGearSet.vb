@@ -91,6 +91,7 @@ Imports GearTrax.OrderedPropertyGrid
     Private m_dblFaceWidth As Double, m_dblWormLength As Double   '0 = standard value
     Private m_dblCrowningDrop As Double
     Private m_dblPinDiameter As Double                 '0 = best wire size
+    <System.Runtime.Serialization.OptionalField()> Private m_dblBallDiameter As Double   '0 = the wire size
     Private m_dblAdvancedTweek As Double = 1.0#
     Private m_intNumOfSketches As Short = 9
     Private m_dblBoreWorm As Double, m_dblBoreWormChamfer As Double
@@ -407,6 +408,20 @@ Imports GearTrax.OrderedPropertyGrid
     End Property
 
     ''' <summary>
+    ''' Ball diameter for the wheel measurement: as typed, else the worm's wire diameter.
+    ''' </summary>
+    <Browsable(False)>
+    Public Property dblBallDiameter() As Double
+        Get
+            If m_dblBallDiameter > 0 Then Return m_dblBallDiameter
+            Return dblPinDiameter
+        End Get
+        Set(ByVal value As Double)
+            m_dblBallDiameter = value
+        End Set
+    End Property
+
+    ''' <summary>
     ''' Measurement over 3 wires: d1 − e cot α + W (1 + csc α), e the axial space width px − s.
     ''' </summary>
     <Browsable(False)>
@@ -419,7 +434,7 @@ Imports GearTrax.OrderedPropertyGrid
     End Property
 
     ''' <summary>
-    ''' Wheel measurement over two balls of diameter dblPinDiameter, as for a spur gear of z2 teeth,
+    ''' Wheel measurement over two balls of diameter dblBallDiameter, as for a spur gear of z2 teeth,
     ''' module mx and pressure angle αx: inv αM = s/d + inv α + dp/db − π/z; M = db / cos αM + dp,
     ''' with the cos(90°/z) factor for an odd count.
     ''' </summary>
@@ -427,7 +442,7 @@ Imports GearTrax.OrderedPropertyGrid
     Public ReadOnly Property dblOverBallsWheel() As Double
         Get
             Dim a As Double = dblPressureAngleAxial
-            Dim d As Double = dblPitchDiameter, db As Double = d * Math.Cos(a), dp As Double = dblPinDiameter
+            Dim d As Double = dblPitchDiameter, db As Double = d * Math.Cos(a), dp As Double = dblBallDiameter
             Dim inv As Double = dblToothThicknessGear / d + (Math.Tan(a) - a) + dp / db - Math.PI / m_intTeeth
             Dim aM As Double = InvoluteInverse(inv)
             Dim M As Double = db / Math.Cos(aM)
@@ -904,7 +919,7 @@ Imports GearTrax.OrderedPropertyGrid
         End Get
     End Property
 
-    <Category("e Inspection"), PropertyOrder(60), Description("Diameter of the measuring wires (worm) and balls (wheel).")>
+    <Category("e Inspection"), PropertyOrder(60), Description("Diameter of the measuring wires of the worm.")>
     Public Property Pin_Diameter() As String
         Get
             Return Lin(dblPinDiameter)
@@ -912,6 +927,17 @@ Imports GearTrax.OrderedPropertyGrid
         Set(ByVal Value As String)
             Dim d As Double
             If ReadLength(Value, d) AndAlso d >= 0 Then dblPinDiameter = d
+        End Set
+    End Property
+
+    <Category("e Inspection"), PropertyOrder(60), Description("Diameter of the measuring balls of the wheel.")>
+    Public Property Ball_Diameter() As String
+        Get
+            Return Lin(dblBallDiameter)
+        End Get
+        Set(ByVal Value As String)
+            Dim d As Double
+            If ReadLength(Value, d) AndAlso d >= 0 Then dblBallDiameter = d
         End Set
     End Property
 
@@ -1067,7 +1093,7 @@ Imports GearTrax.OrderedPropertyGrid
         If Value = Units Then Exit Sub
         Dim f As Double = If(Units = ciUnits.Inches, 25.4#, 1 / 25.4#)
         m_dblWormPitchDiameter *= f : m_dblBacklashWorm *= f : m_dblBacklashGear *= f
-        m_dblFaceWidth *= f : m_dblWormLength *= f : m_dblCrowningDrop *= f : m_dblPinDiameter *= f
+        m_dblFaceWidth *= f : m_dblWormLength *= f : m_dblCrowningDrop *= f : m_dblPinDiameter *= f : m_dblBallDiameter *= f
         m_dblBoreWorm *= f : m_dblBoreWormChamfer *= f : m_dblKeyDepthWorm *= f : m_dblKeyWidthWorm *= f
         dblBore(Me) *= f
         dblBoreChamfer *= f

@@ -652,8 +652,8 @@ Partial Public Class frmGearTrax
                                             ' onward, skipping entry 0, which is the planet
                                             ' itself. For positions 0, 120 and 240, copies go at
                                             ' +120 and +240 degrees.
-                                            Dim ArAngleTR1 As Single = CalculateLineAngle(0, 0, objAPPlanet2.dblX, objAPPlanet2.dblY) * (Math.PI / 180)
-                                            If objAssyPosition.strName = objAPPlanet2.strName Then
+                                            Dim ArAngleTR1 As Single = If(objAPPlanet2 Is Nothing, 0, CalculateLineAngle(0, 0, objAPPlanet2.dblX, objAPPlanet2.dblY) * (Math.PI / 180))
+                                            If objAPPlanet2 IsNot Nothing AndAlso objAssyPosition.strName = objAPPlanet2.strName Then
                                                 ' Copies are drawn only while painting planet 2's
                                                 ' own position, so they appear once per paint.
                                                 For ipos As Short = 2 To objAssemblyGearTeq.dblPlanetPositions.Length
