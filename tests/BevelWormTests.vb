@@ -1,5 +1,21 @@
+Imports System.Windows.Forms
+
 ''' <summary>The bevel pair and the worm set of tabs 1 and 5, through the objects DefaultGTX makes.</summary>
 Public Class BevelWormTests
+
+    ''' <summary>A click on a screen control, as the user makes it on the program's drawing surface.</summary>
+    Private Shared Sub ClickOn(c As BasicInherit)
+        Dim f As Form1 = StartedForm1()
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, c.Left + c.Width \ 2, c.Top + c.Height \ 2, 0)
+        For Each strOn In {"OnMouseDown", "OnMouseUp"}
+            GetType(Control).GetMethod(strOn, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.PIX, {e})
+        Next
+    End Sub
+
+    Private Shared Sub Pick(c As ComboBoxKC, strItem As String)
+        ClickOn(c)
+        StartedForm1().List1.SelectedIndex = StartedForm1().List1.Items.Cast(Of Object).ToList.FindIndex(Function(o) o.ToString = strItem)
+    End Sub
 
     ''' <summary>Joins the default bevel pair the way DefaultGTX.CreateAssemblies does and makes it the current assembly.</summary>
     Private Shared Sub JoinBevelPair()
@@ -93,5 +109,61 @@ Public Class BevelWormTests
             Assert.Equal("0.3972", .Addendum_Modification_Coefficient_Wheel)
             Assert.Equal(102.0, .dblCenterDistance, 6)
         End With
+    End Sub
+
+    <Fact>
+    Public Sub PinionOnlyIsNotRefusedForTheGearsHubProjection()
+        JoinBevelPair()
+        Pick(cboGearTraxTabs, "Bevel_Gears")
+        ' The gear's hub stands out past its crown; the pinion has none.
+        objBevel01.Hub_1st_Side_Projection = "0" : objBevel02.Hub_1st_Side_Projection = "5"
+        Dim btnPanel = StartedForm1().colActive.OfType(Of SideButtonKC).First(Function(b) b.UniqueName = "BevelCAD")
+        ClickOn(btnPanel)
+        Try
+            Pick(cboBevelCreate, "Pinion only")
+            ' Only the licence check refuses the pinion.
+            Assert.Equal({"CAD functions are disabled for this type of registration."}, Answering(Sub() ClickOn(btnBevelCreateInCAD), DialogResult.OK))
+        Finally
+            blnCAD_Functions_Disabled = False
+            objBevel02.Hub_1st_Side_Projection = "0"
+            Pick(cboBevelCreate, "Both models only")
+            ClickOn(btnPanel)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub WheelBallDiameterTypedOnTheInspectPanelLeavesTheWormWire()
+        Dim f As Form1 = StartedForm1()
+        Pick(cboGearTraxTabs, "Worm_Gears")
+        With objWorm01
+            .Units = ciUnits.Metric
+            .Gear_System = WormGearSet.GearSystem.Axial_Module
+            .Modular = "4" : .intThreads = 1 : .intNumberOfTeeth = 40 : .Diameter_Pitch_Worm = "40"
+            ' The pressure angle is typed only under custom coefficients; the standard is put back.
+            Dim enmStandard = .Gear_Standard
+            .Gear_Standard = WormGearSet.Standards.Custom_Coefficients : .Pressure_Angle = "20" : .Gear_Standard = enmStandard
+            .Addendum_Modification_Coefficient_Wheel = "0"
+            .Backlash_Gear = "0" : .Pin_Diameter = "0"
+        End With
+        Dim btnPanel = f.colActive.OfType(Of SideButtonKC).First(Function(b) b.UniqueName = "WormGearSetInspect")
+        ClickOn(btnPanel)
+        ' The ball box is the one on the row of the Ball Diameter label.
+        Dim txtBall = colExpandedCollection.OfType(Of TextBoxKC).First(Function(t) t.Top = colExpandedCollection.OfType(Of LabelKC).First(Function(l) l.PropertyName = "Ball_Diameter").Top)
+        Dim Box = Function(strName As String) colExpandedCollection.OfType(Of TextBoxKC).First(Function(t) t.PropertyName = strName)
+        Dim TypeBall = Sub(strText As String)
+                           ClickOn(txtBall)
+                           f.Text1.Text = strText
+                           GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.Text1, {New KeyPressEventArgs(ChrW(13))})
+                       End Sub
+        Try
+            TypeBall("8")
+            ' The worm keeps its best wire px / (2 cos 20°) = 12.5664 / 1.87939 = 6.6864 mm. The wheel,
+            ' d2 = 160, db = 150.351, over 8 mm balls: inv αM = 6.2832/160 + inv 20° + 8/150.351 − π/40
+            ' = 0.028843 → αM = 24.6976°, M = 150.351 / cos αM + 8 = 173.489 (168.866 over the wires).
+            Assert.Equal({"6.6864 mm", "173.4888 mm"}, {Box("Pin_Diameter").Text, Box("Measurement_Over_Balls_Wheel").Text})
+        Finally
+            TypeBall("0")
+            ClickOn(btnPanel)
+        End Try
     End Sub
 End Class

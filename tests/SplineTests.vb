@@ -58,6 +58,24 @@ Public Class SplineTests
         Assert.Equal(1.25, objSplineINT.dblMajorDiameterMin, 6)
         Assert.Equal(1.1325, objSplineEXT.dblMinorDiameterMax, 6)
     End Sub
+
+    <Fact>
+    Public Sub CloseFitMaxEffectiveThicknessInMillimetresIsTheInchesTimes25_4()
+        SetPair(SplineInherit.RootAndFit.Flat_Root_Side_Fit)
+        objSplineEXT.Spline_Fit_Class = SplineExternal.enmSplineFitClass.H_f
+        ' No screen control sets the close fit; a loaded file may hold it.
+        objSplineEXT.intFit = SplineInherit.enumFit.Close
+        Try
+            ' D = 1.2 in = 30.48 mm, fit f: c_v = 5.5 x 30.48^0.41 = 22.3 um = 0.000879 in;
+            ' pi / 40 - 0.000879 = 0.077661 in = 1.97259 mm.
+            Assert.Equal(0.077661, objSplineEXT.dblMaxEffectiveToothThickness, 6)
+            objSplineEXT.Units = ciUnits.Metric
+            Assert.Equal(0.077661 * 25.4, objSplineEXT.dblMaxEffectiveToothThickness, 4)
+        Finally
+            objSplineEXT.intFit = SplineInherit.enumFit.Sloppy : objSplineEXT.Spline_Fit_Class = SplineExternal.enmSplineFitClass.H_h
+            objSplineEXT.Units = ciUnits.Inches
+        End Try
+    End Sub
 End Class
 
 ''' <summary>
@@ -227,5 +245,14 @@ Public Class SplineScreenTests
         For i = 0 To 3
             Assert.Equal(arMM(i) / 25.4, arInch(i), 9)
         Next
+    End Sub
+
+    <Fact>
+    Public Sub DataSheetNotGoPlugIsAtTheMinimumEffectiveThickness()
+        Pick(cboFitClassEXT, "H_h")
+        ' External, class 5, fit h: minimum effective thickness pi - 0.0676 + 0.0273 = 3.1012 mm; pin
+        ' 3.8081 mm, Db = 34.641: inv phi = 3.1012/40 + inv 30 + 3.8081/34.641 - pi/20 = 0.084133 ->
+        ' phi = 34.377 deg, M = 34.641 / cos phi + 3.8081 = 45.77988 (the go plug's 45.76906 is at 3.0941).
+        Assert.Matches("Plug\s*\|45\.77988 mm\s*\|", DataSheet().Single(Function(s) s.Contains("|Measurement Over Pins NotGo Composite Plug ")))
     End Sub
 End Class
