@@ -240,6 +240,42 @@ Public Class GraphicsTests
     End Sub
 
     ''' <summary>
+    ''' An internal pair in a planet figure other than 5 with three planets (as a planetary file
+    ''' opens it; no position is a planet): the paint draws the pair as it does outside the figure,
+    ''' the ring's cylinder, pins and line of action included.
+    ''' </summary>
+    <Fact>
+    Public Sub InternalPairInAPlanetFigureIsDrawnWhole()
+        Dim Paint = Function()
+                        Dim bmp As New Bitmap(gfx.picScreen.Width, gfx.picScreen.Height)
+                        Using g = Graphics.FromImage(bmp)
+                            GetType(Control).GetMethod("OnPaint", BindingFlags.NonPublic Or BindingFlags.Instance) _
+                                .Invoke(gfx.picScreen, {New PaintEventArgs(g, New Rectangle(0, 0, bmp.Width, bmp.Height))})
+                        End Using
+                        Return bmp
+                    End Function
+        Dim intPlanets = objSpurAssy.intPlanets
+        objSpurAssy.Spur_Gear_Mode = SpurGearMode.Internal_Set
+        Try
+            Tool(ToolBarButtonsKC.Front)
+            Tool(ToolBarButtonsKC.Zoom_to_Fit)
+            Dim plain = Paint()
+            objSpurAssy.Mode_Planet = Options.PlanetMode.Figure_9 : objSpurAssy.intPlanets = 3
+            Dim planet = Paint()
+            Dim intDiffer = 0
+            For y = 0 To plain.Height - 1
+                For x = 0 To plain.Width - 1
+                    If plain.GetPixel(x, y) <> planet.GetPixel(x, y) Then intDiffer += 1
+                Next
+            Next
+            Assert.Equal(0, intDiffer)
+        Finally
+            objSpurAssy.Mode_Planet = Options.PlanetMode.None : objSpurAssy.intPlanets = intPlanets
+            objSpurAssy.Spur_Gear_Mode = SpurGearMode.External_Set
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Each family's screen, with the assembly and active part that SwitchComponentScreen sets,
     ''' draws its default parts, and Zoom to fit brings them whole, also what reaches past their
     ''' outside circles (the worm under its wheel, the internal spline's blank, the elliptical
