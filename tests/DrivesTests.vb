@@ -91,6 +91,16 @@ Public Class DrivesTests
     End Sub
 
     <Fact>
+    Public Sub AbComboGrooveBetweenItsBreakpoints()
+        Dim p As New BeltPulley("Pulley01")
+        p.Belt_Section = BeltPulley.BeltType.AB_Combo_Pulley
+        ' Above 6.8 in pitch the larger band applies, also short of 7.0 in: 38°, 0.625 in.
+        p.Diameter_Pitch = "6.9"
+        Assert.Equal(38.0, p.sGrooveAngle)
+        Assert.Equal(0.625, p.Wpulley, 6)
+    End Sub
+
+    <Fact>
     Public Sub PolyVOutsideDiameterEntryGivesThatOutsideDiameter()
         Dim p As New BeltPulley("Pulley01")
         p.Belt_Section = BeltPulley.BeltType.K_PolyV_Pulley
