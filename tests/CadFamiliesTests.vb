@@ -120,6 +120,21 @@ Public Class CadFamiliesTests
     End Sub
 
     <Fact>
+    Public Sub HtdMultiArcToothSketchHoldsTheR1Diameter()
+        Dim enmPitch = objGearBelt01.Belt_Pitch
+        objGearBelt01.Belt_Pitch = BeltPitch.HTD_8mm : objGearBelt01.intNumberOfTeeth = 30
+        Try
+            ' HTD 8 mm from 22 teeth up: the multi-arc tooth space, whose R1 arc has a diameter
+            ' besides its R1X and R1Y position dimensions.
+            Dim strList = Build(objGearBelt01, objAPGearBelt01, 0)
+            Assert.Contains("dimension GearBeltToothR1@", strList)
+            Assert.Contains("dimension R1X@", strList)
+        Finally
+            objGearBelt01.Belt_Pitch = enmPitch
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub VBeltPulleyPartIsRevolved()
         Dim strList = Build(objPulley01, objAPPulley01, 0)
         ' The grooved section is revolved a full turn, 2π rad.
