@@ -62,6 +62,26 @@ Public Class MenuTests
     End Sub
 
     <Fact>
+    Public Sub AssemblyFileHoldingAnotherTypeIsNotOpened()
+        ' The pair as the save writes it, with one position of a type the program never writes.
+        Dim strFile = Path.Combine(strDir, "Other.gtx")
+        DefaultGTX.objSpurGear1.intNumberOfTeeth = 19
+        DefaultGTX.objSpurAssy.colAssyPositions.Add(New Point(1, 2))
+        Try
+            Using fs As New FileStream(strFile, FileMode.Create)
+                Dim sf As New Runtime.Serialization.Formatters.Soap.SoapFormatter
+                sf.Serialize(fs, DefaultGTX.objSpurAssy)
+            End Using
+        Finally
+            DefaultGTX.objSpurAssy.colAssyPositions.Remove(DefaultGTX.objSpurAssy.colAssyPositions.Count)
+        End Try
+        DefaultGTX.objSpurGear1.intNumberOfTeeth = 23
+        Answering(Sub() f.mnuFileOpenAssembly.PerformClick(), strFile)
+        Assert.Equal(23, DefaultGTX.objSpurGear1.intNumberOfTeeth)
+        Assert.Same(DefaultGTX.objSpurAssy, Default1.objAssemblyGearTeq)
+    End Sub
+
+    <Fact>
     Public Sub SaveAsCancelledTellsTheFileWasNotSaved()
         Default1.objAssemblyGearTeq.strFullAssyName = ""
         Dim shown = Answering(Sub() f.mnuFileSaveAssembly.PerformClick(), DialogResult.Cancel)

@@ -174,9 +174,8 @@ Public Class OptionsScreenTests
         Assert.StartsWith("The language file could not be located.", shown.Single)
         Assert.Equal(strCaption, OnScreen(Of LabelKC)("Default_Units").Text)
 
-        ' Export into <folder>\Languages, then import that file as German: it goes where the
-        ' switch reads it, and switching to German now loads it without a message.
-        Directory.CreateDirectory(Path.Combine(m_strDir, "Languages"))
+        ' Export into <folder>\Languages (made when the folder has none), then import that file as
+        ' German: it goes where the switch reads it, and switching to German now loads it without a message.
         Pick(cboLanguages, "English")
         shown = Answering(Sub() ClickOn(OnScreen(Of ButtonTxtKC)("btnExportLanguage")),
                           New Action(Of Form)(Sub(d) GearTrax.My.MyProject.Forms.frmGearTrax.FolderBrowserDialog1.SelectedPath = m_strDir), DialogResult.OK)
@@ -241,6 +240,29 @@ Public Class OptionsScreenTests
         Answering(Sub() ClickOn(OnScreen(Of ButtonTxtKC)("btnImportCompanyStandards")), strFile)
         Assert.Equal("22.5000°", objOptions.objCS2.Pressure_Angle_Normal)
         objOptions.objCS2.Pressure_Angle_Normal = "20"
+        ClickOn(btnPanel)
+    End Sub
+
+    <Fact>
+    Public Sub CompanyStandardsFileHoldingAnotherTypeIsRefused()
+        Pick(cboGearTraxTabs, "Spur_Helical")
+        objSpurGear1.Gear_Standard = Spur.Standards.Coarse_Pitch_Involute_20deg
+        Dim btnPanel = OnScreen(Of SideButtonKC)("SpurGearStandard")
+        ClickOn(btnPanel)
+        ' The standards as the export writes them, with one item of a type the program never writes.
+        objOptions.objCS2.Pressure_Angle_Normal = "22.5"
+        Dim cstd As New CompanyStandards
+        cstd.Items.Add(objOptions.objCS1) : cstd.Items.Add(objOptions.objCS2) : cstd.Items.Add(objOptions.objCS3)
+        cstd.Items.Add(New Point(1, 2))
+        Dim strFile = Path.Combine(m_strDir, "standards.xml")
+        Using fs As New FileStream(strFile, FileMode.Create)
+            Dim sf As New Runtime.Serialization.Formatters.Soap.SoapFormatter
+            sf.Serialize(fs, cstd)
+        End Using
+        objOptions.objCS2.Pressure_Angle_Normal = "20"
+        Dim shown = Answering(Sub() ClickOn(OnScreen(Of ButtonTxtKC)("btnImportCompanyStandards")), strFile)
+        Assert.Equal({"Import Company Standards", "Invalid file."}, shown.ToArray)
+        Assert.Equal("20.0000°", objOptions.objCS2.Pressure_Angle_Normal)
         ClickOn(btnPanel)
     End Sub
 
