@@ -128,6 +128,7 @@ Public Class BevelWormTests
             objBevel02.Hub_1st_Side_Projection = "0"
             Pick(cboBevelCreate, "Both models only")
             ClickOn(btnPanel)
+            Pick(cboGearTraxTabs, "Spur_Helical")
         End Try
     End Sub
 
@@ -164,6 +165,7 @@ Public Class BevelWormTests
         Finally
             TypeBall("0")
             ClickOn(btnPanel)
+            Pick(cboGearTraxTabs, "Spur_Helical")
         End Try
     End Sub
 End Class
