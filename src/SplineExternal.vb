@@ -25,7 +25,7 @@
             ' the last stored value is returned unchanged.
             If Standard = InternationalStandard.SAE Then
                 m_dblAddendumCoef = 0.5
-            ElseIf Standard = InternationalStandard.ANSI_Module_B92_2M_1980_R1989 Then
+            ElseIf Standard = InternationalStandard.ANSI_Module_B92_2M_1980_R1989 OrElse Standard = InternationalStandard.ANSI_Diametral_B92_1_1996 Then
                 Select Case dblPressureAngle
                     ' The 30.01 and 37.51 limits keep exact 30 and 37.5 degree angles in the lower
                     ' band despite floating point error. The same limits are used throughout this
@@ -252,7 +252,7 @@
                     Return m_dblAddendum
                 End If
 
-                If Standard = InternationalStandard.SAE Then
+                If Standard = InternationalStandard.SAE OrElse Standard = InternationalStandard.ANSI_Diametral_B92_1_1996 Then
                     'Addendum = AddendumCoef / diametralpitch
                     m_dblAddendum = (dblAddendumCoef / dblDiametralPitch + dblAddendumCoef * dblAddModCoef / dblDiametralPitch) * Inch
                 ElseIf Standard = InternationalStandard.ANSI_Module_B92_2M_1980_R1989 Then

@@ -33,6 +33,8 @@ Public Class SplineTests
         Assert.Equal(1.039230, objSplineEXT.dblBaseDiameter, 6)
         Assert.Equal(1.25, objSplineEXT.dblMajorDiameterMax, 6)
         Assert.Equal(1.1325, objSplineEXT.dblMinorDiameterMax, 6)
+        ' external addendum (Do - D)/2 = 0.5/P = 0.0250
+        Assert.Equal(0.025, objSplineEXT.dblAddendum, 6)
         Assert.Equal(1.2, objSplineINT.dblPitchDiameter, 6)
         Assert.Equal(1.2675, objSplineINT.dblMajorDiameterMin, 6)
         Assert.Equal(1.15, objSplineINT.dblMinorDiameterMin, 6)
